@@ -49,7 +49,7 @@ Public Class Barrel
 			Next folder
 		End If
 		Dim mFiles() As String
-		mFiles = IO.Directory.GetFiles(dir, "*.BRF")
+		mFiles = GetFilesAnyCase(dir, "*.BRF")
 		If mFiles.Length <> 0 Then
 			Dim file As String
 			Dim node As TreeNode = Nothing

@@ -74,7 +74,7 @@ Partial Public Class BulkExport
 			End If
 
 			' Add BRF files.
-			Dim FilesBRF As String() = Directory.GetFiles(dir, "*.BRF")
+			Dim FilesBRF As String() = GetFilesAnyCase(dir, "*.BRF")
 			If FilesBRF.Length <> 0 Then
 				Dim childNode As TreeNode = Nothing
 				For Each brief As String In FilesBRF
@@ -87,7 +87,7 @@ Partial Public Class BulkExport
 			End If
 
 			' Add XBRIEF files.
-			Dim FilesXBR As String() = Directory.GetFiles(dir, "*.xBrief")
+			Dim FilesXBR As String() = GetFilesAnyCase(dir, "*.xBrief")
 			If FilesXBR.Length <> 0 Then
 				Dim childNode As TreeNode = Nothing
 				For Each brief As String In FilesXBR
@@ -100,7 +100,7 @@ Partial Public Class BulkExport
 			End If
 
 			' Add OBF files.
-			Dim FilesOBR As String() = Directory.GetFiles(dir, "*.OBF")
+			Dim FilesOBR As String() = GetFilesAnyCase(dir, "*.OBF")
 			If FilesOBR.Length <> 0 Then
 				Dim childNode As TreeNode = Nothing
 				For Each brief As String In FilesOBR
@@ -195,6 +195,11 @@ Partial Public Class BulkExport
 	End Sub
 	Public Sub QueueDragOver(ByVal sender As Object, ByVal e As DragEventArgs)
 		e.Effect = DragDropEffects.Move
+	End Sub
+	Public Sub QueueMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+		' A drag can start only from an item under the mouse; QueueMouseMove measures from this point.
+		MouseDownQueue = Queue.IndexFromPoint(e.X, e.Y) >= 0
+		MousePointQueue = New Point(e.X, e.Y)
 	End Sub
 	Public Sub QueueMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
 		MouseDownQueue = False

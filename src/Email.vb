@@ -23,6 +23,18 @@ Public Class Email
         Me.Hide()
     End Sub
 
+    Sub EmailAddressLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Each SMTPOptions column is a known provider: row 0 its mail domain, row 1 its SMTP server.
+        If Me.EmailSMTP.Text <> "" Or InStr(Me.EmailAddress.Text, "@") = 0 Then Exit Sub
+        Dim Domain As String = LCase(Mid(Me.EmailAddress.Text, InStrRev(Me.EmailAddress.Text, "@") + 1))
+        For i As Integer = 0 To UBound(SMTPOptions, 2)
+            If SMTPOptions(0, i) <> "" And LCase(SMTPOptions(0, i)) = Domain Then
+                Me.EmailSMTP.Text = SMTPOptions(1, i)
+                Exit Sub
+            End If
+        Next
+    End Sub
+
     Public Function ValidateEmail(ByVal Address As String) As Boolean
         Dim RegexObj As New System.Text.RegularExpressions.Regex("^([a-zA-Z0-9_\-\.]+)@[a-z0-9-]+(\.[a-z0-9-]+)*(\.[a-z]{2,3})$")
         If Address = "" Then

@@ -132,9 +132,9 @@ Partial Public Class Form3
                                                                         ' followed by Chr$(1). Authors 3 then 5 give " 3" &
                                                                         ' Chr$(1) & " 5" & Chr$(1); Str$ adds the leading
                                                                         ' space.
-                                                                        SourceBackCode(9) = SourceBackCode(9) & Str$(AddAuthorFromBackcode) & Chr$(1)
+                                                                        SourceBackCode(9) = SourceBackCode(9) & Str$(AddAuthorFromBackcode) & Chr(1)
                                                                     Else
-                                                                        SourceBackCode(9) = SourceBackCode(9) & Str$(AuLen) & Chr$(1)
+                                                                        SourceBackCode(9) = SourceBackCode(9) & Str$(AuLen) & Chr(1)
                                                                     End If
                                                                     Exit Do
                                                             End Select

@@ -136,7 +136,7 @@ Partial Public Class Form3
 
             ' A three-letter extension pattern also matches longer extensions that start with
             ' those letters, so TreeViewLoad checks the extension again before opening.
-            Dim fileList() As String = IO.Directory.GetFiles(dir, "*.BRF")
+            Dim fileList() As String = GetFilesAnyCase(dir, "*.BRF")
             If fileList.Length <> 0 Then
                 Dim childFileNode As TreeNode = Nothing
                 For Each file As String In fileList
@@ -152,7 +152,7 @@ Partial Public Class Form3
                 Next
             End If
 
-            Dim fileList2() As String = IO.Directory.GetFiles(dir, "*.xBrief")
+            Dim fileList2() As String = GetFilesAnyCase(dir, "*.xBrief")
             If fileList2.Length <> 0 Then
                 Dim childFileNode2 As TreeNode = Nothing
                 For Each file As String In fileList2
@@ -168,7 +168,7 @@ Partial Public Class Form3
                 Next
             End If
 
-            Dim fileList3() As String = IO.Directory.GetFiles(dir, "*.OBF")
+            Dim fileList3() As String = GetFilesAnyCase(dir, "*.OBF")
             If fileList3.Length <> 0 Then
                 Dim childFileNode As TreeNode = Nothing
                 For Each file As String In fileList3

@@ -252,6 +252,12 @@ Partial Public Class Form3
         SaveAs()
     End Sub
 
+    Public Sub FakeEvidenceScribeToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' Saves the brief in the Evidence Scribe format: Save As with the .xBrief filter chosen.
+        SaveFileDialog1.FilterIndex = 2
+        SaveAs()
+    End Sub
+
     Public Sub OpenToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim x As Integer
         x = OpenFileDialog1.ShowDialog

@@ -167,7 +167,7 @@ Partial Public Class Form3
         Export_MunchSource(EvID)
 
         ' A trailing ", " left by the last filled field is cut off.
-        If Right(OutString, 2) = ", " Then
+        If Strings.Right(OutString, 2) = ", " Then
             OutString = Mid(OutString, 1, Len(OutString) - 2)
         End If
 

@@ -324,4 +324,20 @@ Partial Public Class Form6
         End If
     End Sub
 
+    ''' <summary>
+    ''' False when the style can't be saved as Styles\<title>.style: an empty title, one that is no
+    ''' legal file name, or a new style whose title is already in the style list.
+    ''' </summary>
+    Private Function CITESanityCheck() As Boolean
+        If Trim(TextBox4.Text) = "" Or TextBox4.Text.IndexOfAny("\/:*?""<>|".ToCharArray()) >= 0 Then
+            MsgBox("Please give the style a title that can be used as a file name.", MsgBoxStyle.Exclamation, "Milavio")
+            Return False
+        End If
+        If StyleNewTrue = True And FOptions.StyleList.Items.Contains(TextBox4.Text) Then
+            MsgBox("A style with this title already exists.", MsgBoxStyle.Exclamation, "Milavio")
+            Return False
+        End If
+        Return True
+    End Function
+
 End Class

@@ -1086,4 +1086,12 @@ Module Module1
         MsgBox(s)
     End Sub
 
+    ''' <summary>
+    ''' Directory.GetFiles for a "*.ext" pattern, matching the extension in any letter case, as
+    ''' Windows does; Mono's GetFiles matches it case-sensitively.
+    ''' </summary>
+    Public Function GetFilesAnyCase(ByVal dir As String, ByVal pattern As String) As String()
+        Return Array.FindAll(IO.Directory.GetFiles(dir), Function(f) f.EndsWith(Mid(pattern, 2), StringComparison.OrdinalIgnoreCase))
+    End Function
+
 End Module

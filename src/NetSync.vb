@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 
 Public Partial Class NetSync
     Inherits System.Windows.Forms.Form
-    Private Declare Sub Sleep Lib "kernel32.dll" (ByVal dwMilliseconds As Long)
+    Private Shared ReadOnly Sleep As Action(Of Integer) = AddressOf System.Threading.Thread.Sleep
 
     Private DownloadsNum As Integer = 0
     Private UploadsNum As Integer = 0
@@ -54,7 +54,7 @@ Public Partial Class NetSync
                 Next folder
             End If
             
-            Dim files() As String = Directory.GetFiles(dir, "*.BRF")
+            Dim files() As String = GetFilesAnyCase(dir, "*.BRF")
             If (files.Length <> 0) Then
                 Dim childNode As TreeNode = Nothing
                 For Each file As String In files
@@ -140,6 +140,9 @@ Public Partial Class NetSync
         Sync()
     End Sub
     
+    Public Sub Sync()
+    End Sub
+
     ''' <summary>
     ''' Returns 0 when the file is missing, lacks the "FSB" signature, or its data block is shorter
     ''' than 4 characters.

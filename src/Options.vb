@@ -200,7 +200,7 @@ Public Class Options
         If FBulkExport.panel1.BackgroundImage IsNot Nothing Then : FPrint.panel1.BackgroundImage.Dispose() : End If
 
         If UseTheme.Checked And Len(ThemeName.Text) > 0 Then
-            TitleImage = Image.FromFile(LaunchDir & "\Themes\" & ThemeName.Text & ".jpg")
+            TitleImage = Image.FromFile(LaunchDir & "/Themes/" & ThemeName.Text & ".jpg")
             FForm1.panel1.BackgroundImage = TitleImage
             FForm3.panel2.BackgroundImage = TitleImage
             FForm5.panel1.BackgroundImage = TitleImage

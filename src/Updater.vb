@@ -1,5 +1,5 @@
 Partial Public Class Updater
-	Private Declare Sub Sleep Lib "kernel32.dll" (byVal dwMilliseconds As Integer)
+	Private Shared ReadOnly Sleep As Action(Of Integer) = AddressOf System.Threading.Thread.Sleep
 	Dim UpdateText as string
 	Dim OVersion as single
 	Dim CRLF as string = vbcrlf

@@ -1,0 +1,39 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Form8
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.
+    'Do not modify it using the code editor.
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.panel1 = New System.Windows.Forms.Panel()
+        Me.SuspendLayout()
+        '
+        'panel1
+        '
+        Me.panel1.Name = "panel1"
+        '
+        'Form8
+        '
+        Me.ClientSize = New System.Drawing.Size(400, 300)
+        Me.Controls.Add(Me.panel1)
+        Me.Name = "Form8"
+        Me.Text = "Source List"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+    Friend WithEvents panel1 As System.Windows.Forms.Panel
+End Class

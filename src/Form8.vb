@@ -1,0 +1,4 @@
+Public Class Form8
+    Public Sub UpdateList()
+    End Sub
+End Class
