@@ -1,5 +1,12 @@
 Public Class Form2
-    Friend WebBox As New System.Windows.Forms.WebBrowser
+    Friend WithEvents WebBox As New WebBrowserStandIn
+
+    Private Sub WebBox_DocumentCompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs) Handles WebBox.DocumentCompleted
+        If CheckingForUpdate Then
+            CheckingForUpdate = False
+            FUpdater.DisplayUpdate()
+        End If
+    End Sub
     Public Function CreateSourceName(ByVal slot As Integer) As String
         Return Sources(2, slot) & Space(128) & Trim(Str(slot))
     End Function
