@@ -66,8 +66,6 @@ Partial Public Class Form3
         Dim tmpReplaceString As String
         Dim tmpImageString As String
         Dim tmpCharCode As Integer
-        Dim tmpTextCopy As String
-        Dim tmpWMFCopy As String
         tmpStringCopy = StringIn
         If InStr(tmpStringCopy, "<image data=") Then
             For tmpParsePos = 1 To Len(tmpStringCopy)
@@ -83,28 +81,9 @@ Partial Public Class Form3
                 ' same image in both. Both arrays must already be allocated for UBound.
                 Images(UBound(Images)) = HexToStr(Mid(tmpReplaceString, 13, Len(tmpReplaceString) - 13))
 
-                '<TEXT>
-                tmpTextCopy = System.Windows.Forms.Clipboard.GetText
-                DummyRichTextBox.Text = ""
-                FileOpen(2, Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio\loadimg.png", OpenMode.Binary)
-                FilePut(2, Images(UBound(Images)), , True)
-                FileClose(2)
-                Dim tmpImage As Image = Image.FromFile(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio\loadimg.png")
-                System.Windows.Forms.Clipboard.SetImage(tmpImage)
-                DummyRichTextBox.Paste()
-                ' Image.FromFile keeps the file locked until the image is disposed, so Dispose
-                ' must come before Kill.
-                tmpImage.Dispose()
-                Kill(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio\loadimg.png")
-                tmpWMFCopy = DummyRichTextBox.Rtf
-                tmpWMFCopy = Mid(tmpWMFCopy, InStr(tmpWMFCopy, "{\pict"))
-                tmpWMFCopy = Mid(tmpWMFCopy, 1, InStr(tmpWMFCopy, "}"))
-                ImagesWMF(UBound(ImagesWMF)) = tmpWMFCopy
-                ' Clipboard.SetText rejects an empty string, so an empty clipboard is refilled
-                ' with a single space. Otherwise the user's text is put back after the image
-                ' paste.
-                If tmpTextCopy <> "" Then System.Windows.Forms.Clipboard.SetText(tmpTextCopy) Else System.Windows.Forms.Clipboard.SetText(" ")
-                '</TEXT>
+                ' Mono's RichTextBox gives no picture RTF for a pasted bitmap, so the fragment is
+                ' built from the image's bytes.
+                ImagesWMF(UBound(ImagesWMF)) = FForm1.PictureFragment(Images(UBound(Images)))
 
                 tmpStringCopy = Mid(tmpStringCopy, 1, tmpParsePos - 1) & "<img" & Trim(Str(UBound(Images))) & ">" & Mid(tmpStringCopy, tmpParsePos + Len(tmpReplaceString))
             Next

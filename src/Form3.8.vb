@@ -265,45 +265,19 @@ Partial Public Class Form3
                 TextBlocks = CheckedLength(TextBlocks)
                 ReDim Images(TextBlocks)
                 ReDim ImagesWMF(TextBlocks)
-                Dim OldClipData As String
-                If Dimension > 0 Then OldClipData = Clipboard.GetText Else OldClipData = ""
                 For Dimension = 1 To TextBlocks
                     FileGet(1, DumNum)
                     dumstr = Space(CheckedLength(DumNum))
                     FileGet(1, dumstr)
                     Images(Dimension) = dumstr
-                    Dim DumImage As Image
                     If Images(Dimension) <> "" Then
-                        DummyRichTextBox.Text = ""
-                        FileOpen(2, (System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)) & "\Milavio\loadimg.png", OpenMode.Binary)
-                        ' With the fixed-length flag, the bytes are written without a length
-                        ' prefix, so the file holds only the image data.
-                        FilePut(2, dumstr, , True)
-                        FileClose(2)
-
-                        DumImage = Image.FromFile(System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio\loadimg.png")
-                        Clipboard.SetImage(DumImage)
-                        DummyRichTextBox.Paste()
-                        ' Image.FromFile keeps the file locked until the image is disposed.
-                        ' Disposing here lets the next image overwrite the file and lets Kill
-                        ' remove it.
-                        DumImage.Dispose()
-                        dumstr = DummyRichTextBox.Rtf
-                        ' Pasting turns the image into RTF. Only the text from "{\pict" up to the
-                        ' first "}" after it is kept as the picture markup.
-                        dumstr = Mid(dumstr, InStr(dumstr, "{\pict"))
-                        dumstr = Mid(dumstr, 1, InStr(dumstr, "}"))
-                        ImagesWMF(Dimension) = dumstr
+                        ' Mono's RichTextBox gives no picture RTF for a pasted bitmap, so the
+                        ' fragment is built from the image's bytes.
+                        ImagesWMF(Dimension) = FForm1.PictureFragment(dumstr)
                     Else
                         ImagesWMF(Dimension) = ""
                     End If
                 Next
-                ' Pasting images replaced the clipboard, so earlier text is put back.
-                ' Clipboard.SetText rejects an empty string, which is why a single space is used
-                ' instead.
-                If OldClipData <> "" Then Clipboard.SetText(OldClipData) Else Clipboard.SetText(" ")
-                If Dir(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio\loadimg.png") <> "" Then Kill(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio\loadimg.png")
-                DummyRichTextBox.Text = ""
             Else
                 ReDim Images(0)
                 ReDim ImagesWMF(0)

@@ -584,8 +584,9 @@ Module Module1
             FileGet(1, FOptions.Autosave.Checked)           '*keeping this in for now in case I put it back in later
             FileGet(1, FOptions.WarnVersion.Checked)        '*keeping this in for now in case I put it back in later
             FileGet(1, FOptions.Evidence_AutoExpand.Checked)
-            ' Applies the option at once by calling ToggleExpand when it reads True.
-            If FOptions.Evidence_AutoExpand.Checked Then FForm1.ToggleExpand()
+            ' Applies the option at once: opens the editor's extras panel when it reads True and the
+            ' panel is closed, so reading the preferences again (Options Cancel) leaves it open.
+            If FOptions.Evidence_AutoExpand.Checked And Not FForm1.Expanded Then FForm1.ToggleExpand()
             FileGet(1, FOptions.Standards_Summary.Checked)
         Else
             FOptions.Autosave.Checked = True

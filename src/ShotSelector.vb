@@ -121,7 +121,7 @@ Public Class ShotSelector
             Application.DoEvents()
 
             ScaledImage.Save(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & _
-                "\Milavio\tessimage.tif", Imaging.ImageFormat.Tiff)
+                "/Milavio/tessimage.tif", Imaging.ImageFormat.Tiff)
 
             progressBar1.Value = 25
             Application.DoEvents()
@@ -174,9 +174,10 @@ Public Class ShotSelector
                 Application.DoEvents()
             End If
         Else
-            ' Each screenshot overwrites the same file.
+            ' Each screenshot overwrites the same file. Image.Save is not mapped by MONO_IOMAP, so
+            ' its paths use "/", which Windows takes too.
             ScaledImage.Save(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & _
-                "\Milavio\screenshot.png", Imaging.ImageFormat.Png)
+                "/Milavio/screenshot.png", Imaging.ImageFormat.Png)
             Select Case Origin
                 Case "Form1"
                     FForm1.HandleScreenshot()
