@@ -9,7 +9,7 @@ Public Module Runner
     Private ReadOnly Finished As New Threading.ManualResetEvent(False)
     Private Passed, Failed, Skipped As Integer
 
-    Public Function Main(ByVal args As String()) As Integer
+    Public Function Main() As Integer
         Using Tests As AssemblyRunner = AssemblyRunner.WithoutAppDomain(GetType(Runner).Assembly.Location)
             Tests.OnTestPassed = Sub(info) Threading.Interlocked.Increment(Passed)
             Tests.OnTestSkipped = Sub(info) Threading.Interlocked.Increment(Skipped)
@@ -18,7 +18,9 @@ Public Module Runner
                                      Console.WriteLine("[FAIL] " & info.TestDisplayName & vbLf & info.ExceptionMessage & vbLf & info.ExceptionStackTrace)
                                  End Sub
             Tests.OnExecutionComplete = Sub(info) Finished.Set()
-            Tests.Start(If(args.Length > 0, args(0), Nothing), parallel:=False)
+            ' MILAVIO_TESTS names one test class to run alone; empty runs them all.
+            Dim Only As String = Environment.GetEnvironmentVariable("MILAVIO_TESTS")
+            Tests.Start(If(String.IsNullOrEmpty(Only), Nothing, Only), parallel:=False)
             Finished.WaitOne()
             Do While Tests.Status <> AssemblyRunnerStatus.Idle
                 Threading.Thread.Sleep(100)

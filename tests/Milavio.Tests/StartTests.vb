@@ -23,3 +23,69 @@ Public Class StartTests
             End Sub)
     End Sub
 End Class
+
+''' <summary>A brief written and read back in each format the program saves, and exported.</summary>
+Public Class BriefFileTests
+    Public Sub New()
+        TheProgram.Start()
+    End Sub
+
+    ''' <summary>A new brief with one source (one author), a card, a text block and a header.</summary>
+    Friend Shared Sub MakeBrief()
+        FileModified = False
+        FForm3.NewFile()
+        SourceBackCode = {"", "http://example.org/a", "The Article", "2", "May 1, 2020", "Org", "Journal", "Vol 3", "", ""}
+        AuthorBackCode = {"", "Jane Roe", "Professor", ""}
+        SourceBackCode(9) = FForm3.AddAuthorFromBackcode() & Chr(1)
+        Dim Slot As Integer = FForm3.AddSourceFromBackcode()
+        Evidence.Rows.Add("HEAD", "", "First section", "", "", "", "", "")
+        Evidence.Rows.Add(CStr(Slot), "Cards win", "The <b>evidence</b> text", "Econ", "3", "12", "Growth", "Short")
+        Evidence.Rows.Add("TEXT", "", "A text block", "", "", "", "", "")
+    End Sub
+
+    <Fact>
+    Public Sub ABriefSavedAndOpenedInEachFormatKeepsItsCards()
+        Dim Folder As String = NewFolder("formats")
+        For Each Ext As String In {".brf", ".xBrief", ".obf"}
+            Run(Sub()
+                    MakeBrief()
+                    FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
+                    FForm3.SaveFile()
+                    FileModified = False
+                    FForm3.NewFile()
+                    Assert.Equal(0, Evidence.Rows.Count)
+                    FForm3.OpenFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
+                    FForm3.LoadFile(True)
+                    ' An .xBrief holds cards only; it makes a header of each card's category.
+                    Dim Card As DataRow = Evidence.Select("Tagline = 'Cards win'").Single()
+                    Assert.Equal("The <b>evidence</b> text", Card(2))
+                    Assert.Equal("Growth", Card(6))
+                    Assert.Equal("The Article", Sources(2, Val(Card(0))))
+                    Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
+                    If Ext <> ".xBrief" Then
+                        Assert.Equal({"HEAD", "First section"}, {Evidence.Rows(0)(0), Evidence.Rows(0)(2)})
+                        Assert.Equal({"TEXT", "A text block"}, {Evidence.Rows(2)(0), Evidence.Rows(2)(2)})
+                        Assert.Equal({"3", "12", "Short"}, {Card(4), Card(5), Card(7)})
+                    End If
+                End Sub)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesTheCardsThroughTheShippedStyle()
+        Dim Folder As String = NewFolder("export")
+        Dim Fsx As String = RunGet(Function()
+                                       MakeBrief()
+                                       BriefName = "Test brief"
+                                       FForm3.SaveFileDialog2.FilterIndex = 1
+                                       FForm3.Export_Main(Path.Combine(Folder, "out.brf"))
+                                       Return File.ReadAllText(Path.Combine(Folder, "out.fsx"), Text.Encoding.Default)
+                                   End Function)
+        Assert.StartsWith("Test brief" & vbCrLf & "8.5,11" & vbCrLf, Fsx)
+        Assert.Contains(Chr(27) & "FBCards win" & Chr(28) & "FB" & Chr(27) & "BRJane Roe", Fsx)
+        Assert.Contains("Jane Roe (Professor), The Article, Journal, Vol 3,", Fsx)
+        Assert.Contains("The " & Chr(27) & "FBevidence" & Chr(28) & "FB text", Fsx)
+        Assert.Contains("A text block", Fsx)
+        Assert.Contains("First section", Fsx)
+    End Sub
+End Class
