@@ -243,7 +243,6 @@ Partial Class Form1
         '
         'Button5
         '
-        Me.Button5.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Button5.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.Button5.Location = New System.Drawing.Point(400, 425)
         Me.Button5.Name = "Button5"
