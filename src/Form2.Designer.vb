@@ -234,7 +234,6 @@ Partial Class Form2
         '
         'CheckedListBox1
         '
-        Me.CheckedListBox1.CheckOnClick = True
         Me.CheckedListBox1.FormattingEnabled = True
         Me.CheckedListBox1.Location = New System.Drawing.Point(8, 16)
         Me.CheckedListBox1.Name = "CheckedListBox1"
