@@ -171,9 +171,11 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' The close is always cancelled, and shutdown goes through ShutDownApp instead.
+    ''' The close is cancelled, and shutdown goes through ShutDownApp instead, unless ShutDownApp
+    ''' already set Exiting and its Application.Exit is closing the forms.
     ''' </summary>
     Private Sub Form3_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If Exiting Then Exit Sub
         e.Cancel = True
         ShutDownApp()
     End Sub
