@@ -36,12 +36,14 @@ Partial Public Class Form3
         End If
 
         If (InStr(UCase(OpenFileDialog1.FileName), ".XBR")) And (UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 7)) = ".XBRIEF" Or UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 4)) = ".XBR") Then
+            SaveFileDialog1.FileName = OpenFileDialog1.FileName
             BriefName = Dir(SaveFileDialog1.FileName)
             BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 7)
 
             Load_xBrief(ShowFile)
             Exit Sub
         ElseIf UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 4)) = ".OBF" Then
+            SaveFileDialog1.FileName = OpenFileDialog1.FileName
             BriefName = Dir(SaveFileDialog1.FileName)
             BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
             Load_OpenBrief(ShowFile)

@@ -512,6 +512,9 @@ Module Module1
             FForm3.LoadFile(True)
         End If
 
+        For Each Dialog As Form In New Form() {FOptions, FAbout, FForm5, FForm6, FFind, FForm7, FForm8, FSWizard, FNetSync, FBarrel, FUpdater, FMessage, FEmail, FPrint, FBulkExport}
+            AddHandler Dialog.VisibleChanged, AddressOf EnableFormsAfterHiddenDialog
+        Next
         ' The window is modal, so Main and the program end when it closes.
         FForm3.ShowDialog()
 
@@ -1084,6 +1087,21 @@ Module Module1
             s = s + Str(Asc(Mid(StringIn, i, 1))) + Mid(StringIn, i, 1)
         Next
         MsgBox(s)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's ShowDialog disables the other open forms and enables them again only when the dialog
+    ''' closes, while the program's dialogs end by hiding. When one hides, the forms it disabled are
+    ''' enabled again, as Windows does at the end of every modal dialog.
+    ''' </summary>
+    Private Sub EnableFormsAfterHiddenDialog(ByVal sender As Object, ByVal e As EventArgs)
+        Dim DisabledBy As Reflection.FieldInfo = GetType(Form).GetField("disabled_by_showdialog", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If sender.Visible Or DisabledBy Is Nothing Then Exit Sub
+        Dim Disabled As ArrayList = DisabledBy.GetValue(sender)
+        For Each Other As Form In Disabled
+            Other.Enabled = True
+        Next
+        Disabled.Clear()
     End Sub
 
     ''' <summary>

@@ -10,6 +10,7 @@ Public Class StartTests
         Assert.True(File.Exists(Prefs))
         Run(Sub()
                 Assert.Equal(HomeFolder, FOptions.HomeFolder.Text)
+                Assert.True(FForm3.Enabled)
                 Assert.Equal("Plain", FOptions.StyleList.SelectedItem)
                 Assert.True(FOptions.EcoView.Checked)
                 Assert.Equal("MMMM d, yyyy", FOptions.DefaultDateFmt.Text)
@@ -46,16 +47,23 @@ Public Class BriefFileTests
     <Fact>
     Public Sub ABriefSavedAndOpenedInEachFormatKeepsItsCards()
         Dim Folder As String = NewFolder("formats")
-        For Each Ext As String In {".brf", ".xBrief", ".obf"}
-            Run(Sub()
+        Run(Sub()
+                For Each Ext As String In {".brf", ".xBrief", ".obf"}
                     MakeBrief()
                     FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
                     FForm3.SaveFile()
+                Next
+            End Sub)
+        For Each Ext As String In {".xBrief", ".obf", ".brf"}
+            Run(Sub()
                     FileModified = False
                     FForm3.NewFile()
                     Assert.Equal(0, Evidence.Rows.Count)
                     FForm3.OpenFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
                     FForm3.LoadFile(True)
+                    ' Save goes back to the file opened, under its name.
+                    Assert.Equal(Path.Combine(Folder, "brief" & Ext), FForm3.SaveFileDialog1.FileName)
+                    Assert.Equal("brief - Milavio", FForm3.Text)
                     ' An .xBrief holds cards only; it makes a header of each card's category.
                     Dim Card As DataRow = Evidence.Select("Tagline = 'Cards win'").Single()
                     Assert.Equal("The <b>evidence</b> text", Card(2))
