@@ -143,6 +143,7 @@ Partial Class Form7
         '
         'Button1
         '
+        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.Button1.Location = New System.Drawing.Point(120, 286)
         Me.Button1.Name = "Button1"
