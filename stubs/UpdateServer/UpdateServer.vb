@@ -20,10 +20,10 @@ Public Module UpdateServer
         Dim Offered As Double = Double.Parse(args(1), CultureInfo.InvariantCulture)
         Dim Port As Integer = If(args.Length > 2, Integer.Parse(args(2)), 80)
         Dim Listener As New HttpListener()
-        ' Mono binds a named host to the address it resolves to; "*" would bind every address.
+        ' Requests are matched by their Host name, and Mono binds a named host to the address it
+        ' resolves to (127.0.0.1 through /etc/hosts); "*" would bind every address.
         Listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
         Listener.Prefixes.Add("http://updates.example:" & Port & "/")
-
         Try
             Listener.Start()
         Catch ex As Exception
