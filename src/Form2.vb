@@ -122,7 +122,6 @@ Public Class Form2
     ''' <summary>The entry mode comes from SourceEntryMode, which the caller sets before Show.</summary>
     Public Sub Form2VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Me.Visible Then
-            Enabled = True ' a modal form (Find) that ends by hiding itself leaves the other forms disabled under Mono
             CheckBox1.Checked = (SourceEntryMode = "1")
             ShowEntryMode()
         End If

@@ -397,7 +397,6 @@ Partial Public Class Form3
 
     Public Sub FindToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         FFind.ShowDialog()
-        Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
 
     Public Sub StatisticsToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
