@@ -368,8 +368,6 @@ Partial Class Form1
         '
         'Form1
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Button5
         Me.ClientSize = New System.Drawing.Size(480, 468)
         Me.Controls.Add(Me.panel1)

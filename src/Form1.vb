@@ -165,8 +165,12 @@ Public Class Form1
         CloseEditor()
     End Sub
 
-    ''' <summary>Closing only hides the editor, as Cancel does, so the one instance lives on.</summary>
+    ''' <summary>
+    ''' Closing only hides the editor, as Cancel does, so the one instance lives on; it closes when
+    ''' the program exits (FForm3.Exiting).
+    ''' </summary>
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         CloseEditor()
     End Sub
