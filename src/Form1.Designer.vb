@@ -163,7 +163,7 @@ Partial Class Form1
         '
         'BoldButton
         '
-        Me.BoldButton.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BoldButton.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.BoldButton.Location = New System.Drawing.Point(0, 2)
         Me.BoldButton.Name = "BoldButton"
         Me.BoldButton.Size = New System.Drawing.Size(28, 24)
@@ -173,7 +173,7 @@ Partial Class Form1
         '
         'ItalicButton
         '
-        Me.ItalicButton.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ItalicButton.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ItalicButton.Location = New System.Drawing.Point(30, 2)
         Me.ItalicButton.Name = "ItalicButton"
         Me.ItalicButton.Size = New System.Drawing.Size(28, 24)
@@ -183,7 +183,7 @@ Partial Class Form1
         '
         'UnderlineButton
         '
-        Me.UnderlineButton.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UnderlineButton.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.UnderlineButton.Location = New System.Drawing.Point(60, 2)
         Me.UnderlineButton.Name = "UnderlineButton"
         Me.UnderlineButton.Size = New System.Drawing.Size(28, 24)
