@@ -57,6 +57,9 @@ Partial Public Class Form3
         FBarrel.DataGrid1.TableStyles(0).AllowSorting = False
 
         listView1.Columns(0).Width = listView1.Width - 185
+        ' The jobs set DataGrid1's current row also in EcoView, where the grid is hidden; Mono sets
+        ' it only on a grid that has a handle.
+        Dim GridHandle As IntPtr = DataGrid1.Handle
 
         '''''
         ''
@@ -110,6 +113,10 @@ Partial Public Class Form3
         ' Set databindings
         ''''''''''''''''''''
         DataGrid1.SetDataBinding(Evidence, "")
+        ' Mono's DataGrid can no longer set its current row once an empty table it is bound to gets
+        ' a row while the grid has a handle, so the grid is unbound while that first row is added.
+        AddHandler Evidence.RowChanging, Sub(s, e) If Evidence.Rows.Count = 0 Then DataGrid1.DataSource = Nothing
+        AddHandler Evidence.RowChanged, Sub(s, e) If DataGrid1.DataSource Is Nothing Then DataGrid1.SetDataBinding(Evidence, "")
         Evidence.Columns.Add("Source") '0
         Evidence.Columns.Add("Tagline") '1
         Evidence.Columns.Add("Evidence") '2
