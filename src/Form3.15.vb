@@ -96,13 +96,14 @@ Back:
         Dim SecStart As Integer
         Dim Cnt As Integer
 
-        SecStart = 0
+        ' -1 lets the first range start at row 0, so cards above the first heading are sorted too.
+        SecStart = -1
 
         ' The loop runs one past the last row, and that extra index closes the final section.
         For Cnt = 0 To Evidence.Rows.Count
             If Cnt = Evidence.Rows.Count Then
                 ' Each section runs from the row after its heading to the row before the next
-                ' heading, so headings never move. Row 0 is always left out of the first range.
+                ' heading, so headings never move.
                 SortEvidence(SortBy, SecStart + 1, Cnt - 1)
             ElseIf Evidence.Rows(Cnt).Item(0) = "HEAD" Then
                 SortEvidence(SortBy, SecStart + 1, Cnt - 1)

@@ -42,7 +42,7 @@ Partial Public Class Form3
                 D = InStr(D, StringIn, Chr(10) & "<")
                 If D <= 0 Then Exit Do
                 Dim L As Integer
-                For L = D To Len(StringIn) - 1
+                For L = D + 1 To Len(StringIn) - 1
                     If Mid(StringIn, L, 1) = ">" And Mid(StringIn, L + 1, 1) <> "<" And Mid(StringIn, L + 1, 1) <> Chr(10) Then D = D + 2 : GoTo Write_0
                     If Mid(StringIn, L, 1) = Chr(10) Then Exit For
                 Next L

@@ -32,10 +32,10 @@ Public Class Form5
             If Evidence.Rows(trackalpha)(0) = "HEAD" Or Evidence.Rows(trackalpha)(0) = "TEXT" Then Continue For
             'generate word count
             this_words = 1
-            ' Each space or carriage return adds one word, e.g. "a b" + CR + "c" gives 3. An empty
-            ' card still counts as one.
+            ' Each space or line feed adds one word, e.g. "a b" + LF + "c" gives 3. An empty card
+            ' still counts as one.
             For trackint = 1 To Len(Evidence.Rows(trackalpha)(2))
-                If InStr(" " + Chr(13), Mid(CStr(Evidence.Rows(trackalpha)(2)), trackint, 1)) <> 0 Then This_words += 1
+                If InStr(" " + Chr(10), Mid(CStr(Evidence.Rows(trackalpha)(2)), trackint, 1)) <> 0 Then This_words += 1
             Next
             total_words += this_words
             If this_words > longest Then longest = this_words
