@@ -178,9 +178,12 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
-    ''' The close is always cancelled, and shutdown goes through ShutDownApp instead.
+    ''' The close is cancelled, and shutdown goes through ShutDownApp instead. Only the close made
+    ''' by ShutDownApp's own Application.Exit (Exiting set) goes through; Mono's Application.Exit
+    ''' would otherwise call back here without end.
     ''' </summary>
     Private Sub Form3_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If Exiting Then Exit Sub
         e.Cancel = True
         ShutDownApp()
     End Sub
