@@ -15,7 +15,7 @@ Public Class MainWindowTests
                 Pending.ForEach(Sub(t) t.Stop())
                 FForm1.Hide() : FForm2.Hide()
                 FForm3.DataGrid1.Enabled = True : FForm3.listView1.Enabled = True
-                Brief(True)
+                FOptions.EcoView.Checked = True : FOptions.ActivateTheme()
                 FileModified = False : FForm3.NewFile()
             End Sub)
     End Sub
