@@ -21,6 +21,9 @@ Public Partial Class NetSync
     Private UpdatedList As String = ""
     Private HTTPMode As Boolean
     Private TransferError As Boolean = False
+    ' The listing's file name: on the server, in the AppData folder, and in the synced folder as
+    ' kept after a sync.
+    Private Const ListingName As String = "Briefs.lst"
     
     Public Sub New()
         InitializeComponent()
@@ -141,6 +144,102 @@ Public Partial Class NetSync
     End Sub
     
     Public Sub Sync()
+        Dim AppDataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio"
+        Dim SetFolder As String = FOptions.NetSync_Folder.Text
+        Dim I As Integer
+        Dim F As Integer
+        DownloadsNum = 0
+        UploadsNum = 0
+        Queue = ""
+        UpdatedList = ""
+        TransferError = False
+        textBox1.Text = "Synchronizing with " & FOptions.Netsync_Host.Text & "..." & CRLF
+        progressBar1.Value = 0
+        button1.Enabled = False
+        button2.Enabled = False
+        ' The run works in the folder itself; "(base)" is put back at the end.
+        FOptions.NetSync_Folder.Text = SyncFolder()
+        HTTPMode = LCase(FOptions.Netsync_Host.Text).StartsWith("http://") Or LCase(FOptions.Netsync_Host.Text).StartsWith("https://")
+        ' BriefListing2 is the listing kept after the previous sync; BriefListing is the server's.
+        ReadListing(FOptions.NetSync_Folder.Text & "\" & ListingName, BriefListing2)
+        If Dir$(AppDataFolder & "\" & ListingName) <> "" Then Kill(AppDataFolder & "\" & ListingName)
+        Transfer("get """ & ListingName & """" & CRLF)
+        If Not TransferError Then
+            ReadListing(AppDataFolder & "\" & ListingName, BriefListing)
+            If UBound(BriefListing, 2) < UBound(BriefListing2, 2) Then ReDim Preserve BriefListing(1, UBound(BriefListing2, 2))
+            If UBound(BriefListing2, 2) < UBound(BriefListing, 2) Then ReDim Preserve BriefListing2(1, UBound(BriefListing, 2))
+            progressBar1.Value = 25
+            ScanDeletes()
+            PopulateTree()
+            CompileDownloads()
+            F = FreeFile()
+            FileOpen(F, AppDataFolder & "\" & ListingName, OpenMode.Output)
+            For I = 0 To UBound(BriefListing, 2)
+                PrintLine(F, BriefListing(0, I) & vbTab & BriefListing(1, I))
+            Next
+            FileClose(F)
+            Transfer(Queue & "lcd """ & AppDataFolder & """" & CRLF & "cd ""/""" & CRLF & "put """ & ListingName & """" & CRLF)
+        End If
+        If Not TransferError Then
+            DoDeletes()
+            FileCopy(AppDataFolder & "\" & ListingName, FOptions.NetSync_Folder.Text & "\" & ListingName)
+            F = FreeFile()
+            FileOpen(F, FOptions.NetSync_Folder.Text & "\Updated.txt", OpenMode.Append)
+            Print(F, UpdatedList)
+            FileClose(F)
+            textBox1.Text = textBox1.Text & CRLF & "Done: " & UploadsNum & " brief(s) uploaded, " & DownloadsNum & " downloaded, " & TrueSFileCount() & " on the server." & CRLF
+        End If
+        ' SYNCCMD.TMP holds the password.
+        If Dir$(AppDataFolder & "\SYNCCMD.TMP") <> "" Then Kill(AppDataFolder & "\SYNCCMD.TMP")
+        FOptions.NetSync_Folder.Text = SetFolder
+        progressBar1.Value = 100
+        button1.Enabled = True
+        button2.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' The synchronized folder, where "(base)" stands for the home folder.
+    ''' </summary>
+    Public Function SyncFolder() As String
+        If FOptions.NetSync_Folder.Text = "(base)" Then Return FOptions.HomeFolder.Text
+        Return FOptions.NetSync_Folder.Text
+    End Function
+
+    ''' <summary>
+    ''' Fills Listing from a listing file, one "path TAB revision" line per column; a missing
+    ''' file gives an empty listing.
+    ''' </summary>
+    Private Sub ReadListing(ByVal FileName As String, ByRef Listing(,) As String)
+        Dim F As Integer
+        Dim Line As String
+        ReDim Listing(1, -1)
+        If Dir$(FileName) = "" Then Exit Sub
+        F = FreeFile()
+        FileOpen(F, FileName, OpenMode.Input)
+        Do While Not EOF(F)
+            Line = LineInput(F)
+            ReDim Preserve Listing(1, UBound(Listing, 2) + 1)
+            Listing(0, UBound(Listing, 2)) = Mid(Line, 1, InStr(Line & vbTab, vbTab) - 1)
+            Listing(1, UBound(Listing, 2)) = Mid(Line, InStr(Line & vbTab, vbTab) + 1)
+        Loop
+        FileClose(F)
+    End Sub
+
+    ''' <summary>
+    ''' Writes SYNCCMD.TMP (user name, password, then the commands) and runs it: HTTPScript in
+    ''' HTTP mode, otherwise the console ftp client with it as its -s: script.
+    ''' </summary>
+    Private Sub Transfer(ByVal Script As String)
+        Dim AppDataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio"
+        Dim F As Integer = FreeFile()
+        FileOpen(F, AppDataFolder & "\SYNCCMD.TMP", OpenMode.Output)
+        Print(F, FOptions.NetSync_Username.Text & CRLF & FOptions.NetSync_Password.Text & CRLF & "binary" & CRLF & "lcd """ & AppDataFolder & """" & CRLF & Script)
+        FileClose(F)
+        If HTTPMode Then
+            HTTPScript()
+        Else
+            Shell("ftp.exe -s:""" & AppDataFolder & "\SYNCCMD.TMP"" " & FOptions.Netsync_Host.Text, AppWinStyle.Hide, True)
+        End If
     End Sub
 
     ''' <summary>
@@ -346,6 +445,8 @@ Public Partial Class NetSync
                                 textBox1.Text = textBox1.Text & CRLF & CRLF & "Error: Attempted to download a brief with an unacceptable filename. (Skipped.)" & CRLF
                             Case Else
                                 FileClose(3)
+                                ' Binary mode does not truncate, so an older, longer file is deleted first.
+                                IO.File.Delete(Dir & "\" & Path.GetFileName(File))
                                 FileOpen(3, Dir & "\" & Path.GetFileName(File), OpenMode.Binary)
                                 ' The response body is hex text followed by a 3-character trailer,
                                 ' which is cut off before decoding.

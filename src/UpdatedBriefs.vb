@@ -7,9 +7,9 @@ Partial Public Class UpdatedBriefs
 	Public Sub UpdateList()
 		listBox1.Items.Clear
 		
-		If Dir(FOptions.NetSync_Folder.Text & "\Updated.txt") <> "" Then
+		If Dir(FNetSync.SyncFolder() & "\Updated.txt") <> "" Then
 			Dim file As Integer = FreeFile()
-			FileOpen(file, FOptions.NetSync_Folder.Text & "\Updated.txt", OpenMode.Input)
+			FileOpen(file, FNetSync.SyncFolder() & "\Updated.txt", OpenMode.Input)
 			
 			Dim filename as string
 			Do While Not EOF(file)
@@ -32,8 +32,8 @@ Partial Public Class UpdatedBriefs
 	Sub Button3Click(sender As Object, e As EventArgs)
 		'clear
 		Dim r As Integer = MsgBox("Are you sure you want to clear the list?",MsgBoxStyle.YesNo or MsgBoxStyle.Question)
-		If r = 6 and dir(FOptions.NetSync_Folder.Text & "\Updated.txt") <> "" Then
-			Kill(FOptions.NetSync_Folder.Text & "\Updated.txt")
+		If r = 6 and dir(FNetSync.SyncFolder() & "\Updated.txt") <> "" Then
+			Kill(FNetSync.SyncFolder() & "\Updated.txt")
 			listbox1.Items.clear
 		End If
 	End Sub
