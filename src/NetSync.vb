@@ -134,7 +134,10 @@ Public Partial Class NetSync
     End Sub
     
     Public Sub NetSyncFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
-        ' Closing is cancelled and the form hidden, so the same instance can be shown again.
+        ' Closing is cancelled and the form hidden, so the same instance can be shown again. A modal
+        ' dialog's closing only hides it, and Mono raises Shown (which syncs) again only after a
+        ' closing that is not cancelled.
+        If Me.Modal Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -185,7 +188,7 @@ Public Partial Class NetSync
             FileCopy(AppDataFolder & "\" & ListingName, FOptions.NetSync_Folder.Text & "\" & ListingName)
             F = FreeFile()
             FileOpen(F, FOptions.NetSync_Folder.Text & "\Updated.txt", OpenMode.Append)
-            Print(F, UpdatedList)
+            FileSystem.Print(F, UpdatedList)
             FileClose(F)
             textBox1.Text = textBox1.Text & CRLF & "Done: " & UploadsNum & " brief(s) uploaded, " & DownloadsNum & " downloaded, " & TrueSFileCount() & " on the server." & CRLF
         End If
@@ -233,7 +236,7 @@ Public Partial Class NetSync
         Dim AppDataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Milavio"
         Dim F As Integer = FreeFile()
         FileOpen(F, AppDataFolder & "\SYNCCMD.TMP", OpenMode.Output)
-        Print(F, FOptions.NetSync_Username.Text & CRLF & FOptions.NetSync_Password.Text & CRLF & "binary" & CRLF & "lcd """ & AppDataFolder & """" & CRLF & Script)
+        FileSystem.Print(F, FOptions.NetSync_Username.Text & CRLF & FOptions.NetSync_Password.Text & CRLF & "binary" & CRLF & "lcd """ & AppDataFolder & """" & CRLF & Script)
         FileClose(F)
         If HTTPMode Then
             HTTPScript()
@@ -333,7 +336,7 @@ Public Partial Class NetSync
         Dim BaseDir As String = FOptions.NetSync_Folder.Text
         Try
             Dim FullBase As String = System.IO.Path.GetFullPath(BaseDir & "\")
-            If Not FullBase.EndsWith("\") Then FullBase = FullBase & "\"
+            If Not FullBase.EndsWith(System.IO.Path.DirectorySeparatorChar) Then FullBase = FullBase & System.IO.Path.DirectorySeparatorChar
             Dim FullTarget As String = System.IO.Path.GetFullPath(BaseDir & Entry)
             ' The target must be strictly longer than the base and start with it, ignoring case.
             ' Entries that resolve to the folder itself or outside it, such as "\..\x.BRF", return
@@ -456,6 +459,7 @@ Public Partial Class NetSync
                     Else
                         textBox1.Text = textBox1.Text & CRLF & CRLF & "Connection error." & CRLF
                         TransferError = True
+                        FileClose(2)
                         Exit Sub
                     End If
                     If (UploadsNum + DownloadsNum) > 0 Then
