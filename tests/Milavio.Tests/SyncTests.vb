@@ -10,8 +10,6 @@ Public Class SyncTests
 
     Public Sub New()
         TheProgram.Start()
-        ' The start's update check shares the web client: a reply taken for it is lost to Sync.
-        WaitFor(Function() Not CheckingForUpdate, 60)
         Store = NewFolder("SyncStore")
         A = NewFolder("SyncA")
         B = NewFolder("SyncB")
