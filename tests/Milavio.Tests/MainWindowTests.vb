@@ -287,7 +287,7 @@ Public Class MainWindowTests
                 Assert.Equal("Milavio", Caption)
                 Assert.Equal("||Times", Sources(2, s) & "|" & Sources(9, s) & "|" & Sources(2, 2))
                 Assert.DoesNotContain(FForm1.ComboBox1.Items.Cast(Of String), Function(i) i.StartsWith("Unused"))
-                Assert.DoesNotContain(FForm2.CheckedListBox1.Items.Cast(Of String), Function(i) i.StartsWith("Ann Lee"))
+                Assert.Equal({"Jane Doe", "John Roe"}, FForm2.CheckedListBox1.Items.Cast(Of String).Select(Function(i) Trim(Left(i, 10))))
             End Sub)
     End Sub
 
@@ -305,6 +305,7 @@ Public Class MainWindowTests
                 Assert.Contains("This brief has 2 evidence cards.", Report)
                 Assert.Contains("The average card is 2 words long. The shortest card is 2 words, while the longest is 3 words.", Report)
                 Assert.Contains("This brief has 1 available sources (all of which are used).", Report)
+                Assert.Contains("This brief has 2 available authors (all of which are used).", Report)
             End Sub)
     End Sub
 
