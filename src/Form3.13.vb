@@ -84,7 +84,7 @@ Partial Public Class Form3
 
         ' The full path of the current selection is kept so the rebuild can reselect the same
         ' folder or file.
-        If TreeView1.Nodes.Count > 0 Then TmpStr = TreeView1.SelectedNode.FullPath
+        If TreeView1.SelectedNode IsNot Nothing Then TmpStr = TreeView1.SelectedNode.FullPath
         TreeView1.Nodes.Clear()
         ' An "(unset)" or empty home folder leaves the tree empty without a message.
         If FOptions.HomeFolder.Text = "(unset)" Or FOptions.HomeFolder.Text = "" Then Exit Sub
@@ -106,7 +106,7 @@ Partial Public Class Form3
         mainNode.Expand()
         ' With a saved path, the matching node, if still present, was selected during the rebuild.
         ' Otherwise the root is selected.
-        If TmpStr = "" Then TreeView1.SelectedNode = mainNode
+        If TreeView1.SelectedNode Is Nothing Then TreeView1.SelectedNode = mainNode
     End Sub
 
 

@@ -231,17 +231,17 @@ Partial Public Class Form3
 			e.Cancel = True
 			Exit Sub
 		End If
-		' Image index 1 marks a folder. A node whose text contains a backslash holds a whole path
+		' Image index 1 marks a folder. A node whose text holds a directory separator holds a whole path
 		' rather than a name. It is treated as the tree root and cannot be opened, deleted,
 		' renamed or moved.
-		If TreeView1.SelectedNode.ImageIndex <> 1 And InStr(TreeView1.SelectedNode.Text, "\") = 0 Then
+		If TreeView1.SelectedNode.ImageIndex <> 1 And InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) = 0 Then
 			openToolStripMenuItem1.Enabled = True
 			deleteToolStripMenuItem1.Enabled = True
 			renameToolStripMenuItem.Enabled = True
 			moveToolStripMenuItem.Enabled = True
 		Else
 			openToolStripMenuItem1.Enabled = False
-			If InStr(TreeView1.SelectedNode.Text, "\") Then
+			If InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then
 				deleteToolStripMenuItem1.Enabled = False
 				renameToolStripMenuItem.Enabled = False
 				moveToolStripMenuItem.Enabled = False
@@ -251,7 +251,7 @@ Partial Public Class Form3
 				moveToolStripMenuItem.Enabled = True
 			End If
 		End If
-		If InStr(TreeView1.SelectedNode.Text, "\") Then
+		If InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then
 			openLocationToolStripMenuItem.Enabled = False
 		Else
 			openLocationToolStripMenuItem.Enabled = True
@@ -267,12 +267,12 @@ Partial Public Class Form3
 	End Sub
 	
 	Sub OpenToolStripMenuItem1Click(ByVal sender As Object, ByVal e As System.EventArgs)
-		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, "\") Then Exit Sub
+		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then Exit Sub
 		TreeViewLoad()
 	End Sub
 	
 	Sub DeleteToolStripMenuItem1Click(ByVal sender As Object, ByVal e As System.EventArgs)
-		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, "\") Then Exit Sub
+		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then Exit Sub
 		Try
 			If TreeView1.SelectedNode.ImageIndex = 1 Then
 				' If the user cancels a dialog, an exception is thrown. The catch then leaves the
@@ -295,7 +295,7 @@ Partial Public Class Form3
 	End Sub
 	
 	Sub MoveToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
-		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, "\") Then Exit Sub
+		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then Exit Sub
 		treeViewFolderBrowser.SelectedPath = TreeView1.SelectedNode.Parent.FullPath
 		If treeViewFolderBrowser.ShowDialog() = Windows.Forms.DialogResult.OK Then
 			If TreeView1.SelectedNode.ImageIndex = 1 Then
@@ -317,7 +317,7 @@ Partial Public Class Form3
 		Dim Prompt As String
 		Dim OldName As String
 		Dim Response As String
-		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, "\") Then Exit Sub
+		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then Exit Sub
 		Prompt = "New brief name:"
 		If TreeView1.SelectedNode.ImageIndex = 1 Then Prompt = "New folder name:"
 		OldName = TreeView1.SelectedNode.Text
@@ -367,7 +367,7 @@ Partial Public Class Form3
 	End Sub
 	
 	Sub OpenLocationToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
-		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, "\") Then Exit Sub
+		If TreeView1.SelectedNode.Index = -1 Or InStr(TreeView1.SelectedNode.Text, IO.Path.DirectorySeparatorChar) Then Exit Sub
 		' The path is quoted so that folders with spaces open correctly.
 		Shell("explorer """ & TreeView1.SelectedNode.Parent.FullPath & """",AppWinStyle.NormalFocus)
 	End Sub

@@ -1121,6 +1121,7 @@ Partial Class Form6
 		Me.TextBox4.Name = "TextBox4"
 		Me.TextBox4.Size = New System.Drawing.Size(216, 20)
 		Me.TextBox4.TabIndex = 1
+		AddHandler Me.TextBox4.Leave, AddressOf Me.TextBox4_Leave
 		'
 		'TextBox5
 		'
@@ -1281,6 +1282,7 @@ Partial Class Form6
 		Me.TextBox14.Name = "TextBox14"
 		Me.TextBox14.Size = New System.Drawing.Size(272, 56)
 		Me.TextBox14.TabIndex = 7
+		AddHandler Me.TextBox14.Leave, AddressOf Me.TextBox14_Leave
 		'
 		'TextBox13
 		'
@@ -1289,6 +1291,7 @@ Partial Class Form6
 		Me.TextBox13.Name = "TextBox13"
 		Me.TextBox13.Size = New System.Drawing.Size(272, 48)
 		Me.TextBox13.TabIndex = 1
+		AddHandler Me.TextBox13.Leave, AddressOf Me.TextBox13_Leave
 		'
 		'Label14
 		'
@@ -1326,6 +1329,7 @@ Partial Class Form6
 		Me.ComboBox9.Name = "ComboBox9"
 		Me.ComboBox9.Size = New System.Drawing.Size(116, 21)
 		Me.ComboBox9.TabIndex = 8
+		AddHandler Me.ComboBox9.SelectedIndexChanged, AddressOf Me.ComboBox9SelectedIndexChanged
 		'
 		'panel1
 		'

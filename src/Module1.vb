@@ -418,8 +418,8 @@ Module Module1
                         StyleData(35, UBound(StyleData, 2)) = "0"
                     End If
                 Else
-                    StyleData(27, UBound(StyleData, 2)) = ""
-                    StyleData(33, UBound(StyleData, 2)) = ""
+                    ' Files from 1.1999 to 1.4999 set these two in the multiple-paragraph block above.
+                    If DVer < 1.1999 Or DVer >= 1.4999 Then StyleData(27, UBound(StyleData, 2)) = "" : StyleData(33, UBound(StyleData, 2)) = ""
                     StyleData(34, UBound(StyleData, 2)) = "0"
                     StyleData(35, UBound(StyleData, 2)) = "0"
                 End If

@@ -283,8 +283,8 @@ Public Class Options
                 FForm1.ComboBox1.Items.Add("--- Section Header ---")
             End If
             If FForm1.ComboBox1.Items(0) <> "--- Raw Text Block ---" Then
-                FForm1.ComboBox1.Items.Add("--- Raw Text Block ---")
-                FForm1.ComboBox1.Items.Add("--- Section Header ---")
+                FForm1.ComboBox1.Items.Insert(0, "--- Raw Text Block ---")
+                FForm1.ComboBox1.Items.Insert(1, "--- Section Header ---")
             End If
             FForm1.SetMode(0, True)
         End If
@@ -425,6 +425,7 @@ Public Class Options
         FForm6.Strike1.Tag = ""
         FForm6.Strike1.ResetBackColor()
         FForm6.ShowDialog()
+        Me.Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click  'NewStyle Button
         StyleNewTrue = True
@@ -472,6 +473,7 @@ Public Class Options
         FForm6.Strike1.Tag = ""
         FForm6.Strike1.ResetBackColor()
         FForm6.ShowDialog()
+        Me.Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Function ParseStyleForEdit(ByVal StyleToParse As String) As String
         Dim I As Integer
@@ -748,6 +750,7 @@ Public Class Options
         'Start up setup wizard
         FSWizard.LoadUp()
         FSWizard.ShowDialog()
+        Me.Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Sub NetSyncCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If NetSync.Checked = True Then

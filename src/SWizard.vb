@@ -68,5 +68,7 @@ Public Class SWizard
         Personal_Name.Text = FOptions.Personal_Name.Text
         Personal_Region.Text = FOptions.Personal_Region.Text
         Updates.Checked = FOptions.Updates.Checked
+        ' A wizard finished before is still on its last page: back to the first.
+        Do While PageOn > 1 : Button3Click(Nothing, EventArgs.Empty) : Loop
     End Sub
 End Class
