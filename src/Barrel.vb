@@ -388,11 +388,11 @@ Public Class Barrel
 							AuthorCnt = AuthorCnt + 1           
 						Next 
 						Clipboard_Source(9,UBound(Clipboard_Source,2))=""   'Legal
-						' Legal is rebuilt with the new author numbers, in reverse order and with
+						' Legal is rebuilt with the new author numbers, in the card's order and with
 						' the leading space Str adds. For example, after a first card with two
-						' authors it reads " 2"+Chr(1)+" 1"+Chr(1).
+						' authors it reads " 1"+Chr(1)+" 2"+Chr(1).
 						For j = 1 To CountChars(Auth,Chr(1)) 
-							Clipboard_Source(9,UBound(Clipboard_Source,2))=Clipboard_Source(9,UBound(Clipboard_Source,2)) & Str(AuthorCnt -j) & Chr(1)         
+							Clipboard_Source(9,UBound(Clipboard_Source,2))=Clipboard_Source(9,UBound(Clipboard_Source,2)) & Str(AuthorCnt - CountChars(Auth,Chr(1)) + j - 1) & Chr(1)         
 						Next
 					End If
 				End If
