@@ -188,8 +188,10 @@ Partial Public Class BulkExport
 		Dim DropIndex As Integer = Queue.IndexFromPoint(Queue.PointToClient(New Point(e.X, e.Y)))
 		' A drop below the last item appends.
 		If DropIndex < 0 Then DropIndex = Queue.Items.Count
+		Dim DragFrom As Integer = Queue.SelectedIndex
 		Queue.Items.Insert(DropIndex, e.Data.GetData(DataFormats.Text))
-		Queue.Items.RemoveAt(Queue.SelectedIndex)
+		' A drop above the dragged item moves it down one; Mono leaves SelectedIndex where it was.
+		Queue.Items.RemoveAt(If(DropIndex <= DragFrom, DragFrom + 1, DragFrom))
 		Queue.Refresh()
 		MouseDownQueue = False
 	End Sub

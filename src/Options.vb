@@ -17,8 +17,7 @@ Public Class Options
         ActivateStyle()
     End Sub
     Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        FolderBrowserDialog1.ShowDialog()
-        HomeFolder.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then HomeFolder.Text = FolderBrowserDialog1.SelectedPath
     End Sub
     Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         SavePrefs()
@@ -766,8 +765,7 @@ Public Class Options
         End If
     End Sub
     Public Sub Button9Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FolderBrowserDialog1.ShowDialog()
-        NetSync_Folder.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then NetSync_Folder.Text = FolderBrowserDialog1.SelectedPath
     End Sub
     Public Sub UpdatesCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Updates.Checked = True Then

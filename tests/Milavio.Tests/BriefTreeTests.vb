@@ -165,6 +165,13 @@ Public Class BriefTreeTests
                                        Assert.Subset(Queued().ToHashSet(), {"one.brf", "two.obf"}.ToHashSet())
                                        Q.Items.Clear()
                                        Queue()
+                                       ' Dragging the second onto the first puts it first; Sort puts them back.
+                                       Q.SelectedIndex = 1
+                                       Dim At As Point = Q.PointToScreen(Q.GetItemRectangle(0).Location + New Size(2, 2))
+                                       FBulkExport.QueueDragDrop(Q, New DragEventArgs(New DataObject(DataFormats.Text, Q.Text), 0, At.X, At.Y, DragDropEffects.All, DragDropEffects.Move))
+                                       Assert.Equal({"two.obf", "one.brf"}, Queued())
+                                       FBulkExport.LinkLabel1LinkClicked(Nothing, Nothing)
+                                       Assert.Equal({"one.brf", "two.obf"}, Queued())
                                        CType(Field(FBulkExport, "radioButton1"), RadioButton).Checked = True
                                        FBulkExport.Duplex.Checked = True : FBulkExport.FileFormat.SelectedIndex = -1
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button1Click(Nothing, EventArgs.Empty),

@@ -146,6 +146,9 @@ Public Class OptionsTests
                 Dim Name As String = FOptions.Personal_Name.Text
                 For Each Leave As Action In {Sub() FOptions.Button3.PerformClick(), Sub() FOptions.Close()}
                     OpenOptions(Sub()
+                                    ' A cancelled Browse leaves the home folder as it is.
+                                    Modal(Nothing, Sub() FOptions.Button2_Click(Nothing, EventArgs.Empty), Sub(d) Press(d, "Cancel"))
+                                    Assert.Equal(HomeFolder, FOptions.HomeFolder.Text)
                                     FOptions.Personal_Name.Text = "Not kept" : FOptions.EcoView.Checked = False
                                     Leave()
                                 End Sub)
