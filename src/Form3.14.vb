@@ -346,7 +346,6 @@ Partial Public Class Form3
         ' The home folder is recorded before the dialog can change it.
         FOptions.OldHomeFolderText = FOptions.HomeFolder.Text
         FOptions.ShowDialog()
-        Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
 
     Public Sub AboutToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -159,7 +159,6 @@ Back:
     End Sub
     Public Sub EvidenceBarrelToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         FBarrel.ShowDialog()
-        Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Sub PrintToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         FPrint.ShowDialog()
@@ -169,7 +168,6 @@ Back:
         ' The queue is cleared on each opening, so every export starts empty.
         FBulkExport.Queue.Items.Clear()
         FBulkExport.ShowDialog()
-        Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
 
     End Sub
 

@@ -66,7 +66,6 @@ Partial Public Class Form3
         If (RunSetup) Then
             FSWizard.LoadUp()
             FSWizard.ShowDialog()
-            Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
         End If
 
         FileAuthor = FOptions.Personal_Name.Text

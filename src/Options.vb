@@ -424,7 +424,6 @@ Public Class Options
         FForm6.Strike1.Tag = ""
         FForm6.Strike1.ResetBackColor()
         FForm6.ShowDialog()
-        Me.Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click  'NewStyle Button
         StyleNewTrue = True
@@ -472,7 +471,6 @@ Public Class Options
         FForm6.Strike1.Tag = ""
         FForm6.Strike1.ResetBackColor()
         FForm6.ShowDialog()
-        Me.Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Function ParseStyleForEdit(ByVal StyleToParse As String) As String
         Dim I As Integer
@@ -749,7 +747,6 @@ Public Class Options
         'Start up setup wizard
         FSWizard.LoadUp()
         FSWizard.ShowDialog()
-        Me.Enabled = True ' a modal form that ends by hiding itself leaves its owner disabled under Mono
     End Sub
     Public Sub NetSyncCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If NetSync.Checked = True Then
