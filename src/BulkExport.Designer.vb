@@ -269,7 +269,6 @@ Partial Class BulkExport
 		'
 		'radioButton1
 		'
-		Me.radioButton1.Enabled = False
 		Me.radioButton1.FlatStyle = System.Windows.Forms.FlatStyle.System
 		Me.radioButton1.Location = New System.Drawing.Point(8, 16)
 		Me.radioButton1.Name = "radioButton1"

@@ -55,7 +55,7 @@ Public Class BriefTreeTests
                 Assert.Equal({"Tree A", "a - Milavio"}, {Evidence.Rows(1)(1), FForm3.Text})
                 T.SelectedNode = Node(T, "tree", "sub", "C.OBF")
                 Raise(FForm3, "TreeView1_DoubleClick", T)
-                Assert.Equal("Tree C", Evidence.Rows(1)(1))
+                Assert.Equal({"Tree C", "C - Milavio"}, {Evidence.Rows(1)(1), FForm3.Text})
             End Sub)
     End Sub
 
