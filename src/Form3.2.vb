@@ -57,6 +57,9 @@ Partial Public Class Form3
         FBarrel.DataGrid1.TableStyles(0).AllowSorting = False
 
         listView1.Columns(0).Width = listView1.Width - 185
+        ' Mono sizes the split panels only as the window shows, so the layout ActivateTheme worked
+        ' out from them in LoadPrefs (all zero) is worked out again.
+        FOptions.ActivateTheme()
 
         '''''
         ''
