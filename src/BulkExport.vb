@@ -331,7 +331,8 @@ Partial Public Class BulkExport
 		For Knt = 0 To Queue.Items.Count - 1
 			'Actual file for export
 			Dim filehold As String = Mid(Queue.Items(Knt), InStr(Queue.Items(Knt), Chr(1)) + 1)
-			Dim filehold2 As String = Mid(filehold, InStrRev(filehold, Chr(92)) + 1)
+			' Tree entries join names with "\"; a path from Browse... has "/" between them here.
+			Dim filehold2 As String = Mid(filehold, InStrRev(Replace(filehold, "/", Chr(92)), Chr(92)) + 1)
 			Dim filehold3 As String = Mid(filehold, 1, InStrRev(filehold, Chr(92)))
 
 			' Str puts a leading space before non-negative numbers, hence Trim. For example, Knt 3

@@ -140,6 +140,12 @@ Public Class BriefTreeTests
             End Sub)
     End Sub
 
+    ''' <summary>Types a path into a file dialog's name box and presses its button.</summary>
+    Private Shared Sub Choose(ByVal d As Form, ByVal file As String, ByVal button As String)
+        OptionsTests.All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        OptionsTests.Press(d, button)
+    End Sub
+
     <Fact>
     Public Sub BulkExportQueuesFromTheTreeAndByDateAndWritesOneFsxWithDuplexBlanksOrOneFsxEach()
         Dim Folder As String = NewFolder("bulk"), Out As String = NewFolder("bulk-out")
@@ -175,10 +181,7 @@ Public Class BriefTreeTests
                                        CType(Field(FBulkExport, "radioButton1"), RadioButton).Checked = True
                                        FBulkExport.Duplex.Checked = True : FBulkExport.FileFormat.SelectedIndex = -1
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button1Click(Nothing, EventArgs.Empty),
-                                                          Sub(d)
-                                                              OptionsTests.All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Out & "/all.fsx"
-                                                              OptionsTests.Press(d, "Save")
-                                                          End Sub)
+                                                          Sub(d) Choose(d, Out & "/all.fsx", "Save"))
                                    End Sub)
                 Dim All As String = File.ReadAllText(Out & "/all.fsx", Text.Encoding.Default)
                 Dim Two As Integer = InStr(All, "Bulk two")
@@ -186,7 +189,10 @@ Public Class BriefTreeTests
                 Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(PrefLocation), "Export*"))
                 OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
                                    Sub(b)
-                                       Queue()
+                                       ' A brief added through Browse... as well as from the tree.
+                                       OptionsTests.Modal(Nothing, Sub() FBulkExport.Button2Click(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/one.brf", "Open"))
+                                       FBulkExport.TreeView1.SelectedNode = Node(FBulkExport.TreeView1, "bulk", "two.obf")
+                                       FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
                                        CType(Field(FBulkExport, "radioButton2"), RadioButton).Checked = True
                                        FBulkExport.SingleFolder.Checked = True : FBulkExport.FileFormat.SelectedIndex = -1
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button1Click(Nothing, EventArgs.Empty),

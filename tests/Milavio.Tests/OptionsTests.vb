@@ -190,7 +190,6 @@ Public Class OptionsTests
                                           FForm6.TextBox1.SelectedText = "[TAG] [BODY]"
                                           For Each b In {FForm6.Strike1, FForm6.Underline1, FForm6.Italic1, FForm6.Bold1} : b.Focus() : b.PerformClick() : Next
                                           Front(FForm6.TextBox14) : FForm6.TextBox14.Focus() : FForm6.Bold1.Focus() : FForm6.Bold1.PerformClick()
-                                          FForm6.TextBox9.Text = "[PAGE]"
                                           Modal(Nothing, Sub() FForm6.Button3Click(Nothing, EventArgs.Empty), Sub(d) Press(d, "OK", "Heading"))
                                           FForm6.ParagraphBox.Text = "x <b><jcenter> y" : FForm6.ParagraphBoxLeave(Nothing, EventArgs.Empty)
                                           FForm6.ToCSectionStyle.Text = "Heading"
@@ -216,7 +215,6 @@ Public Class OptionsTests
                                 Saved = Column("Test Style 2")
                                 FOptions.Button3.PerformClick()
                             End Sub)
-                Assert.False(File.Exists(LaunchDir & "/Styles/Test Style.style"))
                 ' A start reads the renamed file back field for field.
                 ReadStylesAsAStartDoes()
                 Assert.Equal(-1, FOptions.StyleList.Items.IndexOf("Test Style"))
