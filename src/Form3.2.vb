@@ -60,6 +60,9 @@ Partial Public Class Form3
         ' The jobs set DataGrid1's current row also in EcoView, where the grid is hidden; Mono sets
         ' it only on a grid that has a handle.
         Dim GridHandle As IntPtr = DataGrid1.Handle
+        ' Mono sizes the split panels only as the window shows, so the layout ActivateTheme worked
+        ' out from them in LoadPrefs (all zero) is worked out again.
+        FOptions.ActivateTheme()
 
         '''''
         ''

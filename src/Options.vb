@@ -17,8 +17,7 @@ Public Class Options
         ActivateStyle()
     End Sub
     Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        FolderBrowserDialog1.ShowDialog()
-        HomeFolder.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then HomeFolder.Text = FolderBrowserDialog1.SelectedPath
     End Sub
     Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         SavePrefs()
@@ -283,8 +282,8 @@ Public Class Options
                 FForm1.ComboBox1.Items.Add("--- Section Header ---")
             End If
             If FForm1.ComboBox1.Items(0) <> "--- Raw Text Block ---" Then
-                FForm1.ComboBox1.Items.Add("--- Raw Text Block ---")
-                FForm1.ComboBox1.Items.Add("--- Section Header ---")
+                FForm1.ComboBox1.Items.Insert(0, "--- Raw Text Block ---")
+                FForm1.ComboBox1.Items.Insert(1, "--- Section Header ---")
             End If
             FForm1.SetMode(0, True)
         End If
@@ -763,8 +762,7 @@ Public Class Options
         End If
     End Sub
     Public Sub Button9Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        FolderBrowserDialog1.ShowDialog()
-        NetSync_Folder.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then NetSync_Folder.Text = FolderBrowserDialog1.SelectedPath
     End Sub
     Public Sub UpdatesCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Updates.Checked = True Then
