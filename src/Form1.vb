@@ -518,6 +518,9 @@ Public Class Form1
                 End If
             End If
         Next
+        ' Mono's RichTextBox drops its formatting when its handle is made (as the form first shows),
+        ' so the handle is made first.
+        Dim BodyHandle As IntPtr = RichTextBox1.Handle
         RichTextBox1.Rtf = Rtf.Append("}").ToString
         BreakStylesText = RichTextBox1.Text
         Shown = ReadStyles(BreakStylesText)
