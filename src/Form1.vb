@@ -537,9 +537,10 @@ Public Class Form1
     ''' The style of each character of Txt, which is RichTextBox1.Text: 1 bold, 2 italic,
     ''' 4 underline, read from RichTextBox1.Rtf. The characters come from Txt, so the walk through
     ''' the RTF only counts what each token stands for. Mono writes a character above 255 as \' and
-    ''' all of its hex digits, and in a run that also holds a backslash or a brace doubles the
-    ''' backslash of such a token or leaves a brace bare; those are read as meant. A line break takes
-    ''' the style SetBody gave it while the text is unchanged, otherwise the style shared by the
+    ''' all of its hex digits, and in a run that also holds a backslash or a brace may double the
+    ''' backslash of such a token or leave a backslash or brace bare; those are read as meant, but
+    ''' for a bare backslash before a letter, which reads as a control word. A line break takes the
+    ''' style SetBody gave it while the text is unchanged, otherwise the style shared by the
     ''' characters on both sides of it.
     ''' </summary>
     Private Function ReadStyles(ByVal Txt As String) As Integer()
