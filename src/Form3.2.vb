@@ -32,6 +32,9 @@ Partial Public Class Form3
 
         DataGrid1.TableStyles(0).BackColor = FOptions.BG_Color1.BackColor
         DataGrid1.TableStyles(0).AlternatingBackColor = FOptions.BG_Color2.BackColor
+        ' Mono paints the rows in the grid's own colours, not the table style's (so does SavePrefs).
+        DataGrid1.BackColor = FOptions.BG_Color1.BackColor
+        DataGrid1.AlternatingBackColor = FOptions.BG_Color2.BackColor
         DataGrid1.TableStyles(0).AllowSorting = False
 
         '''''''''''''''''''''''
@@ -116,6 +119,9 @@ Partial Public Class Form3
         ' Set databindings
         ''''''''''''''''''''
         DataGrid1.SetDataBinding(Evidence, "")
+        ' Mono's DataGrid, on getting focus with no rows, edits row 0 (and throws) unless the list
+        ' allows no new rows; the grid is read-only, so it shows no new row anyway.
+        Evidence.DefaultView.AllowNew = False
         ' Mono's DataGrid can no longer set its current row once an empty table it is bound to gets
         ' a row while the grid has a handle, so the grid is unbound while that first row is added.
         AddHandler Evidence.RowChanging, Sub(s, e) If Evidence.Rows.Count = 0 Then DataGrid1.DataSource = Nothing

@@ -121,6 +121,8 @@ Public Class Options
         'Apply User Interface preferences
         FForm3.DataGrid1.TableStyles(0).BackColor = BG_Color1.BackColor
         FForm3.DataGrid1.TableStyles(0).AlternatingBackColor = BG_Color2.BackColor
+        FForm3.DataGrid1.BackColor = BG_Color1.BackColor
+        FForm3.DataGrid1.AlternatingBackColor = BG_Color2.BackColor
         FBarrel.DataGrid1.TableStyles(0).BackColor = BG_Color1.BackColor
         FBarrel.DataGrid1.TableStyles(0).AlternatingBackColor = BG_Color2.BackColor
         DateParsePref = Microsoft.VisualBasic.Right(DateOrder.SelectedItem, 3) & " "

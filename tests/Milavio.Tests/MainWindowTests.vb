@@ -368,4 +368,14 @@ Public Class MainWindowTests
                 Assert.False(FForm3.BriefInfoBox.Visible) : Assert.True(FForm3.BaseStrip.Visible)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub TheGridTakesTheFocusOnAnEmptyBriefInTheClassicView()
+        Run(Sub()
+                FOptions.EcoView.Checked = False : FOptions.ActivateTheme()
+                FileModified = False : FForm3.NewFile()
+                FForm3.TreeView1.Focus() : FForm3.DataGrid1.Focus()
+                Assert.True(FForm3.DataGrid1.ContainsFocus)
+            End Sub)
+    End Sub
 End Class
