@@ -480,9 +480,10 @@ Partial Public Class Form3
             FilePut(1, OutString)
             FileClose(1)
             ' The plugin is started only after the file is closed. FilterIndex 1 writes only the
-            ' .fsx, and higher indexes select the PluginExes entry at that index.
+            ' .fsx, and higher indexes select the PluginExes entry at that index. It is waited for,
+            ' as Print and Email use its output at once.
             If SaveFileDialog2.FilterIndex > 1 Then
-                Shell(LaunchDir & "\Plugins\" & PluginExes(SaveFileDialog2.FilterIndex) & " """ & DocAddress & """")
+                Shell(LaunchDir & "\Plugins\" & PluginExes(SaveFileDialog2.FilterIndex) & " """ & DocAddress & """", AppWinStyle.MinimizedFocus, True)
             End If
 
         End If
