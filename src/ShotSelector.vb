@@ -43,6 +43,9 @@ Public Class ShotSelector
         ' The picture box gets its own copy, so Img stays available for repainting the selection.
         Me.pictureBox1.Image = CType(Img.Clone, Image)
         Me.Show()
+        ' Covers the screen from its origin, as MouseUp needs, also where no window manager
+        ' maximizes it.
+        Me.Bounds = Screen.PrimaryScreen.Bounds
         pictureBox1.Visible = True
     End Sub
 
@@ -121,7 +124,7 @@ Public Class ShotSelector
             Application.DoEvents()
 
             ScaledImage.Save(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & _
-                "\Milavio\tessimage.tif", Imaging.ImageFormat.Tiff)
+                "/Milavio/tessimage.tif", Imaging.ImageFormat.Tiff)
 
             progressBar1.Value = 25
             Application.DoEvents()

@@ -16,7 +16,6 @@ Public Class OutsideProgramsTests
     Public Sub ExportWithThePlainTextPluginsFilterWritesTheCardsAsText()
         Dim Brief As String = Path.Combine(NewFolder("plugin-export"), "brief.rtf")
         Run(Sub()
-                StyleString = FForm6.ReparseStyleData("<STYLE=Tag><FONT=Arial><SIZE14><B>[TAG]</B></SIZE14></FONT><BREAK><UNICODE8364> [BODY]<BREAK><TAB>x<BREAK>") 'TEMP
                 Evidence.Rows.Add("1", Tag, Body, "", "", "", "", "")
                 Evidence.Rows.Add("1", "Deficits follow", "The deficit doubled within two years.", "", "", "", "", "")
                 ' The plugin's filter, as chosen in File > Export's save dialog.
@@ -33,7 +32,7 @@ Public Class OutsideProgramsTests
 
     <Fact>
     Public Sub EmailDeliversTheBriefInThePluginFormatToTheLocalServer()
-        Dim Box As String = NewFolder("mailbox")
+        Dim Box As String = Path.Combine(NewFolder("mail"), "box")
         Dim Server As Process = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m aiosmtpd -n -l 127.0.0.1:25 -c aiosmtpd.handlers.Mailbox " & Box) With {.UseShellExecute = False})
         Try
             WaitFor(Function() Listening(25), 20)
@@ -57,6 +56,7 @@ Public Class OutsideProgramsTests
                     FEmail.EmailAddress.Text = Account(0)
                     FEmail.EmailPassword.Text = Account(1)
                     FEmail.EmailSMTP.Text = Account(2)
+                    FEmail.AttachmentFormat.SelectedIndex = 0
                     FOptions.SavePrefs()
                 End Sub)
             WaitFor(Function() Directory.GetFiles(Path.Combine(Box, "new")).Length = 1, 20)
@@ -79,8 +79,8 @@ Public Class OutsideProgramsTests
         Const Words As String = "Quick brown fox jumps"
         Dim Sheet As Form = Nothing
         Dim Area As Rectangle = RunGet(Function()
-                                           Sheet = New Form With {.StartPosition = FormStartPosition.Manual, .FormBorderStyle = FormBorderStyle.None, .BackColor = Color.White, .Bounds = New Rectangle(150, 300, 800, 200)}
-                                           Dim Label As New Label With {.Text = Words, .Font = New Font(FontFamily.GenericSansSerif, 28), .ForeColor = Color.Black, .AutoSize = True, .Location = New Point(40, 60)}
+                                           Sheet = New Form With {.StartPosition = FormStartPosition.Manual, .FormBorderStyle = FormBorderStyle.None, .BackColor = Color.White, .Bounds = New Rectangle(20, 820, 900, 160)}
+                                           Dim Label As New Label With {.Text = Words, .Font = New Font(FontFamily.GenericSansSerif, 28), .ForeColor = Color.Black, .AutoSize = True, .Location = New Point(40, 50)}
                                            Sheet.Controls.Add(Label)
                                            Sheet.Show()
                                            Return Label.RectangleToScreen(Label.ClientRectangle)
