@@ -75,7 +75,7 @@ Public Class OutsideProgramsTests
     End Sub
 
     <Fact>
-    Public Sub ScreenshotToTextReadsTheWordsInTheSelectedRectangle()
+    Public Sub OcrTextPutsTheWordsInTheSelectedRectangleIntoTheCardsBody()
         Const Words As String = "Quick brown fox jumps"
         Dim Sheet As Form = Nothing
         Dim Area As Rectangle = RunGet(Function()
@@ -86,17 +86,23 @@ Public Class OutsideProgramsTests
                                            Return Label.RectangleToScreen(Label.ClientRectangle)
                                        End Function)
         Threading.Thread.Sleep(1000)
-        ' The evidence editor's screenshot-to-text: the overlay freezes the screen, then the user
-        ' drags a rectangle around the words.
-        Run(Sub() FShotSelector.Shoot("Form1"))
-        Threading.Thread.Sleep(1000)
+        ' A new card's editor, its OCR Text button: the overlay freezes the screen.
         Run(Sub()
-                FShotSelector.PictureBox1MouseDown(Nothing, New MouseEventArgs(MouseButtons.Left, 1, Area.Left - 10, Area.Top - 10, 0))
-                FShotSelector.PictureBox1MouseMove(Nothing, New MouseEventArgs(MouseButtons.Left, 0, Area.Right + 10, Area.Bottom + 10, 0))
-                FShotSelector.PictureBox1MouseUp(Nothing, New MouseEventArgs(MouseButtons.Left, 1, Area.Right + 10, Area.Bottom + 10, 0))
-                Sheet.Close()
+                FForm3.ToolStrip_AddClick(Nothing, EventArgs.Empty)
+                FForm1.OCRButton.PerformClick()
             End Sub)
-        Assert.Contains(Words, RunGet(Function() FShotSelector.TextOutput))
+        Threading.Thread.Sleep(1000)
+        ' The user drags a rectangle around the words.
+        Dim CardBody As String = RunGet(Function()
+                                            FShotSelector.PictureBox1MouseDown(Nothing, New MouseEventArgs(MouseButtons.Left, 1, Area.Left - 10, Area.Top - 10, 0))
+                                            FShotSelector.PictureBox1MouseMove(Nothing, New MouseEventArgs(MouseButtons.Left, 0, Area.Right + 10, Area.Bottom + 10, 0))
+                                            FShotSelector.PictureBox1MouseUp(Nothing, New MouseEventArgs(MouseButtons.Left, 1, Area.Right + 10, Area.Bottom + 10, 0))
+                                            Sheet.Close()
+                                            Dim Typed As String = FForm1.RichTextBox1.Text
+                                            FForm1.Button5.PerformClick()
+                                            Return Typed
+                                        End Function)
+        Assert.Contains(Words, CardBody)
     End Sub
 
     Private Function Listening(ByVal Port As Integer) As Boolean
