@@ -57,6 +57,8 @@ Partial Public Class Form3
 
         FBarrel.DataGrid1.TableStyles(0).BackColor = FOptions.BG_Color1.BackColor
         FBarrel.DataGrid1.TableStyles(0).AlternatingBackColor = FOptions.BG_Color2.BackColor
+        FBarrel.DataGrid1.BackColor = FOptions.BG_Color1.BackColor
+        FBarrel.DataGrid1.AlternatingBackColor = FOptions.BG_Color2.BackColor
         FBarrel.DataGrid1.TableStyles(0).AllowSorting = False
 
         listView1.Columns(0).Width = listView1.Width - 185

@@ -125,6 +125,8 @@ Public Class Options
         FForm3.DataGrid1.AlternatingBackColor = BG_Color2.BackColor
         FBarrel.DataGrid1.TableStyles(0).BackColor = BG_Color1.BackColor
         FBarrel.DataGrid1.TableStyles(0).AlternatingBackColor = BG_Color2.BackColor
+        FBarrel.DataGrid1.BackColor = BG_Color1.BackColor
+        FBarrel.DataGrid1.AlternatingBackColor = BG_Color2.BackColor
         DateParsePref = Microsoft.VisualBasic.Right(DateOrder.SelectedItem, 3) & " "
 
         If UseCtrlIns.Checked Then
