@@ -4,17 +4,6 @@ Public Class BriefDataTests
         TheProgram.Start()
     End Sub
 
-    ''' <summary>Runs show (which calls ShowDialog) and, once the dialog is up, act on it.</summary>
-    Private Shared Sub WhileShown(ByVal dialog As Form, ByVal act As Action, ByVal show As Action)
-        Dim T As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler T.Tick, Sub()
-                               If dialog.Visible Then T.Stop() : act()
-                           End Sub
-        T.Start()
-        show()
-        T.Stop()
-    End Sub
-
     <Fact>
     Public Sub BriefDataOkIsSavedWithTheBriefAndCancelDiscards()
         Dim Brf As String = Path.Combine(NewFolder("briefdata"), "data.brf")
@@ -22,22 +11,22 @@ Public Class BriefDataTests
                 FileModified = False
                 FForm3.NewFile()
                 Dim Before As String = FileAuthor
-                WhileShown(FForm7, Sub()
-                                       FForm7.Data_Author.Text = "Dropped"
-                                       Field(FForm7, "Button2").PerformClick()
-                                   End Sub, AddressOf FForm3.PopupBriefData)
+                OptionsTests.Modal(FForm7, AddressOf FForm3.PopupBriefData, Sub(d)
+                                                                                FForm7.Data_Author.Text = "Dropped"
+                                                                                Field(FForm7, "Button2").PerformClick()
+                                                                            End Sub)
                 Assert.Equal(Before, FileAuthor)
                 Assert.False(FileModified)
 
                 Dim VersionShown As Boolean
-                WhileShown(FForm7, Sub()
-                                       VersionShown = FForm7.Label_Version.Visible
-                                       FForm7.Data_Author.Text = "Ann Author"
-                                       FForm7.Data_Club.Text = "North Club"
-                                       FForm7.Data_Region.Text = "West"
-                                       FForm7.Data_About.Text = "Line one" & vbCrLf & "Line two"
-                                       Field(FForm7, "Button1").PerformClick()
-                                   End Sub, AddressOf FForm3.PopupBriefData)
+                OptionsTests.Modal(FForm7, AddressOf FForm3.PopupBriefData, Sub(d)
+                                                                                VersionShown = FForm7.Label_Version.Visible
+                                                                                FForm7.Data_Author.Text = "Ann Author"
+                                                                                FForm7.Data_Club.Text = "North Club"
+                                                                                FForm7.Data_Region.Text = "West"
+                                                                                FForm7.Data_About.Text = "Line one" & vbCrLf & "Line two"
+                                                                                Field(FForm7, "Button1").PerformClick()
+                                                                            End Sub)
                 Assert.True(VersionShown)
                 Assert.True(FileModified)
                 FForm3.SaveFileDialog1.FileName = Brf
@@ -54,10 +43,10 @@ Public Class BriefDataTests
     Public Sub SourceListShowsTheOpenedBriefsSourcesAndIsRebuiltEachTime()
         Dim Brf As String = Path.Combine(NewFolder("sourcelist"), "sources.brf")
         Dim Items As String() = Nothing
-        Dim ShowList As Action = Sub() WhileShown(FForm8, Sub()
-                                                              Items = CType(Field(FForm8, "listBox1"), ListBox).Items.Cast(Of Object).Select(Function(i) CStr(i)).ToArray()
-                                                              Field(FForm8, "Button1").PerformClick()
-                                                          End Sub, Sub() FForm3.SourceListToolStripMenuItemClick(Nothing, EventArgs.Empty))
+        Dim ShowList As Action = Sub() OptionsTests.Modal(FForm8, Sub() FForm3.SourceListToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d)
+                                                                                                                                                   Items = CType(Field(FForm8, "listBox1"), ListBox).Items.Cast(Of Object).Select(Function(i) CStr(i)).ToArray()
+                                                                                                                                                   Field(FForm8, "Button1").PerformClick()
+                                                                                                                                               End Sub)
         Run(Sub()
                 FileModified = False
                 FForm3.NewFile()
