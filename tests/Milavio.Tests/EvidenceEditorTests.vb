@@ -36,22 +36,6 @@ Public Class EvidenceEditorTests
         FForm3.ListView1DoubleClick(Nothing, EventArgs.Empty)
     End Sub
 
-    ''' <summary>Answers the next modal dialog: types Answer into its text box, if it has one, and clicks OK.</summary>
-    Private Shared Sub AnswerDialog(Optional ByVal Answer As String = "")
-        Dim Clock As New System.Windows.Forms.Timer With {.Interval = 200}
-        AddHandler Clock.Tick, Sub()
-                                   For Each Dialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal And f IsNot FForm3).ToList()
-                                       Clock.Stop()
-                                       Dim All = Dialog.Controls.Cast(Of Control).ToList()
-                                       For Each Box As TextBox In All.OfType(Of TextBox)()
-                                           Box.Text = Answer
-                                       Next
-                                       All.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
-                                   Next
-                               End Sub
-        Clock.Start()
-    End Sub
-
     Private Shared Function Row(ByVal i As Integer) As String()
         Return Evidence.Rows(i).ItemArray.Select(Function(x) CStr(x)).ToArray()
     End Function
@@ -77,9 +61,8 @@ Public Class EvidenceEditorTests
                 FForm1.TextBox2.Text = "7"
                 FForm1.TextBox3.Text = "Sum"
                 ' The user picks "(new impact)" and names it.
-                AnswerDialog("Jobs")
                 FForm1.ComboBox2.SelectedIndex = 0
-                FForm1.GetType().GetMethod("ComboBox2_SelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(FForm1, {Nothing, EventArgs.Empty})
+                OptionsTests.Modal(Nothing, Sub() FForm1.GetType().GetMethod("ComboBox2_SelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(FForm1, {Nothing, EventArgs.Empty}), Sub(d) OptionsTests.Press(d, "OK", "Jobs"))
                 Assert.Equal("Jobs", FForm1.ComboBox2.Text)
                 FForm1.Button4.PerformClick()
 
@@ -301,8 +284,7 @@ Public Class EvidenceEditorTests
                 FOptions.Standards_Impact.Checked = True
                 FForm3.ToolStrip_AddClick(Nothing, EventArgs.Empty)
                 FForm1.RichTextBox1.Text = "Untagged"
-                AnswerDialog()
-                FForm1.Button4.PerformClick()
+                OptionsTests.Modal(Nothing, Sub() FForm1.Button4.PerformClick(), Sub(d) OptionsTests.Press(d, "OK"))
                 Assert.True(FForm1.Visible)
                 Assert.Equal(0, Evidence.Rows.Count)
 
