@@ -52,19 +52,6 @@ Public Class SourceEditorTests
         Return Val(Strings.Right(FForm1.ComboBox1.SelectedItem, 6))
     End Function
 
-    ''' <summary>Closes the message box that the work opens, then runs the work.</summary>
-    Private Shared Sub AnsweringMessages(ByVal work As Action)
-        Dim Closer As New Timer With {.Interval = 300}
-        AddHandler Closer.Tick, Sub()
-                                    For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        If Open.GetType().Name.Contains("MessageBox") Then Open.Close()
-                                    Next
-                                End Sub
-        Closer.Start()
-        work()
-        Closer.Dispose()
-    End Sub
-
     <Fact>
     Public Sub ANewSourceWithTwoAuthorsIsSelectedInTheEvidenceEditorAndExported()
         Dim Folder As String = NewFolder("source-export")
@@ -114,7 +101,7 @@ Public Class SourceEditorTests
                 MakeSource()
                 OpenForNewSource()
                 FForm2.CheckedListBox1.SelectedIndex = 0
-                AnsweringMessages(Sub() FForm2.AuthorDeleteClick(Nothing, EventArgs.Empty))
+                OptionsTests.Modal(Nothing, Sub() FForm2.AuthorDeleteClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "OK"))
                 Assert.Equal("Jane Roe", Authors(1, 1))
                 Assert.Equal(2, FForm2.CheckedListBox1.Items.Count)
                 ' An author added but never saved with a source goes.
