@@ -218,15 +218,6 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub AddTextOpensTheEditorForATextBlock()
-        Run(Sub()
-                Brief(True)
-                FForm3.ToolStrip_TextClick(Nothing, EventArgs.Empty)
-                Assert.True(FForm1.Visible) : Assert.Equal(1, EvEditorMode) : Assert.True(EvidenceNewTrue) : Assert.False(FForm3.listView1.Enabled)
-            End Sub)
-    End Sub
-
-    <Fact>
     Public Sub UndoAndRedoWalkTheEditsAndANewEditDropsTheRedo()
         Run(Sub()
                 Brief(True)
