@@ -17,15 +17,9 @@ Public Class SourceEditorTests
             End Sub)
     End Sub
 
-    ''' <summary>The editor opened for a new source as the evidence editor opens it.</summary>
+    ''' <summary>The editor opened for a new source by the evidence editor's own New button handler.</summary>
     Private Shared Sub OpenForNewSource()
-        SourceEntryMode = "2"
-        For Each Box As TextBoxBase In {FForm2.TextBox1, FForm2.TextBox2, FForm2.TextBox4, FForm2.TextBox5, FForm2.TextBox6, FForm2.TextBox7, FForm2.RichTextBox1}
-            Box.Text = ""
-        Next
-        SourceNewTrue = True
-        SourceIndependentTrue = False
-        FForm2.Show()
+        FForm1.GetType().GetMethod("Button1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(FForm1, {Nothing, EventArgs.Empty})
     End Sub
 
     Private Shared Sub AddAuthor(ByVal name As String, ByVal credentials As String)
