@@ -134,8 +134,8 @@ Partial Public Class Form3
                 Next
             End If
 
-            ' A three-letter extension pattern also matches longer extensions that start with
-            ' those letters, so TreeViewLoad checks the extension again before opening.
+            ' GetFilesAnyCase matches the whole extension in any letter case; TreeViewLoad checks
+            ' the extension again before opening.
             Dim fileList() As String = GetFilesAnyCase(dir, "*.BRF")
             If fileList.Length <> 0 Then
                 Dim childFileNode As TreeNode = Nothing
