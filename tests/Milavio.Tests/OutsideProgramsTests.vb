@@ -38,6 +38,9 @@ Public Class OutsideProgramsTests
             WaitFor(Function() Listening(25), 20)
             Run(Sub()
                     Dim Account() As String = {FEmail.EmailAddress.Text, FEmail.EmailPassword.Text, FEmail.EmailSMTP.Text}
+                    ' A new, unnamed brief is attached as Untitled.
+                    FileModified = False
+                    FForm3.NewFile()
                     Evidence.Rows.Add("1", Tag, Body, "", "", "", "", "")
                     FEmail.EmailAddress.Text = "coach@club.org"
                     FEmail.EmailPassword.Text = "secret"
