@@ -149,6 +149,7 @@ Public Class Form1
         End If
 
         AddUndoPoint()
+        FForm3.CloseCellBox()
         If EvidenceNewTrue Then
             Evidence.Rows.Add(Row)
             i = Evidence.Rows.Count - 1

@@ -31,6 +31,7 @@ Partial Public Class Form3
             End If
         Next
 
+        CloseCellBox()
         If DelFlag Then
             For Cntr = 0 To UBound(DelArray) - 1
                 If Flag_DelKluge Then

@@ -320,6 +320,7 @@ Partial Public Class Form3
             FForm1.ComboBox2.Items.Clear()
             FForm1.ComboBox2.Items.Add("(new impact)")
 
+            CloseCellBox()
             Evidence.Clear()
             If FOptions.EcoView.Checked Then listView1.Items.Clear()
 

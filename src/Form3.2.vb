@@ -189,6 +189,15 @@ Partial Public Class Form3
     End Sub
 
     ''' <summary>
+    ''' Mono's DataGrid fills the read-only box over the current cell only as the cell becomes
+    ''' current, and a grid that empties hides the first column's box only; so the box is closed
+    ''' (the cell shows its row's text) before the program changes or empties the rows under it.
+    ''' </summary>
+    Public Sub CloseCellBox()
+        DataGrid1.EndEdit(DataGrid1.TableStyles(0).GridColumnStyles(DataGrid1.CurrentCell.ColumnNumber), DataGrid1.CurrentRowIndex, True)
+    End Sub
+
+    ''' <summary>
     ''' The close is cancelled, and shutdown goes through ShutDownApp instead, unless ShutDownApp
     ''' already set Exiting and its Application.Exit is closing the forms.
     ''' </summary>

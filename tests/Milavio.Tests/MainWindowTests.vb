@@ -378,4 +378,20 @@ Public Class MainWindowTests
                 Assert.True(FForm3.DataGrid1.ContainsFocus)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub TheGridsBoxOverTheCurrentCellShowsAnEditedTaglineAndGoesWhenTheBriefEmpties()
+        Run(Sub()
+                Brief(False)
+                FForm3.DataGrid1.CurrentCell = New DataGridCell(1, 1)
+                Dim Box As TextBox = CType(FForm3.DataGrid1.TableStyles(0).GridColumnStyles(1), DataGridTextBoxColumn).TextBox
+                Assert.True(Box.Visible) : Assert.Equal("Zebra tag", Box.Text)
+                FForm3.ToolStrip_EditClick(Nothing, EventArgs.Empty)
+                FForm1.TextBox1.Text = "Edited tag" : FForm1.Button4.PerformClick()
+                Assert.True(Not Box.Visible Or Box.Text = "Edited tag")
+                FForm3.DataGrid1.CurrentCell = New DataGridCell(3, 1)
+                FileModified = False : FForm3.NewFile()
+                Assert.False(Box.Visible)
+            End Sub)
+    End Sub
 End Class
