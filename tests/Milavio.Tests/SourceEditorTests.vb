@@ -17,15 +17,9 @@ Public Class SourceEditorTests
             End Sub)
     End Sub
 
-    ''' <summary>The editor opened for a new source as the evidence editor opens it.</summary>
+    ''' <summary>The editor opened for a new source by the evidence editor's own New button handler.</summary>
     Private Shared Sub OpenForNewSource()
-        SourceEntryMode = "2"
-        For Each Box As TextBoxBase In {FForm2.TextBox1, FForm2.TextBox2, FForm2.TextBox4, FForm2.TextBox5, FForm2.TextBox6, FForm2.TextBox7, FForm2.RichTextBox1}
-            Box.Text = ""
-        Next
-        SourceNewTrue = True
-        SourceIndependentTrue = False
-        FForm2.Show()
+        FForm1.GetType().GetMethod("Button1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(FForm1, {Nothing, EventArgs.Empty})
     End Sub
 
     Private Shared Sub AddAuthor(ByVal name As String, ByVal credentials As String)
@@ -51,19 +45,6 @@ Public Class SourceEditorTests
         FForm2.Button1Click(Nothing, EventArgs.Empty)
         Return Val(Strings.Right(FForm1.ComboBox1.SelectedItem, 6))
     End Function
-
-    ''' <summary>Closes the message box that the work opens, then runs the work.</summary>
-    Private Shared Sub AnsweringMessages(ByVal work As Action)
-        Dim Closer As New Timer With {.Interval = 300}
-        AddHandler Closer.Tick, Sub()
-                                    For Each Open As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        If Open.GetType().Name.Contains("MessageBox") Then Open.Close()
-                                    Next
-                                End Sub
-        Closer.Start()
-        work()
-        Closer.Dispose()
-    End Sub
 
     <Fact>
     Public Sub ANewSourceWithTwoAuthorsIsSelectedInTheEvidenceEditorAndExported()
@@ -114,7 +95,7 @@ Public Class SourceEditorTests
                 MakeSource()
                 OpenForNewSource()
                 FForm2.CheckedListBox1.SelectedIndex = 0
-                AnsweringMessages(Sub() FForm2.AuthorDeleteClick(Nothing, EventArgs.Empty))
+                OptionsTests.Modal(Nothing, Sub() FForm2.AuthorDeleteClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "OK"))
                 Assert.Equal("Jane Roe", Authors(1, 1))
                 Assert.Equal(2, FForm2.CheckedListBox1.Items.Count)
                 ' An author added but never saved with a source goes.
