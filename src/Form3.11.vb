@@ -274,8 +274,8 @@ Partial Public Class Form3
     End Sub
     Public Sub PopupEditEvidence()
 
-        ' -1 means there is no current row.
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        ' -1 means there is no current row; Mono's grid gives 0 when the brief is empty.
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
         Dim ContinueLoop As Integer
 
         If (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "TEXT") Or (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "HEAD") Then

@@ -12,7 +12,7 @@ Partial Public Class Form3
         Dim DelFlag As Boolean
         Dim DelStr As String
 
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
 
         For Cntr = 0 To Evidence.Rows.Count - 1
             If DataGrid1.IsSelected(Cntr) Then

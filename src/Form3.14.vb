@@ -218,7 +218,7 @@ Partial Public Class Form3
     End Sub
 
     Public Sub ToolStrip_CutClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
         AddUndoPoint()
         ' The row is copied before it is deleted so the clipboard still holds it.
         CopyEvidence()
@@ -226,7 +226,7 @@ Partial Public Class Form3
     End Sub
 
     Public Sub ToolStrip_CopyClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
         CopyEvidence()
     End Sub
 
@@ -358,21 +358,21 @@ Partial Public Class Form3
     End Sub
 
     Public Sub CutToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
         AddUndoPoint()
         CopyEvidence()
         DeleteEvidence(False)
     End Sub
 
     Public Sub DeleteToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
         AddUndoPoint()
         SelectSameOnDG()
         DeleteEvidence(True)
     End Sub
 
     Public Sub CopyToolStripMenuItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        If DataGrid1.CurrentRowIndex = -1 Then Exit Sub
+        If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
         CopyEvidence()
     End Sub
 

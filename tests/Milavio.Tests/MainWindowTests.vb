@@ -367,6 +367,11 @@ Public Class MainWindowTests
                 FileModified = False : FForm3.NewFile()
                 FForm3.TreeView1.Focus() : FForm3.DataGrid1.Focus()
                 Assert.True(FForm3.DataGrid1.ContainsFocus)
+                ' With no card there is no current row: Edit, Cut and Copy do nothing.
+                FForm3.ToolStrip_EditClick(Nothing, EventArgs.Empty)
+                FForm3.ToolStrip_CutClick(Nothing, EventArgs.Empty)
+                FForm3.CopyToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                Assert.False(FForm1.Visible)
             End Sub)
     End Sub
 
