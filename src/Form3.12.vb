@@ -114,6 +114,7 @@ Partial Public Class Form3
     ''' are refreshed.
     ''' </summary>
     Public Sub PasteEvidence()
+        CloseCellBox()
 
         Dim i As Integer
         Dim j As Integer

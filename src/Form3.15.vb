@@ -19,6 +19,7 @@ Partial Public Class Form3
         Dim LastItem As String
         Dim ThisItem As String
         'Sort Tag
+        CloseCellBox()
         ThisItem = ""
         LastItem = ""
 Back:

@@ -948,6 +948,7 @@ Module Module1
     ''' box, author list and list view from them.
     ''' </summary>
     Public Sub LoadFromUndoBuffer()
+        FForm3.CloseCellBox()
         Dim Source_Count As Int32
         Dim Evi_Count As Int32
         Dim Author_Count As Int32

@@ -386,6 +386,8 @@ Public Class MainWindowTests
                 FForm1.TextBox1.Text = "Edited tag" : FForm1.Button4.PerformClick()
                 Assert.True(Not Box.Visible Or Box.Text = "Edited tag")
                 FForm3.DataGrid1.CurrentCell = New DataGridCell(3, 1)
+                FForm3.ToolStrip_Sort_TagClick(Nothing, EventArgs.Empty)
+                Assert.True(Not Box.Visible Or Box.Text = Evidence.Rows(3)(1))
                 FileModified = False : FForm3.NewFile()
                 Assert.False(Box.Visible)
             End Sub)
