@@ -128,6 +128,9 @@ Partial Public Class Form3
         ' a row while the grid has a handle, so the grid is unbound while that first row is added.
         AddHandler Evidence.RowChanging, Sub(s, e) If Evidence.Rows.Count = 0 Then DataGrid1.DataSource = Nothing
         AddHandler Evidence.RowChanged, Sub(s, e) If DataGrid1.DataSource Is Nothing Then DataGrid1.SetDataBinding(Evidence, "")
+        ' Nor once the table loses a row while the current row is its last, so that current row
+        ' moves up before the row goes, where it would end up anyway.
+        AddHandler Evidence.RowDeleting, Sub(s, e) If DataGrid1.CurrentRowIndex = Evidence.Rows.Count - 1 Then DataGrid1.CurrentRowIndex -= 1
         Evidence.Columns.Add("Source") '0
         Evidence.Columns.Add("Tagline") '1
         Evidence.Columns.Add("Evidence") '2

@@ -392,4 +392,17 @@ Public Class MainWindowTests
                 Assert.False(Box.Visible)
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub CutOfTheLastRowInTheGridLeavesTheUpAndDownMovesAndPastesAtTheRowPickedNext()
+        Run(Sub()
+                Brief(False)
+                Pick(1) : FForm3.ToolStrip_DownClick(Nothing, EventArgs.Empty) : FForm3.ToolStrip_DownClick(Nothing, EventArgs.Empty) : FForm3.ToolStrip_UpClick(Nothing, EventArgs.Empty)
+                Pick(4) : FForm3.ToolStrip_CutClick(Nothing, EventArgs.Empty)
+                Pick(1) : FForm3.ToolStrip_PasteClick(Nothing, EventArgs.Empty)
+                Assert.Equal("Harms|-> Solvency|A note|Zebra tag|Apple tag", Rows())
+                Dim Brf As String = Saved()
+                Assert.True(Brf.IndexOf("Harms") < Brf.IndexOf("-> Solvency") And Brf.IndexOf("-> Solvency") < Brf.IndexOf("A note") And Brf.IndexOf("A note") < Brf.IndexOf("Zebra tag"))
+            End Sub)
+    End Sub
 End Class
