@@ -264,6 +264,7 @@ Partial Public Class Form3
         FForm1.ComboBox2.Text = ""
         FForm1.ComboBox2.SelectedIndex = -1
         FForm1.LastSelectedIndex = -1
+        FForm1.ComboBox3.Text = ""
         FForm1.ComboBox3.SelectedIndex = -1
         FForm1.ComboBox4.SelectedIndex = 2
         EvidenceNewTrue = True

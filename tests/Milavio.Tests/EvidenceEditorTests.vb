@@ -97,6 +97,21 @@ Public Class EvidenceEditorTests
     End Sub
 
     <Fact>
+    Public Sub ANewCardStartsWithNoCategoryAfterOneWasTyped()
+        Run(Sub()
+                NewBrief()
+                FForm3.ToolStrip_AddClick(Nothing, EventArgs.Empty)
+                ' The category is typed, not picked from the list.
+                FForm1.ComboBox3.Text = "Economy"
+                FForm1.Button4.PerformClick()
+                FForm3.ToolStrip_AddClick(Nothing, EventArgs.Empty)
+                FForm1.Button4.PerformClick()
+                Assert.Equal({"Economy", ""}, {Row(0)(3), Row(1)(3)})
+                NewBrief()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AddTextMakesATextBlockThatEditsAsOne()
         Run(Sub()
                 NewBrief()
