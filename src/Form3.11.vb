@@ -305,7 +305,7 @@ Partial Public Class Form3
                 If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) <> "" Then
                     FForm1.ComboBox2.SelectedIndex = FForm1.ComboBox2.Items.Add(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6))
                 Else
-                    FForm1.ComboBox2.Text = ""
+                    FForm1.ComboBox2.SelectedIndex = -1
                 End If
                 Exit For
             Else

@@ -112,6 +112,25 @@ Public Class EvidenceEditorTests
     End Sub
 
     <Fact>
+    Public Sub EditingACardWithNoImpactAfterOneWithAnImpactSavesNone()
+        Run(Sub()
+                ' Row 0 has the impact Growth; the card added as row 2 has none.
+                MakeBrief()
+                FForm3.ToolStrip_AddClick(Nothing, EventArgs.Empty)
+                FForm1.TextBox1.Text = "No impact"
+                FForm1.Button4.PerformClick()
+                EditFirst()
+                FForm1.Button4.PerformClick()
+                FForm3.DataGrid1.CurrentRowIndex = 2
+                FForm3.ToolStrip_EditClick(Nothing, EventArgs.Empty)
+                Assert.Equal("No impact", FForm1.TextBox1.Text)
+                FForm1.Button4.PerformClick()
+                Assert.Equal({"Growth", ""}, {Row(0)(6), Row(2)(6)})
+                NewBrief()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AddTextMakesATextBlockThatEditsAsOne()
         Run(Sub()
                 NewBrief()
