@@ -56,6 +56,9 @@ Public Class Email
         If Me.SendTo.Enabled = False Or Me.TabControl1.SelectedIndex = 1 Then
             If Me.ValidateEmail(Me.EmailAddress.Text) = True And Me.EmailPassword.Text <> "" And Me.EmailSMTP.Text <> "" Then
                 FOptions.SavePrefs()
+                Me.OldEmailAddress = Me.EmailAddress.Text
+                Me.OldEmailPassword = Me.EmailPassword.Text
+                Me.OldEmailSMTP = Me.EmailSMTP.Text
                 Me.Hide()
                 Exit Sub
             Else
@@ -154,6 +157,9 @@ Public Class Email
         End If
         ' Settings are saved only after a successful send.
         FOptions.SavePrefs()
+        Me.OldEmailAddress = Me.EmailAddress.Text
+        Me.OldEmailPassword = Me.EmailPassword.Text
+        Me.OldEmailSMTP = Me.EmailSMTP.Text
         Me.Hide()
     End Sub
 End Class

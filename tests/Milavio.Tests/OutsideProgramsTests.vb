@@ -42,19 +42,25 @@ Public Class OutsideProgramsTests
                     FileModified = False
                     FForm3.NewFile()
                     Evidence.Rows.Add("1", Tag, Body, "", "", "", "", "")
-                    FEmail.EmailAddress.Text = "coach@club.org"
-                    FEmail.EmailPassword.Text = "secret"
-                    FEmail.EmailSMTP.Text = "127.0.0.1"
-                    ' What the user does in the dialog that File > Email opens.
-                    Dim User As New Timer With {.Interval = 300}
-                    AddHandler User.Tick, Sub()
-                                              User.Stop()
-                                              FEmail.SendTo.Text = "team@club.org"
-                                              FEmail.AttachmentFormat.SelectedItem = "Plain text (*.txt)"
-                                              FEmail.Button1Click(Nothing, EventArgs.Empty)
-                                          End Sub
-                    User.Start()
-                    FForm3.EmailToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                    ' A first setup: File > Email opens on the Configuration tab, whose OK keeps the account.
+                    FEmail.EmailAddress.Text = "" : FEmail.EmailPassword.Text = "" : FEmail.EmailSMTP.Text = ""
+                    OptionsTests.Modal(FEmail, Sub() FForm3.EmailToolStripMenuItemClick(Nothing, EventArgs.Empty),
+                                       Sub(d)
+                                           FEmail.EmailAddress.Text = "coach@club.org"
+                                           FEmail.EmailPassword.Text = "secret"
+                                           FEmail.EmailSMTP.Text = "127.0.0.1"
+                                           OptionsTests.Press(d, "OK")
+                                       End Sub)
+                    ' File > Email again opens on Send Email; a send keeps a password changed meanwhile.
+                    OptionsTests.Modal(FEmail, Sub() FForm3.EmailToolStripMenuItemClick(Nothing, EventArgs.Empty),
+                                       Sub(d)
+                                           Assert.Equal(0, FEmail.TabControl1.SelectedIndex)
+                                           FEmail.EmailPassword.Text = "secret2"
+                                           FEmail.SendTo.Text = "team@club.org"
+                                           FEmail.AttachmentFormat.SelectedItem = "Plain text (*.txt)"
+                                           OptionsTests.Press(d, "OK")
+                                       End Sub)
+                    Assert.Equal("secret2", FEmail.EmailPassword.Text)
                     Evidence.Rows.Clear()
                     FEmail.EmailAddress.Text = Account(0)
                     FEmail.EmailPassword.Text = Account(1)
