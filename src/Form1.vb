@@ -308,7 +308,7 @@ Public Class Form1
         Dim Shot As String
         Dim F As Integer
         If Not ShotIsImage Then
-            RichTextBox1.SelectedText = FShotSelector.TextOutput
+            RichTextBox1.SelectedText = Replace(FShotSelector.TextOutput, vbCr, "").Trim()
             Exit Sub
         End If
         F = FreeFile()

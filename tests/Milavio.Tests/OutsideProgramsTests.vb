@@ -111,7 +111,8 @@ Public Class OutsideProgramsTests
                                             FForm1.Button5.PerformClick()
                                             Return Typed
                                         End Function)
-        Assert.Contains(Words, CardBody)
+        ' Tesseract's trailing line breaks are left out.
+        Assert.EndsWith(Words, CardBody)
     End Sub
 
     Private Function Listening(ByVal Port As Integer) As Boolean
