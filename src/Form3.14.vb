@@ -289,11 +289,13 @@ Partial Public Class Form3
                 SaveFile()
                 FileModified = False
             Else
-                ' The dialog result replaces the Yes answer, so the reset below depends on it.
+                ' The dialog result replaces the Yes answer: Cancel (2, as MsgBoxResult.Cancel)
+                ' keeps the brief open, and OK saves and goes on as Yes to the reset below.
                 x = SaveFileDialog1.ShowDialog
                 SaveFileDialog1.InitialDirectory = ""
                 If x = MsgBoxResult.Ok Then
                     SaveFile()
+                    x = MsgBoxResult.Yes
                 End If
             End If
         End If

@@ -141,7 +141,7 @@ Public Class BriefTreeTests
     End Sub
 
     ''' <summary>Types a path into a file dialog's name box and presses its button.</summary>
-    Private Shared Sub Choose(ByVal d As Form, ByVal file As String, ByVal button As String)
+    Friend Shared Sub Choose(ByVal d As Form, ByVal file As String, ByVal button As String)
         OptionsTests.All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
         OptionsTests.Press(d, button)
     End Sub

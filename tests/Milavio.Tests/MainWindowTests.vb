@@ -121,6 +121,18 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub NewAnsweredYesSavesAnUntitledBriefThroughSaveAsAndStartsANewOne()
+        Dim Brf As String = Path.Combine(NewFolder("new"), "u.brf")
+        Run(Sub()
+                Brief(True) : FileModified = True
+                OnDialog(Sub(f) OnDialog(Sub(d) BriefTreeTests.Choose(d, Brf, "Save")), DialogResult.Yes)
+                FForm3.NewToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                Assert.Equal({"Untitled - Milavio", "0"}, {FForm3.Text, CStr(Evidence.Rows.Count)})
+                Assert.Contains("Zebra tag", File.ReadAllText(Brf, Text.Encoding.GetEncoding(1252)))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CutFromTheListsContextMenuMovesACardThroughTheClipboard()
         Run(Sub()
                 Brief(True)
