@@ -25,6 +25,11 @@ Partial Public Class Form3
         ' Output mode creates the file or replaces any existing contents.
         FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)
         FileModDate = Date.Now.ToOADate()
+        ' FormalName, written below, is the new file's name: Dir drops the folder path.
+        BriefName = Dir(SaveFileDialog1.FileName)
+        ' Strips the last seven characters, which fits a seven-character extension such as
+        ' ".xBrief". For example, "Topic.xBrief" becomes "Topic".
+        BriefName = Strings.Left(BriefName, Len(BriefName) - 7)
 
         PrintLine(1, CStr("<xBrief>"))
             PrintLine(1, CStr("  <Metadata ID=""0"">"))
@@ -167,11 +172,6 @@ Partial Public Class Form3
 
         FileModified = False
         FileBeenSaved = True
-        ' Dir drops the folder path, leaving the file name.
-        BriefName = Dir(SaveFileDialog1.FileName)
-        ' Strips the last seven characters, which fits a seven-character extension such as
-        ' ".xBrief". For example, "Topic.xBrief" becomes "Topic".
-        BriefName = Strings.Left(BriefName, Len(BriefName) - 7)
         Me.Text = BriefName & " - Milavio"
 
     End Sub

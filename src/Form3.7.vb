@@ -20,6 +20,10 @@ Partial Public Class Form3
         ' open; Output mode replaces any existing file.
         FileClose(1)
         FileOpen(1, SaveFileDialog1.FileName, OpenMode.Output)
+        ' The title, written below, is the file name without its last four characters, so
+        ' "Trade.xml" becomes "Trade".
+        BriefName = Dir(SaveFileDialog1.FileName)
+        BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
 
         PrintLine(1, "<?xml version=""1.0""?>")
         PrintLine(1, "<brief>")
@@ -130,10 +134,6 @@ Partial Public Class Form3
         FileModified = False
         FileBeenSaved = True
 
-        ' The title is the file name without its last four characters, so "Trade.xml" becomes
-        ' "Trade".
-        BriefName = Dir(SaveFileDialog1.FileName)
-        BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
         Text = BriefName + " - " + "Milavio"
 
 

@@ -79,6 +79,23 @@ Public Class BriefFileTests
         Next
     End Sub
 
+    ''' <summary>File > Save As into the folder, as the user names the file; returns what it wrote.</summary>
+    Private Shared Function SaveAs(ByVal file As String) As String
+        OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) BriefTreeTests.Choose(d, file, "Save"))
+        Return IO.File.ReadAllText(file)
+    End Function
+
+    <Fact>
+    Public Sub SaveAsAnXBriefOrAnOpenBriefWritesItsNewName()
+        Dim Folder As String = NewFolder("saveas")
+        Run(Sub()
+                MakeBrief()
+                SaveAs(Path.Combine(Folder, "x.brf"))
+                Assert.Contains("<FormalName>y</FormalName>", SaveAs(Path.Combine(Folder, "y.xBrief")))
+                Assert.Contains("<title>z</title>", SaveAs(Path.Combine(Folder, "z.obf")))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub ExportWritesTheCardsThroughTheShippedStyle()
         Dim Folder As String = NewFolder("export")
