@@ -189,9 +189,9 @@ Partial Public Class Form3
                                             ' This runs at the closing tag so that SOURCE_TYPE and
                                             ' SOURCE_PLAINTEXT have both been read, whatever their
                                             ' order. A plain-text source is then listed by its
-                                            ' text.
+                                            ' text, or as "(no source)" when it has none.
                                             If Sources(3, AuthNum) = "1" Then
-                                                FForm1.ComboBox1.Items.Add(Sources(8, AuthNum) & Space(128) & Trim(Str(AuthNum)))
+                                                FForm1.ComboBox1.Items.Add(FForm2.CreateSourceName(AuthNum))
                                             End If
                                             Exit Do
 

@@ -97,6 +97,22 @@ Public Class BriefFileTests
     End Sub
 
     <Fact>
+    Public Sub AnXBriefOpenedAndSavedAgainAndAgainKeepsItsSources()
+        Dim Brf As String = Path.Combine(NewFolder("resave"), "again.xBrief")
+        Dim Counts As New List(Of Integer)
+        Run(Sub()
+                MakeBrief()
+                SaveAs(Brf)
+                For i As Integer = 1 To 3
+                    OptionsTests.Modal(Nothing, Sub() FForm3.OpenToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) BriefTreeTests.Choose(d, Brf, "Open"))
+                    FForm3.SaveToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                    Counts.Add(Split(File.ReadAllText(Brf), "<Sources>").Length - 1)
+                Next
+            End Sub)
+        Assert.Equal({2, 2, 2}, Counts)
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheCardsThroughTheShippedStyle()
         Dim Folder As String = NewFolder("export")
         Dim Fsx As String = RunGet(Function()
