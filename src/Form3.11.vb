@@ -195,14 +195,19 @@ Partial Public Class Form3
     Public Function ParseESDate_Out(ByVal StringIn As String) As String
 
         Dim tmpDateStyle As String
+        Dim tmpMunchDates As String
         Dim tmpStringCopy As String
 
         tmpDateStyle = DateStyle
+        tmpMunchDates = Style_MunchDates
         tmpStringCopy = StringIn
-        ' DateStyle is switched only for the ParseDate call and restored right after it.
+        ' DateStyle and Style_MunchDates are switched only for the ParseDate call and restored
+        ' right after it; without "1" ParseDate returns the text unchanged.
         DateStyle = "yyyy-MM-dd"
+        Style_MunchDates = "1"
         StringIn = ParseDate(StringIn)
         DateStyle = tmpDateStyle
+        Style_MunchDates = tmpMunchDates
         ' The date part is 10 characters and the suffix 15, giving the 25-character form
         ' ParseESDate_In reads. Output equal to the input means ParseDate did not convert it, and
         ' only the four-digit GlobalParseYear is sent.

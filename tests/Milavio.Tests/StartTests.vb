@@ -70,6 +70,7 @@ Public Class BriefFileTests
                     Assert.Equal("Growth", Card(6))
                     Assert.Equal("The Article", Sources(2, Val(Card(0))))
                     Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
+                    Assert.Equal(#5/1/2020#, CDate(Sources(4, Val(Card(0)))))
                     If Ext <> ".xBrief" Then
                         Assert.Equal({"HEAD", "First section"}, {Evidence.Rows(0)(0), Evidence.Rows(0)(2)})
                         Assert.Equal({"TEXT", "A text block"}, {Evidence.Rows(2)(0), Evidence.Rows(2)(2)})
