@@ -298,8 +298,9 @@ Partial Public Class BulkExport
 		Dim ReferenceNum As Integer
 
 		' The editor's current file and filter are saved here and restored at the end, because
-		' each queued brief is loaded into the editor in turn.
-		Dim refOpenFileDialog1 As String = FForm3.OpenFileDialog1.FileName
+		' each queued brief is loaded into the editor in turn. The current file is the save
+		' dialog's once the brief has been saved or opened; an untitled brief has none.
+		Dim refOpenFileDialog1 As String = If(FileBeenSaved, FForm3.SaveFileDialog1.FileName, "")
 		Dim filterindex As Integer = FForm3.SaveFileDialog2.FilterIndex
 		Dim tmpfilename As String = ""
 		Dim preholder As String = ""

@@ -205,4 +205,24 @@ Public Class BriefTreeTests
                 Assert.Contains("Bulk one", File.ReadAllText(Out & "/one.fsx", Text.Encoding.Default))
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub BulkExportReopensTheBriefThatWasOpen()
+        Dim Folder As String = NewFolder("bulk-back")
+        Run(Sub()
+                Save(Folder & "/queued.brf", "Queued")
+                BriefFileTests.MakeBrief()
+                OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/open.brf", "Save"))
+                OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
+                                   Sub(b)
+                                       FBulkExport.TreeView1.SelectedNode = Node(FBulkExport.TreeView1, "bulk-back", "queued.brf")
+                                       FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
+                                       CType(Field(FBulkExport, "radioButton2"), RadioButton).Checked = True
+                                       FBulkExport.SingleFolder.Checked = False : FBulkExport.FileFormat.SelectedIndex = -1
+                                       FBulkExport.Button1Click(Nothing, EventArgs.Empty)
+                                   End Sub)
+                Assert.True(File.Exists(Folder & "/queued.fsx"))
+                Assert.Equal({"open - Milavio", "Cards win"}, {FForm3.Text, Evidence.Rows(1)(1)})
+            End Sub)
+    End Sub
 End Class
