@@ -141,7 +141,7 @@ Public Class BriefTreeTests
     End Sub
 
     ''' <summary>Types a path into a file dialog's name box and presses its button.</summary>
-    Private Shared Sub Choose(ByVal d As Form, ByVal file As String, ByVal button As String)
+    Friend Shared Sub Choose(ByVal d As Form, ByVal file As String, ByVal button As String)
         OptionsTests.All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
         OptionsTests.Press(d, button)
     End Sub
@@ -203,6 +203,26 @@ Public Class BriefTreeTests
                                    End Sub)
                 Assert.Contains("Bulk two", File.ReadAllText(Out & "/two.fsx", Text.Encoding.Default))
                 Assert.Contains("Bulk one", File.ReadAllText(Out & "/one.fsx", Text.Encoding.Default))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BulkExportReopensTheBriefThatWasOpen()
+        Dim Folder As String = NewFolder("bulk-back")
+        Run(Sub()
+                Save(Folder & "/queued.brf", "Queued")
+                BriefFileTests.MakeBrief()
+                OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/open.brf", "Save"))
+                OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
+                                   Sub(b)
+                                       FBulkExport.TreeView1.SelectedNode = Node(FBulkExport.TreeView1, "bulk-back", "queued.brf")
+                                       FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
+                                       CType(Field(FBulkExport, "radioButton2"), RadioButton).Checked = True
+                                       FBulkExport.SingleFolder.Checked = False : FBulkExport.FileFormat.SelectedIndex = -1
+                                       FBulkExport.Button1Click(Nothing, EventArgs.Empty)
+                                   End Sub)
+                Assert.True(File.Exists(Folder & "/queued.fsx"))
+                Assert.Equal({"open - Milavio", "Cards win"}, {FForm3.Text, Evidence.Rows(1)(1)})
             End Sub)
     End Sub
 End Class

@@ -70,6 +70,7 @@ Public Class BriefFileTests
                     Assert.Equal("Growth", Card(6))
                     Assert.Equal("The Article", Sources(2, Val(Card(0))))
                     Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
+                    Assert.Equal(#5/1/2020#, CDate(Sources(4, Val(Card(0)))))
                     If Ext <> ".xBrief" Then
                         Assert.Equal({"HEAD", "First section"}, {Evidence.Rows(0)(0), Evidence.Rows(0)(2)})
                         Assert.Equal({"TEXT", "A text block"}, {Evidence.Rows(2)(0), Evidence.Rows(2)(2)})
@@ -77,6 +78,39 @@ Public Class BriefFileTests
                     End If
                 End Sub)
         Next
+    End Sub
+
+    ''' <summary>File > Save As into the folder, as the user names the file; returns what it wrote.</summary>
+    Private Shared Function SaveAs(ByVal file As String) As String
+        OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) BriefTreeTests.Choose(d, file, "Save"))
+        Return IO.File.ReadAllText(file)
+    End Function
+
+    <Fact>
+    Public Sub SaveAsAnXBriefOrAnOpenBriefWritesItsNewName()
+        Dim Folder As String = NewFolder("saveas")
+        Run(Sub()
+                MakeBrief()
+                SaveAs(Path.Combine(Folder, "x.brf"))
+                Assert.Contains("<FormalName>y</FormalName>", SaveAs(Path.Combine(Folder, "y.xBrief")))
+                Assert.Contains("<title>z</title>", SaveAs(Path.Combine(Folder, "z.obf")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnXBriefOpenedAndSavedAgainAndAgainKeepsItsSources()
+        Dim Brf As String = Path.Combine(NewFolder("resave"), "again.xBrief")
+        Dim Counts As New List(Of Integer)
+        Run(Sub()
+                MakeBrief()
+                SaveAs(Brf)
+                For i As Integer = 1 To 3
+                    OptionsTests.Modal(Nothing, Sub() FForm3.OpenToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) BriefTreeTests.Choose(d, Brf, "Open"))
+                    FForm3.SaveToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                    Counts.Add(Split(File.ReadAllText(Brf), "<Sources>").Length - 1)
+                Next
+            End Sub)
+        Assert.Equal({2, 2, 2}, Counts)
     End Sub
 
     <Fact>
