@@ -104,6 +104,23 @@ Public Class BriefTreeTests
     End Sub
 
     <Fact>
+    Public Sub ARightClickOnABriefOpensTheMenuForThatBriefNotForTheNodeSelectedBefore()
+        Dim Folder As String = NewFolder("tree3")
+        Run(Sub()
+                Save(Folder & "/a.brf", "Tree A")
+                FForm3.PopulateBriefTree()
+                Dim T As TreeView = FForm3.TreeView1, Brief As TreeNode = Node(T, "tree3", "a.brf")
+                T.SelectedNode = T.Nodes(0)
+                Brief.EnsureVisible()
+                ' A right-click on the brief: the mouse is on it as the menu opens.
+                Cursor.Position = T.PointToScreen(Brief.Bounds.Location + New Size(4, 4))
+                FForm3.ContextMenuStrip1Opening(T, New ComponentModel.CancelEventArgs())
+                Assert.Same(Brief, T.SelectedNode)
+                Assert.Equal({True, True, True, True}, {"openToolStripMenuItem1", "deleteToolStripMenuItem1", "renameToolStripMenuItem", "moveToolStripMenuItem"}.Select(Function(m) CType(Field(FForm3, m), ToolStripMenuItem).Enabled))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheBarrelFindsACardByTagOrTextInAnyCaseAndCopiesItWithItsSourceAndAuthorsIntoTheBrief()
         Dim Folder As String = NewFolder("barrel")
         Run(Sub()
