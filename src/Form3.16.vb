@@ -280,13 +280,14 @@ Partial Public Class Form3
 				' If the user cancels a dialog, an exception is thrown. The catch then leaves the
 				' node in the tree.
 				Microsoft.VisualBasic.FileIO.FileSystem.DeleteDirectory(TreeView1.SelectedNode.FullPath, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
-				' If the open brief sits inside the deleted folder, a new empty brief is started.
-				If TreeView1.SelectedNode.FullPath = Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)) Then
+				' If the open brief sits inside the deleted folder, a new empty brief is started. Paths are
+				' compared with "/" as "\": the tree joins names with "\", a dialog's path under Mono has "/".
+				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)), "/", "\") Then
 					NewFile()
 				End If
 			Else
 				Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(TreeView1.SelectedNode.FullPath, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
-				If TreeView1.SelectedNode.FullPath = SaveFileDialog1.FileName Then
+				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(SaveFileDialog1.FileName, "/", "\") Then
 					NewFile()
 				End If
 			End If
@@ -303,12 +304,12 @@ Partial Public Class Form3
 			If TreeView1.SelectedNode.ImageIndex = 1 Then
 				' The open brief's path is rewritten before the folder moves. Example: FullPath
 				' "R\Old" with FileName "R\Old\a.brf", moved to "T", gives "T\Old\a.brf".
-				If TreeView1.SelectedNode.FullPath = Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)) Then SaveFileDialog1.FileName = treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) + 1)
+				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)), "/", "\") Then SaveFileDialog1.FileName = treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) + 1)
 				Microsoft.VisualBasic.FileIO.FileSystem.MoveDirectory(TreeView1.SelectedNode.FullPath, treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text)
 				PopulateBriefTree()
 			Else
 				Microsoft.VisualBasic.FileIO.FileSystem.MoveFile(TreeView1.SelectedNode.FullPath, treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text)
-				If TreeView1.SelectedNode.FullPath = SaveFileDialog1.FileName Then SaveFileDialog1.FileName = treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text
+				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(SaveFileDialog1.FileName, "/", "\") Then SaveFileDialog1.FileName = treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text
 				PopulateBriefTree()
 			End If
 		End If
@@ -333,13 +334,13 @@ Partial Public Class Form3
 		End If
 		If NewName <> TreeView1.SelectedNode.Text Then
 			If TreeView1.SelectedNode.ImageIndex = 1 Then
-				If TreeView1.SelectedNode.FullPath = Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)) Then
+				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)), "/", "\") Then
 					SaveFileDialog1.FileName = TreeView1.SelectedNode.Parent.FullPath & "\" & NewName & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) + 1)
 				End If
 				' RenameDirectory and RenameFile take the new name only, not a full path.
 				Microsoft.VisualBasic.FileIO.FileSystem.RenameDirectory(TreeView1.SelectedNode.FullPath, NewName)
 			Else
-				If TreeView1.SelectedNode.FullPath = SaveFileDialog1.FileName Then
+				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(SaveFileDialog1.FileName, "/", "\") Then
 					' Renaming the open brief also changes its stored name and the window title.
 					BriefName = Microsoft.VisualBasic.Left(NewName, InStrRev(NewName, ".") - 1)
 					SaveFileDialog1.FileName = TreeView1.SelectedNode.Parent.FullPath & "\" & NewName
@@ -390,12 +391,12 @@ Partial Public Class Form3
 		if MsgBox("Are you sure you want to move " & fromNode.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Milavio") <> MsgBoxResult.Yes then Exit Sub
 		If fromNode.ImageIndex = 1 Or fromNode.ImageIndex = -1 Then
 			' The open brief's saved path is moved along with the folder that holds it.
-			If fromNode.FullPath = Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(fromNode.FullPath)) Then
+			If Replace(fromNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(fromNode.FullPath)), "/", "\") Then
 				SaveFileDialog1.FileName = targetNode.FullPath & "\" & fromNode.Text & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(fromNode.FullPath)+1)
 			end If
 			System.IO.Directory.Move(fromNode.FullPath, targetNode.FullPath & "\" & fromNode.Text)
 		Else
-		  If SaveFileDialog1.FileName = fromNode.FullPath Then
+		  If Replace(SaveFileDialog1.FileName, "/", "\") = Replace(fromNode.FullPath, "/", "\") Then
 		  	SaveFileDialog1.FileName = targetNode.FullPath & "\" & fromNode.Text 
 		  End If
 		  System.IO.File.Move(fromNode.FullPath, targetNode.FullPath & "\" & fromNode.Text)

@@ -121,6 +121,39 @@ Public Class BriefTreeTests
     End Sub
 
     <Fact>
+    Public Sub ABriefOpenedByFileOpenIsFollowedWhenTheTreeRenamesDeletesOrMovesIt()
+        Dim Folder As String = NewFolder("tree4")
+        Directory.CreateDirectory(Folder & "/Topics/sub") : Directory.CreateDirectory(Folder & "/made")
+        Run(Sub()
+                Save(Folder & "/Topics/sub/gamma.brf", "Tree G") : Save(Folder & "/Topics/sub/zeta.brf", "Tree Z")
+                FForm3.PopulateBriefTree()
+                Dim T As TreeView = FForm3.TreeView1
+                Dim Open = Sub(file As String) OptionsTests.Modal(Nothing, Sub() FForm3.OpenToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/Topics/sub/" & file, "Open"))
+                Open("gamma.brf")
+                T.SelectedNode = Node(T, "tree4", "Topics", "sub", "gamma.brf")
+                OptionsTests.Modal(Nothing, Sub() FForm3.RenameToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "OK", "epsilon"))
+                Assert.Equal("epsilon - Milavio", FForm3.Text)
+                FForm3.SaveToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                Assert.Equal({"epsilon.brf", "zeta.brf"}, Directory.GetFiles(Folder & "/Topics/sub").Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
+                ' Deleted, it leaves the window for a new brief, so Save can't write it back.
+                Open("epsilon.brf")
+                T.SelectedNode = Node(T, "tree4", "Topics", "sub", "epsilon.brf")
+                FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
+                Assert.Equal("Untitled - Milavio", FForm3.Text)
+                ' Its folder dragged into another and back (so the file dialogs find their last folder), Save follows it.
+                Dim Drag = Sub(from As TreeNode, onto As TreeNode)
+                               T.SelectedNode = onto
+                               OptionsTests.Modal(Nothing, Sub() FForm3.TreeView1DragDrop(T, New DragEventArgs(New DataObject(from), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)), Sub(d) OptionsTests.Press(d, "Yes"))
+                               FForm3.SaveToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                           End Sub
+                Open("zeta.brf")
+                Drag(Node(T, "tree4", "Topics", "sub"), Node(T, "tree4", "made"))
+                Assert.Empty(Directory.GetFileSystemEntries(Folder & "/Topics"))
+                Drag(Node(T, "tree4", "made", "sub"), Node(T, "tree4", "Topics"))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheBarrelFindsACardByTagOrTextInAnyCaseAndCopiesItWithItsSourceAndAuthorsIntoTheBrief()
         Dim Folder As String = NewFolder("barrel")
         Run(Sub()
