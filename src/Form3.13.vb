@@ -87,6 +87,8 @@ Partial Public Class Form3
         ' folder or file.
         If TreeView1.SelectedNode IsNot Nothing Then TmpStr = TreeView1.SelectedNode.FullPath
         TreeView1.Nodes.Clear()
+        ' Under Mono, Clear leaves SelectedNode on a removed node; with none, the root is selected below.
+        TreeView1.SelectedNode = Nothing
         ' An "(unset)" or empty home folder leaves the tree empty without a message.
         If FOptions.HomeFolder.Text = "(unset)" Or FOptions.HomeFolder.Text = "" Then Exit Sub
         ' Dir returns an empty string when the path does not exist.

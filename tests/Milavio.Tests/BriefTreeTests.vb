@@ -154,6 +154,26 @@ Public Class BriefTreeTests
     End Sub
 
     <Fact>
+    Public Sub ChangingTheBaseFolderInOptionsShowsTheNewTreeWithItsRootSelected()
+        Dim Other As String = NewFolder("base2")
+        Run(Sub()
+                Save(Other & "/b.brf", "Base B")
+                FForm3.PopulateBriefTree()
+                Dim T As TreeView = FForm3.TreeView1
+                T.SelectedNode = Node(T, "base2", "b.brf")
+                For Each Base As String In {Other, HomeFolder}
+                    OptionsTests.Modal(FOptions, Sub() FForm3.OptionsToolStripMenuItemClick(Nothing, EventArgs.Empty),
+                                       Sub(o)
+                                           FOptions.HomeFolder.Text = Base
+                                           OptionsTests.Click(FOptions.Button1)
+                                       End Sub)
+                    Assert.Equal(Base, T.Nodes(0).Text)
+                    Assert.Same(T.Nodes(0), T.SelectedNode)
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheBarrelFindsACardByTagOrTextInAnyCaseAndCopiesItWithItsSourceAndAuthorsIntoTheBrief()
         Dim Folder As String = NewFolder("barrel")
         Run(Sub()
