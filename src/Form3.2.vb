@@ -256,9 +256,9 @@ Partial Public Class Form3
         If (SilentAddress = "") Then
             SaveFileDialog2.FileName = BriefName
             If (Not BriefName = "") Then
-                ' The folder is taken up to and including the last backslash of the last saved
+                ' The folder is taken up to and including the last "\" or "/" of the last saved
                 ' brief's path.
-                SaveFileDialog2.InitialDirectory = Mid(SaveFileDialog1.FileName, 1, InStrRev(SaveFileDialog1.FileName, "\"))
+                SaveFileDialog2.InitialDirectory = Mid(SaveFileDialog1.FileName, 1, InStrRev(Replace(SaveFileDialog1.FileName, "/", "\"), "\"))
             End If
 
             SaveResult = SaveFileDialog2.ShowDialog()

@@ -96,4 +96,17 @@ Public Class BriefFileTests
         Assert.Contains("A text block", Fsx)
         Assert.Contains("First section", Fsx)
     End Sub
+
+    <Fact>
+    Public Sub FileExportOfASavedBriefStartsInItsFolder()
+        Dim Folder As String = NewFolder("export2")
+        Run(Sub()
+                MakeBrief()
+                FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "beside.brf")
+                FForm3.SaveFile()
+                FForm3.SaveFileDialog2.FilterIndex = 1
+                OptionsTests.Modal(Nothing, Sub() FForm3.ExportToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "Save"))
+                Assert.True(File.Exists(Path.Combine(Folder, "beside.fsx")))
+            End Sub)
+    End Sub
 End Class
