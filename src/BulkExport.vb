@@ -166,7 +166,7 @@ Partial Public Class BulkExport
 		If openFileDialog1.ShowDialog = DialogResult.OK Then
 			MultiFiles = ""
 			For Each MultiFiles In openFileDialog1.FileNames
-				Dim Tempstring As String = Mid(MultiFiles, InStrRev(MultiFiles, Chr(92)) + 1) & Space(64) & Chr(1) & MultiFiles
+				Dim Tempstring As String = Mid(MultiFiles, InStrRev(Replace(MultiFiles, "/", Chr(92)), Chr(92)) + 1) & Space(64) & Chr(1) & MultiFiles
 				Dim Foo As Boolean = False
 				For i = 0 To Queue.Items.Count - 1
 					If Queue.Items(i) = Tempstring Then Foo = True

@@ -261,6 +261,7 @@ Public Class BriefTreeTests
                                    Sub(b)
                                        ' A brief added through Browse... as well as from the tree.
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button2Click(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/one.brf", "Open"))
+                                       Assert.Equal({"one.brf"}, Queued())
                                        FBulkExport.TreeView1.SelectedNode = Node(FBulkExport.TreeView1, "bulk", "two.obf")
                                        FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
                                        CType(Field(FBulkExport, "radioButton2"), RadioButton).Checked = True
