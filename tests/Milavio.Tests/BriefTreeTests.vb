@@ -104,6 +104,76 @@ Public Class BriefTreeTests
     End Sub
 
     <Fact>
+    Public Sub ARightClickOnABriefOpensTheMenuForThatBriefNotForTheNodeSelectedBefore()
+        Dim Folder As String = NewFolder("tree3")
+        Run(Sub()
+                Save(Folder & "/a.brf", "Tree A")
+                FForm3.PopulateBriefTree()
+                Dim T As TreeView = FForm3.TreeView1, Brief As TreeNode = Node(T, "tree3", "a.brf")
+                T.SelectedNode = T.Nodes(0)
+                Brief.EnsureVisible()
+                ' A right-click on the brief: the mouse is on it as the menu opens.
+                Cursor.Position = T.PointToScreen(Brief.Bounds.Location + New Size(4, 4))
+                FForm3.ContextMenuStrip1Opening(T, New ComponentModel.CancelEventArgs())
+                Assert.Same(Brief, T.SelectedNode)
+                Assert.Equal({True, True, True, True}, {"openToolStripMenuItem1", "deleteToolStripMenuItem1", "renameToolStripMenuItem", "moveToolStripMenuItem"}.Select(Function(m) CType(Field(FForm3, m), ToolStripMenuItem).Enabled))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ABriefOpenedByFileOpenIsFollowedWhenTheTreeRenamesDeletesOrMovesIt()
+        Dim Folder As String = NewFolder("tree4")
+        Directory.CreateDirectory(Folder & "/Topics/sub") : Directory.CreateDirectory(Folder & "/made")
+        Run(Sub()
+                Save(Folder & "/Topics/sub/gamma.brf", "Tree G") : Save(Folder & "/Topics/sub/zeta.brf", "Tree Z")
+                FForm3.PopulateBriefTree()
+                Dim T As TreeView = FForm3.TreeView1
+                Dim Open = Sub(file As String) OptionsTests.Modal(Nothing, Sub() FForm3.OpenToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/Topics/sub/" & file, "Open"))
+                Open("gamma.brf")
+                T.SelectedNode = Node(T, "tree4", "Topics", "sub", "gamma.brf")
+                OptionsTests.Modal(Nothing, Sub() FForm3.RenameToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "OK", "epsilon"))
+                Assert.Equal("epsilon - Milavio", FForm3.Text)
+                FForm3.SaveToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                Assert.Equal({"epsilon.brf", "zeta.brf"}, Directory.GetFiles(Folder & "/Topics/sub").Select(AddressOf Path.GetFileName).OrderBy(Function(f) f))
+                ' Deleted, it leaves the window for a new brief, so Save can't write it back.
+                Open("epsilon.brf")
+                T.SelectedNode = Node(T, "tree4", "Topics", "sub", "epsilon.brf")
+                FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
+                Assert.Equal("Untitled - Milavio", FForm3.Text)
+                ' Its folder dragged into another and back (so the file dialogs find their last folder), Save follows it.
+                Dim Drag = Sub(from As TreeNode, onto As TreeNode)
+                               T.SelectedNode = onto
+                               OptionsTests.Modal(Nothing, Sub() FForm3.TreeView1DragDrop(T, New DragEventArgs(New DataObject(from), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)), Sub(d) OptionsTests.Press(d, "Yes"))
+                               FForm3.SaveToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                           End Sub
+                Open("zeta.brf")
+                Drag(Node(T, "tree4", "Topics", "sub"), Node(T, "tree4", "made"))
+                Assert.Empty(Directory.GetFileSystemEntries(Folder & "/Topics"))
+                Drag(Node(T, "tree4", "made", "sub"), Node(T, "tree4", "Topics"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChangingTheBaseFolderInOptionsShowsTheNewTreeWithItsRootSelected()
+        Dim Other As String = NewFolder("base2")
+        Run(Sub()
+                Save(Other & "/b.brf", "Base B")
+                FForm3.PopulateBriefTree()
+                Dim T As TreeView = FForm3.TreeView1
+                T.SelectedNode = Node(T, "base2", "b.brf")
+                For Each Base As String In {Other, HomeFolder}
+                    OptionsTests.Modal(FOptions, Sub() FForm3.OptionsToolStripMenuItemClick(Nothing, EventArgs.Empty),
+                                       Sub(o)
+                                           FOptions.HomeFolder.Text = Base
+                                           OptionsTests.Click(FOptions.Button1)
+                                       End Sub)
+                    Assert.Equal(Base, T.Nodes(0).Text)
+                    Assert.Same(T.Nodes(0), T.SelectedNode)
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheBarrelFindsACardByTagOrTextInAnyCaseAndCopiesItWithItsSourceAndAuthorsIntoTheBrief()
         Dim Folder As String = NewFolder("barrel")
         Run(Sub()
@@ -191,6 +261,7 @@ Public Class BriefTreeTests
                                    Sub(b)
                                        ' A brief added through Browse... as well as from the tree.
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button2Click(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/one.brf", "Open"))
+                                       Assert.Equal({"one.brf"}, Queued())
                                        FBulkExport.TreeView1.SelectedNode = Node(FBulkExport.TreeView1, "bulk", "two.obf")
                                        FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
                                        CType(Field(FBulkExport, "radioButton2"), RadioButton).Checked = True
