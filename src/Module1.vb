@@ -616,6 +616,8 @@ Module Module1
             DateParsePref = "MDY "
             FOptions.DefaultDateFmt.Text = "MMMM d, yyyy"
         End If
+        ' The style was activated above, before its fallback date format was read.
+        If Style_MunchDates <> "1" Then DateStyle = FOptions.DefaultDateFmt.Text
         If FSiPrefVersion >= 0.6 Then 'read 2.2999 preference data
             FileGet(1, FOptions.UseTheme.Checked)
             If FOptions.UseTheme.Checked = False Then FOptions.ThemeName.Enabled = False

@@ -307,6 +307,8 @@ Public Class OptionsTests
                     LoadPrefs()
                     Assert.Equal(C.Want, Boxes.Select(Function(b) b.Checked))
                     Assert.Equal(C.Texts, Texts())
+                    ' The plain style reads no dates, so export and the source dates take the default date format.
+                    Assert.Equal(C.Texts(1), DateStyle)
                     Assert.Equal(Color.FromArgb(90, 90, 90), FOptions.BG_Color2.BackColor)
                 Next
             End Sub)
