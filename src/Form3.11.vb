@@ -236,7 +236,7 @@ Partial Public Class Form3
             Else
                 tmpMsgBoxResult = SaveFileDialog1.ShowDialog
                 SaveFileDialog1.InitialDirectory = ""
-                If tmpMsgBoxResult = DialogResult.OK Then SaveFile()
+                If tmpMsgBoxResult = DialogResult.OK Then SaveFile() : DisposeLeftovers() : Application.Exit()
             End If
         End If
     End Sub
