@@ -231,6 +231,9 @@ Public Class BriefTreeTests
                     End Sub
         Run(Sub()
                 Save(Folder & "/one.brf", "Bulk one") : Save(Folder & "/two.obf", "Bulk two")
+                ' The brief open before, saved through Save As (not the last one opened), is open again after.
+                BriefFileTests.MakeBrief()
+                OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) Choose(d, Out & "/open.brf", "Save"))
                 FForm3.OpenFileDialog1.FileName = ""
                 OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
                                    Sub(b)
@@ -257,6 +260,7 @@ Public Class BriefTreeTests
                 Dim Two As Integer = InStr(All, "Bulk two")
                 Assert.True(InStr(All, "Bulk one") > 0 And Two > InStr(All, Chr(27) & "BD" & vbCrLf & Chr(27) & "NB" & vbCrLf))
                 Assert.Empty(Directory.GetFiles(Path.GetDirectoryName(PrefLocation), "Export*"))
+                Assert.Equal({"open - Milavio", "Cards win"}, {FForm3.Text, Evidence.Rows(1)(1)})
                 OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
                                    Sub(b)
                                        ' A brief added through Browse... as well as from the tree.
@@ -274,26 +278,6 @@ Public Class BriefTreeTests
                                    End Sub)
                 Assert.Contains("Bulk two", File.ReadAllText(Out & "/two.fsx", Text.Encoding.Default))
                 Assert.Contains("Bulk one", File.ReadAllText(Out & "/one.fsx", Text.Encoding.Default))
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub BulkExportReopensTheBriefThatWasOpen()
-        Dim Folder As String = NewFolder("bulk-back")
-        Run(Sub()
-                Save(Folder & "/queued.brf", "Queued")
-                BriefFileTests.MakeBrief()
-                OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/open.brf", "Save"))
-                OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
-                                   Sub(b)
-                                       FBulkExport.TreeView1.SelectedNode = Node(FBulkExport.TreeView1, "bulk-back", "queued.brf")
-                                       FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
-                                       CType(Field(FBulkExport, "radioButton2"), RadioButton).Checked = True
-                                       FBulkExport.SingleFolder.Checked = False : FBulkExport.FileFormat.SelectedIndex = -1
-                                       FBulkExport.Button1Click(Nothing, EventArgs.Empty)
-                                   End Sub)
-                Assert.True(File.Exists(Folder & "/queued.fsx"))
-                Assert.Equal({"open - Milavio", "Cards win"}, {FForm3.Text, Evidence.Rows(1)(1)})
             End Sub)
     End Sub
 End Class
