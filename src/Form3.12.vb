@@ -100,7 +100,7 @@ Partial Public Class Form3
                         Clipboard_Images(UBound(Clipboard_Images)) = Images(ImageNum2)
                         ReDim Preserve Clipboard_ImagesWMF(UBound(Clipboard_ImagesWMF) + 1)
                         Clipboard_ImagesWMF(UBound(Clipboard_ImagesWMF)) = ImagesWMF(ImageNum2)
-                        Clipboard_Ev(2, UBound(Clipboard_Ev, 2)) = Mid(Clipboard_Ev(2, UBound(Clipboard_Ev, 2)), 1, TSpot + 3) & Trim(Str(UBound(Clipboard_Images))) & Mid(Clipboard_Ev(2, UBound(Clipboard_Ev, 2)), TSpot + 4 + Len(Trim(Str(UBound(Clipboard_Images)))))
+                        Clipboard_Ev(2, UBound(Clipboard_Ev, 2)) = Mid(Clipboard_Ev(2, UBound(Clipboard_Ev, 2)), 1, TSpot + 3) & Trim(Str(UBound(Clipboard_Images))) & Mid(Clipboard_Ev(2, UBound(Clipboard_Ev, 2)), TSpot + 4 + Len(Trim(Str(ImageNum2))))
                     Loop
                 End If
                 ReDim Preserve Clipboard_Ev(UBound(Clipboard_Ev, 1), UBound(Clipboard_Ev, 2) + 1)
@@ -180,7 +180,7 @@ Partial Public Class Form3
                         ImagesWMF(UBound(Images)) = Clipboard_ImagesWMF(ImageNum)
                         ImageNum = UBound(Images)
                     End If
-                    Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2) = Mid(Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2), 1, TSpot + 3) & Trim(Str(ImageNum)) & Mid(Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2), TSpot + 4 + Len(Trim(Str(ImageNum))))
+                    Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2) = Mid(Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2), 1, TSpot + 3) & Trim(Str(ImageNum)) & Mid(Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2), TSpot + 4 + Len(Trim(Str(Val(Mid(Evidence.Rows.Item(DataGrid1.CurrentRowIndex).Item(2), TSpot + 4, 3))))))
                 Loop
             End If
             ' HEAD and TEXT rows carry no source, so no source lookup is done for them.

@@ -117,6 +117,12 @@ Public Class MainWindowTests
                 Assert.Equal(Images(1), Clipboard_Images(1))
                 Dim Brf As String = Saved()
                 Assert.All({"Zebra tag", "Body <img1> end", "Times", "Jane Doe", "John Roe", "War", Images(1)}, Sub(t) Assert.Contains(t, Brf))
+                ' Image 12 goes to the clipboard as image 1, and comes back as image 12.
+                ReDim Preserve Images(12) : Images(12) = "x" : ReDim Preserve ImagesWMF(12)
+                Evidence.Rows(0)(2) = "Body <img12> end" : Pick(0) : FForm3.CopyToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                Assert.Equal("Body <img1> end", Clipboard_Ev(2, 0))
+                FForm3.PasteToolStripMenuItemClick(Nothing, EventArgs.Empty)
+                Assert.Equal("Body <img12> end", Evidence.Rows(0)(2))
             End Sub)
     End Sub
 
