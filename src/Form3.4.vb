@@ -82,17 +82,17 @@ Partial Public Class Form3
                             If ParagraphOn = True Then BracketCount = BracketCount + Len(BriefName)
 
                         Case "AUTHOR]"
-                            If Style = True And ParagraphOn = True Then SkipAfterParagraph = True
+                            If FileAuthor = "" And ParagraphOn = True Then SkipAfterParagraph = True
                             OutString = OutString & FileAuthor
                             If ParagraphOn = True Then BracketCount = BracketCount + Len(FileAuthor)
 
                         Case "CLUB]"
-                            If Style = True And ParagraphOn = True Then SkipAfterParagraph = True
+                            If FileClub = "" And ParagraphOn = True Then SkipAfterParagraph = True
                             OutString = OutString & FileClub
                             If ParagraphOn = True Then BracketCount = BracketCount + Len(FileClub)
 
                         Case "REGION]"
-                            If Style = True And ParagraphOn = True Then SkipAfterParagraph = True
+                            If FileRegion = "" And ParagraphOn = True Then SkipAfterParagraph = True
                             OutString = OutString & FileRegion
                             If ParagraphOn = True Then BracketCount = BracketCount + Len(FileRegion)
 

@@ -111,11 +111,13 @@ Public Class MainWindowRulesTests
                 Style_MunchDates = "1" : DateStyle = "yyyy-MM-dd" : DateParsePref = "MDY " : FOptions.IncludeAccess.Checked = True
                 StyleString = "[TAG]{ p.[PAGE]}: [BODY]{ - [IMPACT]} ([SOURCE])"
                 StyleString_Source = "{[URL], }[ARTICLENAME]{, [ORGANIZATION]}, [PUBLICATION]{ ([DATE])}{, accessed [ACCESSED]}"
+                StyleString_Header = "{By [AUTHOR]}" : FileAuthor = "Ann"
                 FForm3.SaveFileDialog2.FilterIndex = 1
                 Dim Out As String = Path.Combine(HomeFolder, "Export.fsx")
                 FForm3.Export_Main(Out)
                 Dim Cards As String() = Split(File.ReadAllText(Out), Chr(27) & "MC").Skip(1).Select(Function(c) Split(c, Chr(28) & "MC")(0)).ToArray()
                 Assert.Equal({"Zebra tag p.12: Body end - War (" & Chr(27) & "FUTimes" & Chr(28) & "FU, Daily (2001-05-05), accessed 2002-06-01)", "Apple tag: Second ()"}, Cards)
+                Assert.Contains(vbCrLf & "By Ann" & vbCrLf, File.ReadAllText(Out))
                 FOptions.IncludeAccess.Checked = False : OutString = "X"
                 FForm3.Export_MunchSource(0)
                 Assert.Equal("X" & Chr(27) & "FUTimes" & Chr(28) & "FU, Daily (2001-05-05)", OutString)
