@@ -421,9 +421,6 @@ Partial Public Class Form3
                                             Dim ActualSourceCite As String
                                             ActualSourceCite = RemoveBracketParse(FForm6.ReparseStyleData(ConvertBreaks(Sources(8, Val(Evidence.Rows(onEv).Item(0))))))
                                             OutString = OutString & ActualSourceCite
-                                            If (InDecorWrapper = True) Then
-                                                DecorLen += Len(ActualSourceCite)
-                                            End If
                                         Else
                                             Export_MunchSource(onEv)
                                         End If

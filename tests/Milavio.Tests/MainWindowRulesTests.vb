@@ -118,6 +118,9 @@ Public Class MainWindowRulesTests
                 Dim Cards As String() = Split(File.ReadAllText(Out), Chr(27) & "MC").Skip(1).Select(Function(c) Split(c, Chr(28) & "MC")(0)).ToArray()
                 Assert.Equal({"Zebra tag p.12: Body end - War (" & Chr(27) & "FUTimes" & Chr(28) & "FU, Daily (2001-05-05), accessed 2002-06-01)", "Apple tag: Second ()"}, Cards)
                 Assert.Contains(vbCrLf & "By Ann" & vbCrLf, File.ReadAllText(Out))
+                ' A brief citation in a group dropped for its empty impact goes with the group alone.
+                Sources(8, 1) = "Cite" : StyleString = "[TAG]{ - [IMPACT] ([SOURCE])}" : FForm3.Export_Main(Out)
+                Assert.Contains(Chr(27) & "MCApple tag" & Chr(28) & "MC", File.ReadAllText(Out))
                 FOptions.IncludeAccess.Checked = False : OutString = "X"
                 FForm3.Export_MunchSource(0)
                 Assert.Equal("X" & Chr(27) & "FUTimes" & Chr(28) & "FU, Daily (2001-05-05)", OutString)
