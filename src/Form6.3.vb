@@ -221,17 +221,18 @@ Partial Public Class Form6
     End Function
 
     ''' <summary>
-    ''' Returns the 1-based position of the first match of Search, or 0 when there is none. TextOut
-    ''' then receives the whole tag from that position through the first "&gt;" after it, or "" when
-    ''' there is no match. TextIn is not changed.
+    ''' Returns the 1-based position of the first match of Search, or 0 when there is none or no
+    ''' "&gt;" follows it. TextOut then receives the whole tag from that position through the first
+    ''' "&gt;" after it, or "" when there is no match. TextIn is not changed.
     ''' </summary>
     Function GetFormattingCode(ByRef TextIn As String, ByVal Search As String, ByRef TextOut As String) As Integer
         GetFormattingCode = InStr(TextIn, Search)
+        If GetFormattingCode <> 0 AndAlso InStr(GetFormattingCode, TextIn, ">", CompareMethod.Binary) = 0 Then GetFormattingCode = 0
         If GetFormattingCode = 0 Then
             TextOut = ""
         Else
-            ' The ">" search is binary and starts at the match, so a tag must be closed by a ">"
-            ' somewhere after its name.
+            ' The ">" search is binary and starts at the match; a name with no ">" after it is
+            ' plain text, not a tag.
             TextOut = Mid(TextIn, GetFormattingCode, InStr(GetFormattingCode, TextIn, ">", CompareMethod.Binary) - GetFormattingCode + 1)
         End If
     End Function

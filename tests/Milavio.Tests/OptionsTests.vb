@@ -195,13 +195,13 @@ Public Class OptionsTests
                                           FForm6.ToCSectionStyle.Text = "Heading"
                                           Modal(Nothing, Sub() FForm6.Button8Click(Nothing, EventArgs.Empty), Sub(d) Press(d, "OK", "Strong"))
                                           FForm6.CharacterBox.Text = "<i>" : FForm6.CharacterBoxLeave(Nothing, EventArgs.Empty)
-                                          FForm6.MarginLeft.Value = 1.25D : FForm6.PageWidth.Value = 5.5D
+                                          FForm6.MarginLeft.Value = 1.25D : FForm6.PageWidth.Value = 5.5D : FForm6.TextBox2.Text = "[PUBLICATION] <size"
                                           FForm6.Button1Click(Nothing, EventArgs.Empty)
                                       End Sub)
                                 Assert.Equal({"Test Style", "Tester", "CITE-compliant"}, {FOptions.StyleList.SelectedItem, FOptions.Style_Author.Text, FOptions.Style_CITE.Text})
                                 Assert.Equal(Chr(27) & "FB" & Chr(27) & "FI" & Chr(27) & "FU" & Chr(27) & "FS[TAG] [BODY]" & Chr(28) & "FS" & Chr(28) & "FU" & Chr(28) & "FI" & Chr(28) & "FB", StyleString)
-                                Assert.Equal({Chr(27) & "FB", " 1.25", " 5.5", "Heading" & Chr(2) & Chr(27) & "FB" & Chr(27) & "JC" & Chr(1), "Strong" & Chr(2) & Chr(27) & "FI" & Chr(1), "Heading"},
-                                             {StyleString_SectionEnd, StyleString_MarginLeft, StyleString_PageWidth, StyleString_Paragraphs, StyleString_Characters, StyleString_TOCSections})
+                                Assert.Equal({Chr(27) & "FB", " 1.25", " 5.5", "Heading" & Chr(2) & Chr(27) & "FB" & Chr(27) & "JC" & Chr(1), "Strong" & Chr(2) & Chr(27) & "FI" & Chr(1), "Heading", "[PUBLICATION] <size"},
+                                             {StyleString_SectionEnd, StyleString_MarginLeft, StyleString_PageWidth, StyleString_Paragraphs, StyleString_Characters, StyleString_TOCSections, StyleString_Source})
                                 ' Edit it again, renamed.
                                 Modal(FForm6, Sub() Click(FOptions.Button4),
                                       Sub(f)
