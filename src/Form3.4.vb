@@ -112,10 +112,10 @@ Partial Public Class Form3
                             OutString = OutString & Format(System.DateTime.FromOADate(FileModDate), DateStyle)
                             If ParagraphOn = True Then BracketCount = BracketCount + Len(Format(System.DateTime.FromOADate(FileModDate), DateStyle))
                         Case "CONTENTS]"
-                            OutString = OutString & Chr(27) & "MI"
-                            ' The length is taken after the "MI" opener, so the passage count
-                            ' below covers only what the contents list adds past that marker.
+                            ' The length is taken before the "MI" opener, so the passage count
+                            ' below covers the opener too, as it does the closer.
                             BracketTmp = Len(OutString)
+                            OutString = OutString & Chr(27) & "MI"
                             Dim tmpCitNum As Integer = 1
                             Dim tmpSectionLevel1 As Integer = 0
                             Dim tmpSectionLevel2 As Integer = 0
