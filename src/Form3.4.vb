@@ -239,7 +239,7 @@ Partial Public Class Form3
                             Next CurrentBracketsLoop
                             ' The default style is restored once after the list when a section or
                             ' card style was applied.
-                            If StyleString_TOCSections <> "(none)" Or StyleString_TOCCards <> "(none)" Then
+                            If StyleString_TOCSections <> "(none)" Or StyleString_TOCSections2 <> "(none)" Or StyleString_TOCSections3 <> "(none)" Or StyleString_TOCCards <> "(none)" Then
                                 OutString = OutString & Chr(27) & "ST" & "$Default"
                             End If
                             ' Closes the MI block opened before the list.
