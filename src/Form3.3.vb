@@ -141,9 +141,9 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
                             Export_FormatAuthors(Sources(9, Val(Evidence.Rows.Item(EvidenceOn).Item(0))))
                         Case "LASTNAMES]"
                             Dim CheckLastNames As String
-                            ' The blank test and the counter use the untrimmed value, while the
-                            ' trimmed value is what gets appended.
-                            CheckLastNames = Export_FormatAuthors_LastNames(Sources(9, Val(Evidence.Rows.Item(EvidenceOn).Item(0))), EvidenceOn)
+                            ' The value is trimmed first, so the blank test and the counter see
+                            ' what gets appended.
+                            CheckLastNames = Trim(Export_FormatAuthors_LastNames(Sources(9, Val(Evidence.Rows.Item(EvidenceOn).Item(0))), EvidenceOn))
                             If CheckLastNames = "" And CheckVariableNull_Flag = True Then CheckVariableNull_Status = True
 
                             OutString = OutString & Trim(CheckLastNames)
