@@ -548,7 +548,7 @@ Partial Public Class Form6
             Strike1.Tag = "active"
             ActiveText.Text = Strings.Left(ActiveText.Text, ActiveText.SelectionStart) + "<strike>" + Mid$(ActiveText.Text, ActiveText.SelectionStart + 1)
             ActiveText.Focus()
-            TextBox1.SelectionLength = 0
+            ActiveText.SelectionLength = 0
             ' 8 is the length of "<strike>".
             ActiveText.SelectionStart = i + 8
         Else
