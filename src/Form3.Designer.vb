@@ -471,7 +471,7 @@ Partial Class Form3
         'SaveFileDialog2
         '
         Me.SaveFileDialog2.FileName = "Untitled"
-        Me.SaveFileDialog2.Filter = "Milavio Export File (*.fsx)|*.fsx|All files|""*.*"
+        Me.SaveFileDialog2.Filter = "Milavio Export File (*.fsx)|*.fsx|All files|*.*"
         Me.SaveFileDialog2.Title = "Export Brief"
         '
         'SystemWideHotkeyComponent1
