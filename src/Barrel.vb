@@ -56,9 +56,9 @@ Public Class Barrel
 			For Each file In mFiles
 				node = parentNode.Nodes.Add(IO.Path.GetFileName(file))
 				node.Tag = "file"
+				Dim FFile As Integer = 0
 				Try
 					Dim NumberOfRecords As Integer = 0
-					Dim FFile As Integer
 					Dim DataLength As Integer = 0
 					Dim tempstr As String = ""
 					Dim tempstr2 As String
@@ -255,6 +255,8 @@ Public Class Barrel
 					Next i
 					FileClose(FFile)
 				Catch
+					If FFile <> 0 Then FileClose(FFile)
+					MsgBox("Unable to read brief " & file & " - file may be corrupt or improperly formatted.", MsgBoxStyle.Critical, "Milavio")
 				End Try
 			Next file
 		End If
