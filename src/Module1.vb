@@ -218,8 +218,8 @@ Module Module1
             ' FilterIndex is 1-based, so 2 preselects the first plugin filter after .fsx.
             FForm3.SaveFileDialog2.FilterIndex = 2
             FEmail.AttachmentFormat.SelectedIndex = 0
-            FPrint.FileFormat.SelectedIndex = 0
-            FBulkExport.FileFormat.SelectedIndex = 0
+            If FPrint.FileFormat.Items.Count > 0 Then FPrint.FileFormat.SelectedIndex = 0
+            If FBulkExport.FileFormat.Items.Count > 0 Then FBulkExport.FileFormat.SelectedIndex = 0
             FBulkExport.saveFileDialog1.FilterIndex = 2
         End If
 

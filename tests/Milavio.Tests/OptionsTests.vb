@@ -86,7 +86,7 @@ Public Class OptionsTests
         Dim Ver As Single = FileVersion, Modified As Boolean = FileModified
         DontActivateStyle = True
         FOptions.StyleList.Items.Clear() : ReDim StyleData(39, 0)
-        FOptions.ThemeName.Items.Clear()
+        FOptions.ThemeName.Items.Clear() : FPrint.FileFormat.Items.Clear() : FBulkExport.FileFormat.Items.Clear()
         Assert.Throws(Of DuplicateNameException)(Sub() Module1.Main())
         DontActivateStyle = False : FileVersion = Ver : FileModified = Modified
         PluginExes = Plugins(0) : PluginExtensions = Plugins(1)
@@ -262,8 +262,16 @@ Public Class OptionsTests
         Fields(4) = "<b>[TAG]</b>"
         WriteStyle("Old 0.2", 0.2F, Fields.Take(7).ToArray())
         WriteStyle("Old 1.2", 1.2F, Fields.Concat({True, "d MMM", "1", "1", "1", "1", "7", "9", "p", "Short numbering", "Heading", "(none)", False, Esc}).ToArray())
+        ' A plugins folder whose plugins export nothing leaves the export lists empty.
+        Dim Plugins As String = RunGet(Function() LaunchDir) & "/Plugins/"
+        File.Move(Plugins & "TextExport.plugin", Plugins & "TextExport.off")
+        File.WriteAllText(Plugins & "Other.plugin", "PLUGINTYPE=IMPORT" & vbCrLf)
+        Try
+            Run(AddressOf ReadStylesAsAStartDoes)
+        Finally
+            File.Delete(Plugins & "Other.plugin") : File.Move(Plugins & "TextExport.off", Plugins & "TextExport.plugin")
+        End Try
         Run(Sub()
-                ReadStylesAsAStartDoes()
                 Dim Old = Column("Old 0.2"), Newer = Column("Old 1.2")
                 Assert.Equal({"f1", "[b][TAG][/b]", "0", "0.75", "8.5", "11", "", "Full numbering", "(none)"}, {Old(0), Old(4), Old(13), Old(15), Old(19), Old(20), Old(21), Old(22), Old(23)})
                 Assert.Equal({"0", "0", "0", "", "[BODY]"}, {Old(33), Old(34), Old(35), Old(36), Old(37)})
