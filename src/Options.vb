@@ -200,9 +200,9 @@ Public Class Options
         If FBarrel.panel1.BackgroundImage IsNot Nothing Then : FBarrel.panel1.BackgroundImage.Dispose() : End If
         If FEmail.panel1.BackgroundImage IsNot Nothing Then : FEmail.panel1.BackgroundImage.Dispose() : End If
         If FPrint.panel1.BackgroundImage IsNot Nothing Then : FPrint.panel1.BackgroundImage.Dispose() : End If
-        If FBulkExport.panel1.BackgroundImage IsNot Nothing Then : FPrint.panel1.BackgroundImage.Dispose() : End If
+        If FBulkExport.panel1.BackgroundImage IsNot Nothing Then : FBulkExport.panel1.BackgroundImage.Dispose() : End If
 
-        If UseTheme.Checked And Len(ThemeName.Text) > 0 Then
+        If UseTheme.Checked And Len(ThemeName.Text) > 0 AndAlso IO.File.Exists(LaunchDir & "/Themes/" & ThemeName.Text & ".jpg") Then
             TitleImage = Image.FromFile(LaunchDir & "/Themes/" & ThemeName.Text & ".jpg")
             FForm1.panel1.BackgroundImage = TitleImage
             FForm3.panel2.BackgroundImage = TitleImage

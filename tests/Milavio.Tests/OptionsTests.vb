@@ -137,6 +137,15 @@ Public Class OptionsTests
                 Assert.Equal(Want, Boxes.Select(Function(b) b.Checked))
                 Assert.Equal(Texts.Select(Function(t) t.Name), Texts.Select(Function(t) t.Text))
                 Assert.Equal(WantValues, Values())
+                ' A theme whose picture is gone by the next OK shows none.
+                Dim Pic As String = LaunchDir & "/Themes/Blank.jpg"
+                File.Move(Pic, Pic & ".off")
+                Try
+                    FOptions.SavePrefs()
+                Finally
+                    File.Move(Pic & ".off", Pic)
+                End Try
+                Assert.Null(FForm3.panel2.BackgroundImage)
             End Sub)
     End Sub
 
