@@ -446,6 +446,8 @@ Public Class Options
         FForm6.TextBox12.Text = ""
         FForm6.TextBox13.Text = ""
         FForm6.TextBox14.Text = ""
+        FForm6.textBox15.Text = ""
+        FForm6.textBox16.Text = ""
         FForm6.ScanDates.Checked = False
         FForm6.DateOutStyle.Text = ""
         FForm6.MarginLeft.Value = 0.75

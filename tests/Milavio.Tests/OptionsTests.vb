@@ -205,6 +205,7 @@ Public Class OptionsTests
                                           Modal(Nothing, Sub() FForm6.Button8Click(Nothing, EventArgs.Empty), Sub(d) Press(d, "OK", "Strong"))
                                           FForm6.CharacterBox.Text = "<i>" : FForm6.CharacterBoxLeave(Nothing, EventArgs.Empty)
                                           FForm6.MarginLeft.Value = 1.25D : FForm6.PageWidth.Value = 5.5D
+                                          FForm6.textBox15.Text = "<u>" : FForm6.textBox16.Text = "<i>"
                                           FForm6.Button1Click(Nothing, EventArgs.Empty)
                                       End Sub)
                                 Assert.Equal({"Test Style", "Tester", "CITE-compliant"}, {FOptions.StyleList.SelectedItem, FOptions.Style_Author.Text, FOptions.Style_CITE.Text})
@@ -221,6 +222,12 @@ Public Class OptionsTests
                                       End Sub)
                                 Assert.Equal("Test Style 2", FOptions.StyleList.SelectedItem)
                                 Assert.Equal(" 8.25", StyleString_PageHeight)
+                                ' New Style after it starts blank.
+                                Modal(FForm6, Sub() Click(FOptions.Button5),
+                                      Sub(f)
+                                          Assert.Equal({"", ""}, {FForm6.textBox15.Text, FForm6.textBox16.Text})
+                                          FForm6.Button2Click(Nothing, EventArgs.Empty)
+                                      End Sub)
                                 Saved = Column("Test Style 2")
                                 FOptions.Button3.PerformClick()
                             End Sub)
