@@ -86,7 +86,7 @@ Public Class OptionsTests
         Dim Ver As Single = FileVersion, Modified As Boolean = FileModified
         DontActivateStyle = True
         FOptions.StyleList.Items.Clear() : ReDim StyleData(39, 0)
-        FOptions.ThemeName.Items.Clear()
+        FOptions.ThemeName.Items.Clear() : FPrint.FileFormat.Items.Clear() : FBulkExport.FileFormat.Items.Clear()
         Assert.Throws(Of DuplicateNameException)(Sub() Module1.Main())
         DontActivateStyle = False : FileVersion = Ver : FileModified = Modified
         PluginExes = Plugins(0) : PluginExtensions = Plugins(1)
@@ -137,6 +137,15 @@ Public Class OptionsTests
                 Assert.Equal(Want, Boxes.Select(Function(b) b.Checked))
                 Assert.Equal(Texts.Select(Function(t) t.Name), Texts.Select(Function(t) t.Text))
                 Assert.Equal(WantValues, Values())
+                ' A theme whose picture is gone by the next OK shows none.
+                Dim Pic As String = LaunchDir & "/Themes/Blank.jpg"
+                File.Move(Pic, Pic & ".off")
+                Try
+                    FOptions.SavePrefs()
+                Finally
+                    File.Move(Pic & ".off", Pic)
+                End Try
+                Assert.Null(FForm3.panel2.BackgroundImage)
             End Sub)
     End Sub
 
@@ -196,6 +205,7 @@ Public Class OptionsTests
                                           Modal(Nothing, Sub() FForm6.Button8Click(Nothing, EventArgs.Empty), Sub(d) Press(d, "OK", "Strong"))
                                           FForm6.CharacterBox.Text = "<i>" : FForm6.CharacterBoxLeave(Nothing, EventArgs.Empty)
                                           FForm6.MarginLeft.Value = 1.25D : FForm6.PageWidth.Value = 5.5D : FForm6.TextBox2.Text = "[PUBLICATION] <size"
+                                          FForm6.textBox15.Text = "<u>" : FForm6.textBox16.Text = "<i>"
                                           FForm6.Button1Click(Nothing, EventArgs.Empty)
                                       End Sub)
                                 Assert.Equal({"Test Style", "Tester", "CITE-compliant"}, {FOptions.StyleList.SelectedItem, FOptions.Style_Author.Text, FOptions.Style_CITE.Text})
@@ -212,6 +222,12 @@ Public Class OptionsTests
                                       End Sub)
                                 Assert.Equal("Test Style 2", FOptions.StyleList.SelectedItem)
                                 Assert.Equal(" 8.25", StyleString_PageHeight)
+                                ' New Style after it starts blank.
+                                Modal(FForm6, Sub() Click(FOptions.Button5),
+                                      Sub(f)
+                                          Assert.Equal({"", ""}, {FForm6.textBox15.Text, FForm6.textBox16.Text})
+                                          FForm6.Button2Click(Nothing, EventArgs.Empty)
+                                      End Sub)
                                 Saved = Column("Test Style 2")
                                 FOptions.Button3.PerformClick()
                             End Sub)
@@ -262,8 +278,16 @@ Public Class OptionsTests
         Fields(4) = "<b>[TAG]</b>"
         WriteStyle("Old 0.2", 0.2F, Fields.Take(7).ToArray())
         WriteStyle("Old 1.2", 1.2F, Fields.Concat({True, "d MMM", "1", "1", "1", "1", "7", "9", "p", "Short numbering", "Heading", "(none)", False, Esc}).ToArray())
+        ' A plugins folder whose plugins export nothing leaves the export lists empty.
+        Dim Plugins As String = RunGet(Function() LaunchDir) & "/Plugins/"
+        File.Move(Plugins & "TextExport.plugin", Plugins & "TextExport.off")
+        File.WriteAllText(Plugins & "Other.plugin", "PLUGINTYPE=IMPORT" & vbCrLf)
+        Try
+            Run(AddressOf ReadStylesAsAStartDoes)
+        Finally
+            File.Delete(Plugins & "Other.plugin") : File.Move(Plugins & "TextExport.off", Plugins & "TextExport.plugin")
+        End Try
         Run(Sub()
-                ReadStylesAsAStartDoes()
                 Dim Old = Column("Old 0.2"), Newer = Column("Old 1.2")
                 Assert.Equal({"f1", "[b][TAG][/b]", "0", "0.75", "8.5", "11", "", "Full numbering", "(none)"}, {Old(0), Old(4), Old(13), Old(15), Old(19), Old(20), Old(21), Old(22), Old(23)})
                 Assert.Equal({"0", "0", "0", "", "[BODY]"}, {Old(33), Old(34), Old(35), Old(36), Old(37)})
