@@ -13,8 +13,9 @@ Partial Public Class Form3
                     Mid$(StringIn, tmpParsePos, 1) = Chr(CInt(Val("&H" & Mid(StringIn, tmpParsePos + 1, 2))))
                     StringIn = Strings.Left(StringIn, tmpParsePos) & Mid(StringIn, tmpParsePos + 3)
                 Case "â"
+                    ' An "â" before a pair ConvertUnicode does not list is a letter; it and the pair stay.
                     Mid$(StringIn, tmpParsePos, 1) = ConvertUnicode(Mid(StringIn, tmpParsePos + 1, 2))
-                    StringIn = Strings.Left(StringIn, tmpParsePos) & Mid(StringIn, tmpParsePos + 3)
+                    If ConvertUnicode(Mid(StringIn, tmpParsePos + 1, 2)) <> "" Then StringIn = Strings.Left(StringIn, tmpParsePos) & Mid(StringIn, tmpParsePos + 3)
             End Select
         Next
 
@@ -29,7 +30,8 @@ Partial Public Class Form3
 
         tmpParsePos = 1
         Do Until tmpParsePos > Len(StringIn)
-            If Mid(StringIn, tmpParsePos, 1) = " " Then Mid$(StringIn, tmpParsePos, 1) = "+"
+            ' A space becomes "+" and needs no further check, so a typed "+" is the one encoded below.
+            If Mid(StringIn, tmpParsePos, 1) = " " Then Mid$(StringIn, tmpParsePos, 1) = "+" : tmpParsePos = tmpParsePos + 1 : Continue Do
             ' Windows-1252 curly quotes (147, 148) and dash (151) are turned into ASCII before the
             ' reserved-character check below. A replaced quote is therefore percent-encoded in the
             ' same pass.
@@ -41,7 +43,7 @@ Partial Public Class Form3
                     Case Chr(151) : Mid$(StringIn, tmpParsePos) = "-"
                 End Select
             End If
-            If InStr("%<>,&?'" & vbCrLf & """", Mid(StringIn, tmpParsePos, 1)) Then
+            If InStr("%<>,&?'+" & vbCrLf & """", Mid(StringIn, tmpParsePos, 1)) Then
                 tmpParseString = Hex(Asc(Mid(StringIn, tmpParsePos, 1)))
                 ' Hex gives a single digit below 16, so CR (13) becomes "0D", not "D".
                 If Len(tmpParseString) < 2 Then tmpParseString = "0" & tmpParseString
@@ -89,7 +91,7 @@ Partial Public Class Form3
             Next
         End If
         For tmpParsePos = 1 To Len(tmpStringCopy)
-            If Mid(tmpStringCopy, tmpParsePos, 1) = "â" Then
+            If Mid(tmpStringCopy, tmpParsePos, 1) = "â" AndAlso ConvertUnicode(Mid(tmpStringCopy, tmpParsePos + 1, 2)) <> "" Then
                 Mid$(tmpStringCopy, tmpParsePos, 1) = ConvertUnicode(Mid(tmpStringCopy, tmpParsePos + 1, 2))
                 tmpStringCopy = Strings.Left(tmpStringCopy, tmpParsePos) & Mid(tmpStringCopy, tmpParsePos + 3)
             End If
@@ -98,7 +100,6 @@ Partial Public Class Form3
         tmpStringCopy = Replace(tmpStringCopy, "&#34;", """")
         tmpStringCopy = Replace(tmpStringCopy, "&#62;", ">")
         tmpStringCopy = Replace(tmpStringCopy, "&#60;", "<")
-        tmpStringCopy = Replace(tmpStringCopy, "&#38;", "&")
         tmpStringCopy = Replace(tmpStringCopy, "&#10;", vbLf)
         tmpStringCopy = Replace(tmpStringCopy, "&apos;", "'")
         tmpStringCopy = Replace(tmpStringCopy, "&quot;", """")
@@ -113,9 +114,12 @@ Partial Public Class Form3
                 If tmpParsePos = 0 Then Exit For
                 tmpImageString = Mid(tmpStringCopy, tmpParsePos, InStr(tmpParsePos, tmpStringCopy, ";") - tmpParsePos + 1)
                 tmpCharCode = CInt(Val(Mid(tmpImageString, 3)))
-                tmpStringCopy = Mid(tmpStringCopy, 1, tmpParsePos - 1) & Chr(tmpCharCode) & Mid(tmpStringCopy, tmpParsePos + Len(tmpImageString))
+                If tmpCharCode <> 38 Then tmpStringCopy = Mid(tmpStringCopy, 1, tmpParsePos - 1) & Chr(tmpCharCode) & Mid(tmpStringCopy, tmpParsePos + Len(tmpImageString))
             Next
         End If
+        ' "&#38;" is decoded last of all, so a typed "&lt;" or "&#60;" (saved as "&#38;lt;" or
+        ' "&#38;#60;") stays as typed and is not decoded a second time.
+        tmpStringCopy = Replace(tmpStringCopy, "&#38;", "&")
 
         Return tmpStringCopy
 
@@ -145,7 +149,10 @@ Partial Public Class Form3
             For tmpParsePos = 1 To Len(tmpStringCopy)
                 tmpParsePos = InStr(tmpParsePos, tmpStringCopy, "&#60;img")
                 If tmpParsePos = 0 Then Exit For
+                If InStr(tmpParsePos, tmpStringCopy, "&#62;") = 0 Then Exit For
                 tmpReplaceString = Mid(tmpStringCopy, tmpParsePos, InStr(tmpParsePos, tmpStringCopy, "&#62;") - tmpParsePos + 5)
+                ' Only digits between "<img" and ">" make a placeholder; other text typed after "<img" stays.
+                If Len(tmpReplaceString) = 13 Or Mid(tmpReplaceString, 9, Len(tmpReplaceString) - 13) Like "*[!0-9]*" Then Continue For
                 tmpReplaceInteger = CInt(Val(Mid(tmpReplaceString, 9)))
                 tmpStringCopy = Mid(tmpStringCopy, 1, tmpParsePos - 1) & "<image data=" & StrToHex(Images(tmpReplaceInteger)) & ">" & Mid(tmpStringCopy, tmpParsePos + Len(tmpReplaceString))
             Next
@@ -162,7 +169,7 @@ Partial Public Class Form3
         Select Case CharIn
             Case "€™" : Return "'"
             Case "€˜" : Return "'"
-            Case "€" & Chr(147) : Return "'"
+            Case "€" & Chr(147) : Return "-"
             Case "€" & ChrW(157) : Return """"
             Case "€œ" : Return """"
             Case "€" & Chr(148) : Return "-"

@@ -50,6 +50,8 @@ Public Class BriefFileTests
         Run(Sub()
                 For Each Ext As String In {".brf", ".xBrief", ".obf"}
                     MakeBrief()
+                    ' Text typed with "+", an "â" and an entity's text.
+                    Evidence.Rows(1)(2) &= " 1+1 château &lt; <imgur> <img"
                     FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
                     FForm3.SaveFile()
                 Next
@@ -66,7 +68,7 @@ Public Class BriefFileTests
                     Assert.Equal("brief - Milavio", FForm3.Text)
                     ' An .xBrief holds cards only; it makes a header of each card's category.
                     Dim Card As DataRow = Evidence.Select("Tagline = 'Cards win'").Single()
-                    Assert.Equal("The <b>evidence</b> text", Card(2))
+                    Assert.Equal("The <b>evidence</b> text 1+1 château &lt; <imgur> <img", Card(2))
                     Assert.Equal("Growth", Card(6))
                     Assert.Equal("The Article", Sources(2, Val(Card(0))))
                     Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
