@@ -50,12 +50,16 @@ Public Class BriefFileTests
         Run(Sub()
                 For Each Ext As String In {".brf", ".xBrief", ".obf"}
                     MakeBrief()
-                    ' Text typed with "+", an "â" and an entity's text.
-                    Evidence.Rows(1)(2) &= " 1+1 château &lt; <imgur> <img"
+                    ' Fields typed with "&", "<", "+", an "â" and an entity's text.
+                    Dim Typed As DataRow = Evidence.Rows(1)
+                    Typed(1) = "Cards & <win>" : Typed(2) &= " 1+1 château &lt; <imgur> <img" : Typed(3) = "Econ & <trade>" : Typed(6) = "Growth & <jobs>"
+                    Sources(2, Val(Typed(0))) &= " & <more>" : Sources(6, Val(Typed(0))) = "Q&A <weekly>" : Sources(7, Val(Typed(0))) = "Vol 3 + 4"
+                    FileAuthor = "Ann & <Bo>" : FileClub = "A+B" : FileRegion = "<North>"
                     FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
                     FForm3.SaveFile()
                 Next
             End Sub)
+        Xml.Linq.XDocument.Load(Path.Combine(Folder, "brief.xBrief"))
         For Each Ext As String In {".xBrief", ".obf", ".brf"}
             Run(Sub()
                     FileModified = False
@@ -67,10 +71,11 @@ Public Class BriefFileTests
                     Assert.Equal(Path.Combine(Folder, "brief" & Ext), FForm3.SaveFileDialog1.FileName)
                     Assert.Equal("brief - Milavio", FForm3.Text)
                     ' An .xBrief holds cards only; it makes a header of each card's category.
-                    Dim Card As DataRow = Evidence.Select("Tagline = 'Cards win'").Single()
+                    Dim Card As DataRow = Evidence.Select("Tagline = 'Cards & <win>'").Single()
                     Assert.Equal("The <b>evidence</b> text 1+1 château &lt; <imgur> <img", Card(2))
-                    Assert.Equal("Growth", Card(6))
-                    Assert.Equal("The Article", Sources(2, Val(Card(0))))
+                    Assert.Equal({"Econ & <trade>", "Growth & <jobs>"}, {Card(3), Card(6)})
+                    Assert.Equal({"The Article & <more>", "Q&A <weekly>", "Vol 3 + 4"}, {Sources(2, Val(Card(0))), Sources(6, Val(Card(0))), Sources(7, Val(Card(0)))})
+                    Assert.Equal({"Ann & <Bo>", "A+B", "<North>"}, {FileAuthor, FileClub, FileRegion})
                     Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
                     Assert.Equal(#5/1/2020#, CDate(Sources(4, Val(Card(0)))))
                     If Ext <> ".xBrief" Then
