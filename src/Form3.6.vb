@@ -27,9 +27,9 @@ Partial Public Class Form3
         FileModDate = Date.Now.ToOADate()
         ' FormalName, written below, is the new file's name: Dir drops the folder path.
         BriefName = Dir(SaveFileDialog1.FileName)
-        ' Strips the last seven characters, which fits a seven-character extension such as
-        ' ".xBrief". For example, "Topic.xBrief" becomes "Topic".
-        BriefName = Strings.Left(BriefName, Len(BriefName) - 7)
+        ' Strips the extension from its last dot, ".xBrief" or ".xbr". For example, "Topic.xBrief"
+        ' becomes "Topic".
+        BriefName = Strings.Left(BriefName, InStrRev(BriefName, ".") - 1)
 
         PrintLine(1, CStr("<xBrief>"))
             PrintLine(1, CStr("  <Metadata ID=""0"">"))

@@ -100,6 +100,7 @@ Public Class BriefFileTests
                 MakeBrief()
                 SaveAs(Path.Combine(Folder, "x.brf"))
                 Assert.Contains("<FormalName>y</FormalName>", SaveAs(Path.Combine(Folder, "y.xBrief")))
+                Assert.Contains("<FormalName>w</FormalName>", SaveAs(Path.Combine(Folder, "w.xbr")))
                 Assert.Contains("<title>z</title>", SaveAs(Path.Combine(Folder, "z.obf")))
             End Sub)
     End Sub
