@@ -34,10 +34,10 @@ Partial Public Class Form3
         PrintLine(1, CStr("<xBrief>"))
             PrintLine(1, CStr("  <Metadata ID=""0"">"))
                 PrintLine(1, CStr("    <Version>1.5</Version>"))
-                PrintLine(1, CStr("    <FormalName>" & ParseESEv_Out(BriefName) & "</FormalName>"))
-                PrintLine(1, CStr("    <Author>" & ParseESEv_Out(Trim(FileAuthor)) & "</Author>"))
-                PrintLine(1, CStr("    <Club>" & ParseESEv_Out(Trim(FileClub)) & "</Club>"))
-                PrintLine(1, CStr("    <Region>" & ParseESEv_Out(Trim(FileRegion)) & "</Region>"))
+                PrintLine(1, CStr("    <FormalName>" & System.Security.SecurityElement.Escape(BriefName) & "</FormalName>"))
+                PrintLine(1, CStr("    <Author>" & System.Security.SecurityElement.Escape(Trim(FileAuthor)) & "</Author>"))
+                PrintLine(1, CStr("    <Club>" & System.Security.SecurityElement.Escape(Trim(FileClub)) & "</Club>"))
+                PrintLine(1, CStr("    <Region>" & System.Security.SecurityElement.Escape(Trim(FileRegion)) & "</Region>"))
                 PrintLine(1, CStr("    <IsAff>"))
                 PrintLine(1, CStr("    </IsAff>"))
                 PrintLine(1, CStr("    <Comments>"))
@@ -78,7 +78,7 @@ Partial Public Class Form3
                 PrintLine(1, CStr("        <SOURCE_TYPE>FIELDS</SOURCE_TYPE>"))
                 ' Row 2 supplies both SOURCE_NAME and SOURCE_TITLE.
                 If Trim(Sources(2, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_NAME>" & ParseESEv_Out(Sources(2, i)) & "</SOURCE_NAME>"))
+                    PrintLine(1, CStr("        <SOURCE_NAME>" & System.Security.SecurityElement.Escape(Sources(2, i)) & "</SOURCE_NAME>"))
                 Else
                     PrintLine(1, CStr("        <SOURCE_NAME>(unknown)</SOURCE_NAME>"))
                 End If
@@ -88,7 +88,7 @@ Partial Public Class Form3
                     PrintLine(1, CStr("        <SOURCE_URL />"))
                 End If
                 If Trim(Sources(2, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_TITLE>" & ParseESEv_Out(Sources(2, i)) & "</SOURCE_TITLE>"))
+                    PrintLine(1, CStr("        <SOURCE_TITLE>" & System.Security.SecurityElement.Escape(Sources(2, i)) & "</SOURCE_TITLE>"))
                 Else
                     PrintLine(1, CStr("        <SOURCE_TITLE />"))
                 End If
@@ -105,13 +105,13 @@ Partial Public Class Form3
                     PrintLine(1, CStr("        <SOURCE_CREDENTIALS />"))
                 End If
                 If Trim(Sources(6, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_PUBLICATION>" & ParseESEv_Out(Sources(6, i)) & "</SOURCE_PUBLICATION>"))
+                    PrintLine(1, CStr("        <SOURCE_PUBLICATION>" & System.Security.SecurityElement.Escape(Sources(6, i)) & "</SOURCE_PUBLICATION>"))
                 Else
                     PrintLine(1, CStr("        <SOURCE_PUBLICATION />"))
                 End If
                 PrintLine(1, CStr("        <SOURCE_PAGE />"))
                 If Trim(Sources(7, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_ID>" & ParseESEv_Out(Sources(7, i)) & "</SOURCE_ID>"))
+                    PrintLine(1, CStr("        <SOURCE_ID>" & System.Security.SecurityElement.Escape(Sources(7, i)) & "</SOURCE_ID>"))
                 Else
                     PrintLine(1, CStr("        <SOURCE_ID />"))
                 End If
@@ -138,7 +138,7 @@ Partial Public Class Form3
                         PrintLine(1, CStr("        <SOURCE_ID />"))
                     End If
                     If Evidence.Rows(i)(1) <> "" Then
-                        PrintLine(1, "        <TAG>" + ParseESEv_Out(Evidence.Rows(i)(1)) + "</TAG>")
+                        PrintLine(1, "        <TAG>" + System.Security.SecurityElement.Escape(Evidence.Rows(i)(1)) + "</TAG>")
                     Else
                         PrintLine(1, CStr("        <TAG />"))
                     End If
@@ -149,12 +149,12 @@ Partial Public Class Form3
                         PrintLine(1, CStr("        <EVIDENCE />"))
                     End If
                     If Evidence.Rows(i)(6) <> "" Then
-                        PrintLine(1, "        <IMPACT>" + ParseESEv_Out(Evidence.Rows(i)(6)) + "</IMPACT>")
+                        PrintLine(1, "        <IMPACT>" + System.Security.SecurityElement.Escape(Evidence.Rows(i)(6)) + "</IMPACT>")
                     Else
                         PrintLine(1, CStr("        <IMPACT />"))
                     End If
                     If Evidence.Rows(i)(3) <> "" Then
-                        PrintLine(1, "        <CATEGORY>" + ParseESEv_Out(Evidence.Rows(i)(3)) + "</CATEGORY>")
+                        PrintLine(1, "        <CATEGORY>" + System.Security.SecurityElement.Escape(Evidence.Rows(i)(3)) + "</CATEGORY>")
                     Else
                         PrintLine(1, CStr("        <CATEGORY />"))
                     End If

@@ -76,13 +76,13 @@ Partial Public Class Form3
 
                         Select Case WhatXMLTag(temp)
                             Case "AUTHOR"
-                                FileAuthor = Trim(ParseESEv_In(BetweenTags(temp)))
+                                FileAuthor = Trim(System.Net.WebUtility.HtmlDecode(BetweenTags(temp)))
                                 If FileAuthor = "" Then FileAuthor = FOptions.Personal_Name.Text
                             Case "CLUB"
-                                FileClub = Trim(ParseESEv_In(BetweenTags(temp)))
+                                FileClub = Trim(System.Net.WebUtility.HtmlDecode(BetweenTags(temp)))
                                 If FileClub = "" Then FileClub = FOptions.Personal_Club.Text
                             Case "REGION"
-                                FileRegion = Trim(ParseESEv_In(BetweenTags(temp)))
+                                FileRegion = Trim(System.Net.WebUtility.HtmlDecode(BetweenTags(temp)))
                                 If FileRegion = "" Then FileRegion = FOptions.Personal_Region.Text
                             Case "/METADATA"
                                 Exit Do
@@ -135,7 +135,7 @@ Partial Public Class Form3
                                             ' The 128 spaces push the source number out of sight.
                                             ' Trim removes the leading space that Str puts before
                                             ' a positive number.
-                                            FForm1.ComboBox1.Items.Add(ParseESEv_In(tname) & Space(128) & Trim(Str(AuthNum)))
+                                            FForm1.ComboBox1.Items.Add(System.Net.WebUtility.HtmlDecode(tname) & Space(128) & Trim(Str(AuthNum)))
 
                                             ' A "+++" name holds the author before the first "*"
                                             ' and the rest after it, minus its last 4 characters.
@@ -156,7 +156,7 @@ Partial Public Class Form3
                                             Sources(1, AuthNum) = ParseESEv_In(BetweenTags(temp))
 
                                         Case "SOURCE_TITLE"
-                                            Sources(2, AuthNum) = ParseESEv_In(BetweenTags(temp))
+                                            Sources(2, AuthNum) = System.Net.WebUtility.HtmlDecode(BetweenTags(temp))
 
                                         Case "SOURCE_SUBTITLE"
                                             tsubtitle = BetweenTags(temp)
@@ -171,10 +171,10 @@ Partial Public Class Form3
                                             Sources(4, AuthNum) = ParseESDate_In(BetweenTags(temp))
 
                                         Case "SOURCE_PUBLICATION"
-                                            Sources(6, AuthNum) = ParseESEv_In(BetweenTags(temp))
+                                            Sources(6, AuthNum) = System.Net.WebUtility.HtmlDecode(BetweenTags(temp))
 
                                         Case "SOURCE_ID"
-                                            Sources(7, AuthNum) = ParseESEv_In(BetweenTags(temp))
+                                            Sources(7, AuthNum) = System.Net.WebUtility.HtmlDecode(BetweenTags(temp))
 
                                         Case "SOURCE_CREDENTIALS"
                                             temp2 = ParseESEv_In(BetweenTags(temp))
@@ -209,13 +209,13 @@ Partial Public Class Form3
                                         Case "SOURCE_ID"
                                             EvidenceBackCode(0) = Trim(Str(Val(BetweenTags(temp) + 1)))
                                         Case "TAG"
-                                            EvidenceBackCode(1) = ParseESEv_In(BetweenTags(temp))
+                                            EvidenceBackCode(1) = System.Net.WebUtility.HtmlDecode(BetweenTags(temp))
                                         Case "EVIDENCE"
                                             EvidenceBackCode(2) = ParseESEv_In(BetweenTags(temp))
                                         Case "CATEGORY"
-                                            EvidenceBackCode(3) = ParseESEv_In(BetweenTags(temp))
+                                            EvidenceBackCode(3) = System.Net.WebUtility.HtmlDecode(BetweenTags(temp))
                                         Case "IMPACT"
-                                            EvidenceBackCode(6) = ParseESEv_In(BetweenTags(temp))
+                                            EvidenceBackCode(6) = System.Net.WebUtility.HtmlDecode(BetweenTags(temp))
                                             ' The impact is listed only when it is non-empty and
                                             ' IsImpactPresent returns True for the trimmed text.
                                             If Trim(EvidenceBackCode(6)) <> "" And IsImpactPresent(Trim(EvidenceBackCode(6))) Then
