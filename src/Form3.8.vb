@@ -38,7 +38,7 @@ Partial Public Class Form3
         If (InStr(UCase(OpenFileDialog1.FileName), ".XBR")) And (UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 7)) = ".XBRIEF" Or UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 4)) = ".XBR") Then
             SaveFileDialog1.FileName = OpenFileDialog1.FileName
             BriefName = Dir(SaveFileDialog1.FileName)
-            BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 7)
+            BriefName = Microsoft.VisualBasic.Left(BriefName, InStrRev(UCase(BriefName), ".XBR") - 1)
 
             Load_xBrief(ShowFile)
             Exit Sub

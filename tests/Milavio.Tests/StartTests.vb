@@ -48,13 +48,13 @@ Public Class BriefFileTests
     Public Sub ABriefSavedAndOpenedInEachFormatKeepsItsCards()
         Dim Folder As String = NewFolder("formats")
         Run(Sub()
-                For Each Ext As String In {".brf", ".xBrief", ".obf"}
+                For Each Ext As String In {".brf", ".xBrief", ".obf", ".xbr"}
                     MakeBrief()
                     FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "brief" & Ext)
                     FForm3.SaveFile()
                 Next
             End Sub)
-        For Each Ext As String In {".xBrief", ".obf", ".brf"}
+        For Each Ext As String In {".xBrief", ".obf", ".brf", ".xbr"}
             Run(Sub()
                     FileModified = False
                     FForm3.NewFile()
@@ -64,14 +64,14 @@ Public Class BriefFileTests
                     ' Save goes back to the file opened, under its name.
                     Assert.Equal(Path.Combine(Folder, "brief" & Ext), FForm3.SaveFileDialog1.FileName)
                     Assert.Equal("brief - Milavio", FForm3.Text)
-                    ' An .xBrief holds cards only; it makes a header of each card's category.
+                    ' An .xBrief (or .xbr) holds cards only; it makes a header of each card's category.
                     Dim Card As DataRow = Evidence.Select("Tagline = 'Cards win'").Single()
                     Assert.Equal("The <b>evidence</b> text", Card(2))
                     Assert.Equal("Growth", Card(6))
                     Assert.Equal("The Article", Sources(2, Val(Card(0))))
                     Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
                     Assert.Equal(#5/1/2020#, CDate(Sources(4, Val(Card(0)))))
-                    If Ext <> ".xBrief" Then
+                    If Ext <> ".xBrief" And Ext <> ".xbr" Then
                         Assert.Equal({"HEAD", "First section"}, {Evidence.Rows(0)(0), Evidence.Rows(0)(2)})
                         Assert.Equal({"TEXT", "A text block"}, {Evidence.Rows(2)(0), Evidence.Rows(2)(2)})
                         Assert.Equal({"3", "12", "Short"}, {Card(4), Card(5), Card(7)})
