@@ -343,6 +343,8 @@ NextCandidate:
         Dim TagNameSTR As String = "!BRIEF !BODY !CARD !SOURCE !METADATA !AUTHOR !EXPORTER !SPECIAL "
         Dim LineIn As String, AllIn As String = "", CurTag As String = ""
         LineIn = ""
+        ' Past the end there is no next tag; like LineInput, this then throws.
+        If EOF(FileNum) Then Throw New IO.EndOfStreamException()
         Do Until EOF(FileNum)
             LineIn = LTrim(LineInput(FileNum))
 

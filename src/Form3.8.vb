@@ -40,13 +40,24 @@ Partial Public Class Form3
             BriefName = Dir(SaveFileDialog1.FileName)
             BriefName = Microsoft.VisualBasic.Left(BriefName, InStrRev(UCase(BriefName), ".XBR") - 1)
 
-            Load_xBrief(ShowFile)
+            Try
+                Load_xBrief(ShowFile)
+            Catch ex As EndOfStreamException
+                ' An empty file, or one that ends before its closing tags, is not a brief either.
+                MsgBox("The file you selected is not a valid Evidence Scribe brief, or is corrupted.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Error")
+                FileClose(1)
+            End Try
             Exit Sub
         ElseIf UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 4)) = ".OBF" Then
             SaveFileDialog1.FileName = OpenFileDialog1.FileName
             BriefName = Dir(SaveFileDialog1.FileName)
             BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
-            Load_OpenBrief(ShowFile)
+            Try
+                Load_OpenBrief(ShowFile)
+            Catch ex As EndOfStreamException
+                MsgBox("The file you selected is not a valid Open Brief file, or is corrupted.", MsgBoxStyle.Exclamation, "Error")
+                FileClose(1)
+            End Try
             Exit Sub
         End If
         ' File number 1 is closed first so FileOpen can reuse it.

@@ -80,6 +80,36 @@ Public Class BriefFileTests
         Next
     End Sub
 
+    ''' <summary>An empty brief, or one cut short before a closing tag, is reported as invalid: no hang, file 1 closed.</summary>
+    <Fact>
+    Public Sub AnEmptyOrCutShortBriefOfEachFormatIsReportedInvalid()
+        Dim Folder As String = NewFolder("cut")
+        Run(Sub()
+                For Each Ext As String In {".brf", ".xBrief", ".obf"}
+                    MakeBrief()
+                    FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "whole" & Ext)
+                    FForm3.SaveFile()
+                    Dim Whole As Byte() = File.ReadAllBytes(Path.Combine(Folder, "whole" & Ext))
+                    Dim Cut As Integer = If(Ext = ".brf", Whole.Length \ 2, Text.Encoding.ASCII.GetString(Whole).IndexOf(If(Ext = ".obf", "</card>", "</Sources>")))
+                    File.WriteAllBytes(Path.Combine(Folder, "cut" & Ext), Whole.Take(Cut).ToArray())
+                    File.WriteAllText(Path.Combine(Folder, "empty" & Ext), "")
+                Next
+                File.WriteAllText(Path.Combine(Folder, "xml.obf"), "<?xml version=""1.0""?>" & vbCrLf)
+            End Sub)
+        For Each Name As String In {"cut.brf", "cut.xBrief", "cut.obf", "empty.brf", "empty.xBrief", "empty.obf", "xml.obf"}
+            Run(Sub()
+                    Dim Caption As String = ""
+                    FForm3.OpenFileDialog1.FileName = Path.Combine(Folder, Name)
+                    OptionsTests.Modal(Nothing, Sub() FForm3.LoadFile(True), Sub(d)
+                                                                                Caption = d.Text
+                                                                                OptionsTests.Press(d, "OK")
+                                                                            End Sub)
+                    Assert.Equal(Name & ": Error", Name & ": " & Caption)
+                    Assert.Equal(1, FreeFile())
+                End Sub, 20)
+        Next
+    End Sub
+
     ''' <summary>File > Save As into the folder, as the user names the file; returns what it wrote.</summary>
     Private Shared Function SaveAs(ByVal file As String) As String
         OptionsTests.Modal(Nothing, Sub() FForm3.SaveAsToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) BriefTreeTests.Choose(d, file, "Save"))
