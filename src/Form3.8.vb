@@ -82,10 +82,10 @@ Partial Public Class Form3
             FileClose(1)
             Exit Sub
         End If
-        FileGet(1, FileVersion)
-        If FileVersion < FSVersion And FOptions.WarnVersion.Checked Then MsgBox("The file you selected was saved using an older version of Milavio (" & Format(FileVersion, "0.0#") & "). If you change it, you may not be able to open it with the original version. (The file will continue to load.)", MsgBoxStyle.Information, "Alert")
-        If FileVersion > FSVersion Then MsgBox("The file you selected was saved using a newer version of Milavio (" & Format(FileVersion, "0.0#") & "). You may not be able to correctly read it with this version; to avoid any problems, upgrade your version of Milavio. (Milavio will try to continue loading the file.)", MsgBoxStyle.Information, "Alert")
         Try
+            FileGet(1, FileVersion)
+            If FileVersion < FSVersion And FOptions.WarnVersion.Checked Then MsgBox("The file you selected was saved using an older version of Milavio (" & Format(FileVersion, "0.0#") & "). If you change it, you may not be able to open it with the original version. (The file will continue to load.)", MsgBoxStyle.Information, "Alert")
+            If FileVersion > FSVersion Then MsgBox("The file you selected was saved using a newer version of Milavio (" & Format(FileVersion, "0.0#") & "). You may not be able to correctly read it with this version; to avoid any problems, upgrade your version of Milavio. (Milavio will try to continue loading the file.)", MsgBoxStyle.Information, "Alert")
             FileGet(1, FileModDate)
             FileGet(1, DumNum)
             ' Every text field is stored as a length followed by that many bytes. The buffer is
@@ -295,7 +295,7 @@ Partial Public Class Form3
                 ReDim Images(0)
                 ReDim ImagesWMF(0)
             End If
-        Catch ex As InvalidDataException
+        Catch ex As Exception When TypeOf ex Is InvalidDataException OrElse TypeOf ex Is EndOfStreamException
             MsgBox("The file you selected is not a valid Milavio brief, or is corrupted.", MsgBoxStyle.Exclamation, "Error")
             FileClose(1)
             Exit Sub

@@ -80,7 +80,7 @@ Public Class BriefFileTests
         Next
     End Sub
 
-    ''' <summary>An empty brief, or one cut short before a closing tag, is reported as invalid: no hang, file 1 closed.</summary>
+    ''' <summary>An empty brief, or one cut short before a closing tag, is reported as invalid: no hang, the file closed.</summary>
     <Fact>
     Public Sub AnEmptyOrCutShortBriefOfEachFormatIsReportedInvalid()
         Dim Folder As String = NewFolder("cut")
@@ -90,7 +90,8 @@ Public Class BriefFileTests
                     FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "whole" & Ext)
                     FForm3.SaveFile()
                     Dim Whole As Byte() = File.ReadAllBytes(Path.Combine(Folder, "whole" & Ext))
-                    Dim Cut As Integer = If(Ext = ".brf", Whole.Length \ 2, Text.Encoding.ASCII.GetString(Whole).IndexOf(If(Ext = ".obf", "</card>", "</Sources>")))
+                    ' A .brf is cut two bytes into the length of its first text field.
+                    Dim Cut As Integer = If(Ext = ".brf", 17, Text.Encoding.ASCII.GetString(Whole).IndexOf(If(Ext = ".obf", "</card>", "</Sources>")))
                     File.WriteAllBytes(Path.Combine(Folder, "cut" & Ext), Whole.Take(Cut).ToArray())
                     File.WriteAllText(Path.Combine(Folder, "empty" & Ext), "")
                 Next
@@ -105,7 +106,8 @@ Public Class BriefFileTests
                                                                                 OptionsTests.Press(d, "OK")
                                                                             End Sub)
                     Assert.Equal(Name & ": Error", Name & ": " & Caption)
-                    Assert.Equal(1, FreeFile())
+                    ' The program closed the file: it can be opened for writing.
+                    File.Open(Path.Combine(Folder, Name), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
                 End Sub, 20)
         Next
     End Sub
