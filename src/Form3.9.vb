@@ -114,7 +114,7 @@ Partial Public Class Form3
                                             AuthNum = CInt(idValue) + 1
                                             ' ReDim Preserve can only change the last dimension,
                                             ' so the first dimension keeps its size.
-                                            ReDim Preserve Sources(UBound(Sources), AuthNum)
+                                            If AuthNum > UBound(Sources, 2) Then ReDim Preserve Sources(UBound(Sources), AuthNum)
 
                                         Case "SOURCE_TYPE"
                                             Select Case BetweenTags(temp)
@@ -142,9 +142,9 @@ Partial Public Class Form3
                                             ' For example, "+++Ann*Xabcd" gives "Ann" and "X".
                                             If Mid(tname, 1, 3) = "+++" Then
                                                 ReDim Preserve Authors(UBound(Authors), UBound(Authors, 2) + 1)
-                                                Authors(1, UBound(Authors, 2)) = Mid(tname, 4, InStr(tname, "*") - 4)
-                                                Authors(2, UBound(Authors, 2)) = Mid(tname, InStr(tname, "*") + 1)
-                                                Authors(2, UBound(Authors, 2)) = Mid(Authors(2, UBound(Authors, 2)), 1, Len(Authors(2, UBound(Authors, 2))) - 4)
+                                                Authors(1, UBound(Authors, 2)) = Mid(tname, 4, InStr(tname & "*", "*") - 4)
+                                                Authors(2, UBound(Authors, 2)) = Mid(tname, InStr(tname & "*", "*") + 1)
+                                                Authors(2, UBound(Authors, 2)) = Mid(Authors(2, UBound(Authors, 2)), 1, Math.Max(Len(Authors(2, UBound(Authors, 2))) - 4, 0))
                                                 FForm2.CheckedListBox1.Items.Add(Authors(1, UBound(Authors, 2)) & Space(64) & Str(UBound(Authors, 2)))
                                                 ' This assignment replaces any earlier value, so a
                                                 ' source keeps only the last author index set for
@@ -207,7 +207,7 @@ Partial Public Class Form3
 
                                     Select Case WhatXMLTag(temp)
                                         Case "SOURCE_ID"
-                                            EvidenceBackCode(0) = Trim(Str(Val(BetweenTags(temp) + 1)))
+                                            EvidenceBackCode(0) = Trim(Str(Val(BetweenTags(temp)) + 1))
                                         Case "TAG"
                                             EvidenceBackCode(1) = BetweenTags(temp)
                                         Case "EVIDENCE"
