@@ -72,10 +72,12 @@ Partial Public Class Form3
                         AFile = XMLLineInput(1)
                         Select Case WhatXMLTag(AFile)
                             Case "SPECIAL"
-                                ' A SPECIAL block from another exporter ends the EXPORTER loop at
-                                ' once. Its remaining lines then reach the outer loop, where their
-                                ' tags match no case and are skipped.
-                                If UCase(XMLAttribute(AFile, "NAME")) <> "MILAVIO" Then Exit Do
+                                ' A SPECIAL block from another exporter is read through to its close
+                                ' tag and skipped, so its tags set nothing.
+                                If UCase(XMLAttribute(AFile, "NAME")) <> "MILAVIO" Then
+                                    Do Until WhatXMLTag(AFile) = "/SPECIAL" : AFile = XMLLineInput(1) : Loop
+                                    Continue Do
+                                End If
                                 Do
                                     AFile = XMLLineInput(1)
                                     Select Case WhatXMLTag(AFile)
