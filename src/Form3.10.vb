@@ -72,10 +72,12 @@ Partial Public Class Form3
                         AFile = XMLLineInput(1)
                         Select Case WhatXMLTag(AFile)
                             Case "SPECIAL"
-                                ' A SPECIAL block from another exporter ends the EXPORTER loop at
-                                ' once. Its remaining lines then reach the outer loop, where their
-                                ' tags match no case and are skipped.
-                                If UCase(XMLAttribute(AFile, "NAME")) <> "MILAVIO" Then Exit Do
+                                ' A SPECIAL block from another exporter is read through to its close
+                                ' tag and skipped, so its tags set nothing.
+                                If UCase(XMLAttribute(AFile, "NAME")) <> "MILAVIO" Then
+                                    Do Until WhatXMLTag(AFile) = "/SPECIAL" : AFile = XMLLineInput(1) : Loop
+                                    Continue Do
+                                End If
                                 Do
                                     AFile = XMLLineInput(1)
                                     Select Case WhatXMLTag(AFile)
@@ -343,6 +345,8 @@ NextCandidate:
         Dim TagNameSTR As String = "!BRIEF !BODY !CARD !SOURCE !METADATA !AUTHOR !EXPORTER !SPECIAL "
         Dim LineIn As String, AllIn As String = "", CurTag As String = ""
         LineIn = ""
+        ' Past the end there is no next tag; like LineInput, this then throws.
+        If EOF(FileNum) Then Throw New IO.EndOfStreamException()
         Do Until EOF(FileNum)
             LineIn = LTrim(LineInput(FileNum))
 

@@ -38,15 +38,26 @@ Partial Public Class Form3
         If (InStr(UCase(OpenFileDialog1.FileName), ".XBR")) And (UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 7)) = ".XBRIEF" Or UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 4)) = ".XBR") Then
             SaveFileDialog1.FileName = OpenFileDialog1.FileName
             BriefName = Dir(SaveFileDialog1.FileName)
-            BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 7)
+            BriefName = Microsoft.VisualBasic.Left(BriefName, InStrRev(UCase(BriefName), ".XBR") - 1)
 
-            Load_xBrief(ShowFile)
+            Try
+                Load_xBrief(ShowFile)
+            Catch ex As EndOfStreamException
+                ' An empty file, or one that ends before its closing tags, is not a brief either.
+                MsgBox("The file you selected is not a valid Evidence Scribe brief, or is corrupted.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Error")
+                FileClose(1)
+            End Try
             Exit Sub
         ElseIf UCase(Microsoft.VisualBasic.Right(OpenFileDialog1.FileName, 4)) = ".OBF" Then
             SaveFileDialog1.FileName = OpenFileDialog1.FileName
             BriefName = Dir(SaveFileDialog1.FileName)
             BriefName = Microsoft.VisualBasic.Left(BriefName, Len(BriefName) - 4)
-            Load_OpenBrief(ShowFile)
+            Try
+                Load_OpenBrief(ShowFile)
+            Catch ex As EndOfStreamException
+                MsgBox("The file you selected is not a valid Open Brief file, or is corrupted.", MsgBoxStyle.Exclamation, "Error")
+                FileClose(1)
+            End Try
             Exit Sub
         End If
         ' File number 1 is closed first so FileOpen can reuse it.
@@ -71,10 +82,10 @@ Partial Public Class Form3
             FileClose(1)
             Exit Sub
         End If
-        FileGet(1, FileVersion)
-        If FileVersion < FSVersion And FOptions.WarnVersion.Checked Then MsgBox("The file you selected was saved using an older version of Milavio (" & Format(FileVersion, "0.0#") & "). If you change it, you may not be able to open it with the original version. (The file will continue to load.)", MsgBoxStyle.Information, "Alert")
-        If FileVersion > FSVersion Then MsgBox("The file you selected was saved using a newer version of Milavio (" & Format(FileVersion, "0.0#") & "). You may not be able to correctly read it with this version; to avoid any problems, upgrade your version of Milavio. (Milavio will try to continue loading the file.)", MsgBoxStyle.Information, "Alert")
         Try
+            FileGet(1, FileVersion)
+            If FileVersion < FSVersion And FOptions.WarnVersion.Checked Then MsgBox("The file you selected was saved using an older version of Milavio (" & Format(FileVersion, "0.0#") & "). If you change it, you may not be able to open it with the original version. (The file will continue to load.)", MsgBoxStyle.Information, "Alert")
+            If FileVersion > FSVersion Then MsgBox("The file you selected was saved using a newer version of Milavio (" & Format(FileVersion, "0.0#") & "). You may not be able to correctly read it with this version; to avoid any problems, upgrade your version of Milavio. (Milavio will try to continue loading the file.)", MsgBoxStyle.Information, "Alert")
             FileGet(1, FileModDate)
             FileGet(1, DumNum)
             ' Every text field is stored as a length followed by that many bytes. The buffer is
@@ -284,7 +295,7 @@ Partial Public Class Form3
                 ReDim Images(0)
                 ReDim ImagesWMF(0)
             End If
-        Catch ex As InvalidDataException
+        Catch ex As Exception When TypeOf ex Is InvalidDataException OrElse TypeOf ex Is EndOfStreamException
             MsgBox("The file you selected is not a valid Milavio brief, or is corrupted.", MsgBoxStyle.Exclamation, "Error")
             FileClose(1)
             Exit Sub

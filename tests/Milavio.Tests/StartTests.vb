@@ -48,7 +48,7 @@ Public Class BriefFileTests
     Public Sub ABriefSavedAndOpenedInEachFormatKeepsItsCards()
         Dim Folder As String = NewFolder("formats")
         Run(Sub()
-                For Each Ext As String In {".brf", ".xBrief", ".obf"}
+                For Each Ext As String In {".brf", ".xBrief", ".obf", ".xbr"}
                     MakeBrief()
                     ' Fields typed with "&", "<", "+", an "â" and an entity's text.
                     Dim Typed As DataRow = Evidence.Rows(1)
@@ -60,7 +60,7 @@ Public Class BriefFileTests
                 Next
             End Sub)
         Xml.Linq.XDocument.Load(Path.Combine(Folder, "brief.xBrief"))
-        For Each Ext As String In {".xBrief", ".obf", ".brf"}
+        For Each Ext As String In {".xBrief", ".obf", ".brf", ".xbr"}
             Run(Sub()
                     FileModified = False
                     FForm3.NewFile()
@@ -70,7 +70,7 @@ Public Class BriefFileTests
                     ' Save goes back to the file opened, under its name.
                     Assert.Equal(Path.Combine(Folder, "brief" & Ext), FForm3.SaveFileDialog1.FileName)
                     Assert.Equal("brief - Milavio", FForm3.Text)
-                    ' An .xBrief holds cards only; it makes a header of each card's category.
+                    ' An .xBrief (or .xbr) holds cards only; it makes a header of each card's category.
                     Dim Card As DataRow = Evidence.Select("Tagline = 'Cards & <win>'").Single()
                     Assert.Equal("The <b>evidence</b> text 1+1 château &lt; <imgur> <img", Card(2))
                     Assert.Equal({"Econ & <trade>", "Growth & <jobs>"}, {Card(3), Card(6)})
@@ -78,12 +78,44 @@ Public Class BriefFileTests
                     Assert.Equal({"Ann & <Bo>", "A+B", "<North>"}, {FileAuthor, FileClub, FileRegion})
                     Assert.StartsWith("Jane Roe", Authors(1, Val(Sources(9, Val(Card(0))))))
                     Assert.Equal(#5/1/2020#, CDate(Sources(4, Val(Card(0)))))
-                    If Ext <> ".xBrief" Then
+                    If Ext <> ".xBrief" And Ext <> ".xbr" Then
                         Assert.Equal({"HEAD", "First section"}, {Evidence.Rows(0)(0), Evidence.Rows(0)(2)})
                         Assert.Equal({"TEXT", "A text block"}, {Evidence.Rows(2)(0), Evidence.Rows(2)(2)})
                         Assert.Equal({"3", "12", "Short"}, {Card(4), Card(5), Card(7)})
                     End If
                 End Sub)
+        Next
+    End Sub
+
+    ''' <summary>An empty brief, or one cut short before a closing tag, is reported as invalid: no hang, the file closed.</summary>
+    <Fact>
+    Public Sub AnEmptyOrCutShortBriefOfEachFormatIsReportedInvalid()
+        Dim Folder As String = NewFolder("cut")
+        Run(Sub()
+                For Each Ext As String In {".brf", ".xBrief", ".obf"}
+                    MakeBrief()
+                    FForm3.SaveFileDialog1.FileName = Path.Combine(Folder, "whole" & Ext)
+                    FForm3.SaveFile()
+                    Dim Whole As Byte() = File.ReadAllBytes(Path.Combine(Folder, "whole" & Ext))
+                    ' A .brf is cut two bytes into the length of its first text field.
+                    Dim Cut As Integer = If(Ext = ".brf", 17, Text.Encoding.ASCII.GetString(Whole).IndexOf(If(Ext = ".obf", "</card>", "</Sources>")))
+                    File.WriteAllBytes(Path.Combine(Folder, "cut" & Ext), Whole.Take(Cut).ToArray())
+                    File.WriteAllText(Path.Combine(Folder, "empty" & Ext), "")
+                Next
+                File.WriteAllText(Path.Combine(Folder, "xml.obf"), "<?xml version=""1.0""?>" & vbCrLf)
+            End Sub)
+        For Each Name As String In {"cut.brf", "cut.xBrief", "cut.obf", "empty.brf", "empty.xBrief", "empty.obf", "xml.obf"}
+            Run(Sub()
+                    Dim Caption As String = ""
+                    FForm3.OpenFileDialog1.FileName = Path.Combine(Folder, Name)
+                    OptionsTests.Modal(Nothing, Sub() FForm3.LoadFile(True), Sub(d)
+                                                                                Caption = d.Text
+                                                                                OptionsTests.Press(d, "OK")
+                                                                            End Sub)
+                    Assert.Equal(Name & ": Error", Name & ": " & Caption)
+                    ' The program closed the file: it can be opened for writing.
+                    File.Open(Path.Combine(Folder, Name), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
+                End Sub, 20)
         Next
     End Sub
 
