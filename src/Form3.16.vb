@@ -452,7 +452,8 @@ Partial Public Class Form3
 			  e.Effect = DragDropEffects.None
 			  Exit Sub
 		  End If
-		  ' A target that is already selected was checked when it became selected.
+		  ' A target that is not selected yet is selected if it is a folder. One selected before the drag
+		  ' began gets the walk below as well, and DragDrop refuses it if it is a brief.
 		  if targetNode IsNot senderTree.SelectedNode then
 			  If (targetNode.ImageIndex = 1) Or (targetNode.ImageIndex = -1) Then
 					  ' Select the node to draw attention. 
@@ -461,6 +462,7 @@ Partial Public Class Form3
 			    e.Effect = DragDropEffects.None
 			    Exit Sub
 			  End If
+		  end if
 			  ' Retrieve dropNode from the drop information and 
 			  ' copy it to position the user has selected. 
 			  ' Check the targetNode to ensure it's not the dropNode 
@@ -478,7 +480,6 @@ Partial Public Class Form3
 					Exit Sub
 				End if
 			End While
-		  end if
 		  e.Effect = DragDropEffects.Move
 	End Sub
 	

@@ -88,6 +88,13 @@ Public Class BriefTreeTests
                 OptionsTests.Modal(Nothing, Sub() FForm3.TreeView1DragDrop(T, New DragEventArgs(New DataObject(From), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)), Sub(d) OptionsTests.Press(d, "Yes"))
                 Assert.Equal({"b.brf|0", "sub|1"}, Listed(Node(T, "tree2", "made")))
                 Assert.True(Directory.Exists(Folder & "/made/sub"))
+                ' Dragging a folder over its own subfolder, selected before the drag began, is refused.
+                Dim Over As TreeNode = Node(T, "tree2", "made", "sub")
+                T.SelectedNode = Over : Over.EnsureVisible()
+                Dim At As Point = T.PointToScreen(Over.Bounds.Location + New Size(4, 4))
+                Dim Drag As New DragEventArgs(New DataObject(Node(T, "tree2", "made")), 0, At.X, At.Y, DragDropEffects.Move, DragDropEffects.Move)
+                FForm3.TreeView1DragOver(T, Drag)
+                Assert.Equal(DragDropEffects.None, Drag.Effect)
                 T.SelectedNode = Node(T, "tree2", "made", "sub")
                 FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
                 T.SelectedNode = Node(T, "tree2", "made", "b.brf")
