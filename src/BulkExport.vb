@@ -32,6 +32,8 @@ Partial Public Class BulkExport
 #Region "TreeView"
 	Public Sub PopulateBriefTree()
 		TreeView1.Nodes.Clear()
+		' Under Mono, Clear leaves SelectedNode on a removed node; the new tree starts with none.
+		TreeView1.SelectedNode = Nothing
 
 		If FOptions.HomeFolder.Text = "(unset)" Or FOptions.HomeFolder.Text = "" Then Exit Sub
 
@@ -127,6 +129,7 @@ Partial Public Class BulkExport
 		If e.KeyValue = 13 Then TreeViewLoad()
 	End Sub
 	Public Sub TreeViewLoad()
+		If TreeView1.SelectedNode Is Nothing Then Exit Sub
 		If UCase(Microsoft.VisualBasic.Right(TreeView1.SelectedNode.FullPath, 4)) = ".BRF" Or _
 		   UCase(Microsoft.VisualBasic.Right(TreeView1.SelectedNode.FullPath, 7)) = ".XBRIEF" Or _
 		   UCase(Microsoft.VisualBasic.Right(TreeView1.SelectedNode.FullPath, 4)) = ".OBF" Then
@@ -223,7 +226,8 @@ Partial Public Class BulkExport
 
 	Public Sub Button4Click(ByVal sender As Object, ByVal e As EventArgs)
 		' Like folder scan, except we check the last-modified date, not the folder location.
-		DateScanNode(TreeView1.Nodes(0))
+		' An unset or missing home folder leaves the tree empty, with nothing to scan.
+		If TreeView1.Nodes.Count > 0 Then DateScanNode(TreeView1.Nodes(0))
 	End Sub
 
 	Public Sub DateScanNode(ByVal ParentNode As TreeNode)

@@ -270,6 +270,14 @@ Public Class BriefTreeTests
                 Assert.Equal({"open - Milavio", "Cards win"}, {FForm3.Text, Evidence.Rows(1)(1)})
                 OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
                                    Sub(b)
+                                       ' With no base folder the tree is empty: Enter and the date scan add nothing.
+                                       FOptions.HomeFolder.Text = "" : FBulkExport.PopulateBriefTree()
+                                       Try
+                                           FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
+                                           OptionsTests.Click(FBulkExport.button4)
+                                       Finally
+                                           FOptions.HomeFolder.Text = HomeFolder : FBulkExport.PopulateBriefTree()
+                                       End Try
                                        ' A brief added through Browse... as well as from the tree.
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button2Click(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/one.brf", "Open"))
                                        Assert.Equal({"one.brf"}, Queued())
