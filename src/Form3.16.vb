@@ -229,7 +229,7 @@ Partial Public Class Form3
 	Sub ContextMenuStrip1Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
 		' Under Mono the menu opens before TreeView1NodeMouseClick, so the node under the mouse is selected here.
 		If TreeView1.GetNodeAt(TreeView1.PointToClient(MousePosition)) IsNot Nothing Then TreeView1.SelectedNode = TreeView1.GetNodeAt(TreeView1.PointToClient(MousePosition))
-		If TreeView1.SelectedNode.Index = -1 Then
+		If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Index = -1 Then
 			e.Cancel = True
 			Exit Sub
 		End If

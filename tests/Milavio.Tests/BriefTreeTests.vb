@@ -107,6 +107,15 @@ Public Class BriefTreeTests
                 Assert.Equal({False, False, False, False}, {"deleteToolStripMenuItem1", "renameToolStripMenuItem", "moveToolStripMenuItem", "openLocationToolStripMenuItem"}.Select(Function(m) CType(Field(FForm3, m), ToolStripMenuItem).Enabled))
                 FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
                 Assert.True(Directory.Exists(Folder))
+                ' With no base folder the tree is empty, and its menu does not open.
+                FOptions.HomeFolder.Text = "" : FForm3.PopulateBriefTree()
+                Dim Menu As New ComponentModel.CancelEventArgs()
+                Try
+                    FForm3.ContextMenuStrip1Opening(T, Menu)
+                Finally
+                    FOptions.HomeFolder.Text = HomeFolder
+                End Try
+                Assert.True(Menu.Cancel)
             End Sub)
     End Sub
 
