@@ -329,7 +329,7 @@ Partial Public Class Form3
 		' InputBox returns "" on Cancel, so an empty answer means no rename.
 		If Response = "" Then Exit Sub
 		NewName = Response
-		If InStr(TreeView1.SelectedNode.Text, ".") <> 0 Then
+		If TreeView1.SelectedNode.ImageIndex <> 1 And InStr(TreeView1.SelectedNode.Text, ".") <> 0 Then
 			NewName = NewName + Mid(TreeView1.SelectedNode.Text, InStrRev(TreeView1.SelectedNode.Text, "."))
 		End If
 		If NewName <> TreeView1.SelectedNode.Text Then

@@ -95,6 +95,11 @@ Public Class BriefTreeTests
                 Dim Drag As New DragEventArgs(New DataObject(Node(T, "tree2", "made")), 0, At.X, At.Y, DragDropEffects.Move, DragDropEffects.Move)
                 FForm3.TreeView1DragOver(T, Drag)
                 Assert.Equal(DragDropEffects.None, Drag.Effect)
+                ' A folder takes the name typed, with a dot or without.
+                For Each Name As String In {"sub.v2", "sub"}
+                    OptionsTests.Modal(Nothing, Sub() FForm3.RenameToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "OK", Name))
+                Next
+                Assert.Equal({"sub"}, Directory.GetDirectories(Folder & "/made").Select(AddressOf Path.GetFileName))
                 T.SelectedNode = Node(T, "tree2", "made", "sub")
                 FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
                 T.SelectedNode = Node(T, "tree2", "made", "b.brf")
