@@ -282,7 +282,7 @@ Partial Public Class Form3
 				Microsoft.VisualBasic.FileIO.FileSystem.DeleteDirectory(TreeView1.SelectedNode.FullPath, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
 				' If the open brief sits inside the deleted folder, a new empty brief is started. Paths are
 				' compared with "/" as "\": the tree joins names with "\", a dialog's path under Mono has "/".
-				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)), "/", "\") Then
+				If Replace(TreeView1.SelectedNode.FullPath & "\", "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath) + 1), "/", "\") Then
 					NewFile()
 				End If
 			Else
@@ -304,7 +304,7 @@ Partial Public Class Form3
 			If TreeView1.SelectedNode.ImageIndex = 1 Then
 				' The open brief's path is rewritten before the folder moves. Example: FullPath
 				' "R\Old" with FileName "R\Old\a.brf", moved to "T", gives "T\Old\a.brf".
-				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)), "/", "\") Then SaveFileDialog1.FileName = treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) + 1)
+				If Replace(TreeView1.SelectedNode.FullPath & "\", "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath) + 1), "/", "\") Then SaveFileDialog1.FileName = treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) + 1)
 				Microsoft.VisualBasic.FileIO.FileSystem.MoveDirectory(TreeView1.SelectedNode.FullPath, treeViewFolderBrowser.SelectedPath & "\" & TreeView1.SelectedNode.Text)
 				PopulateBriefTree()
 			Else
@@ -334,7 +334,7 @@ Partial Public Class Form3
 		End If
 		If NewName <> TreeView1.SelectedNode.Text Then
 			If TreeView1.SelectedNode.ImageIndex = 1 Then
-				If Replace(TreeView1.SelectedNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath)), "/", "\") Then
+				If Replace(TreeView1.SelectedNode.FullPath & "\", "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(TreeView1.SelectedNode.FullPath) + 1), "/", "\") Then
 					SaveFileDialog1.FileName = TreeView1.SelectedNode.Parent.FullPath & "\" & NewName & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(TreeView1.SelectedNode.FullPath) + 1)
 				End If
 				' RenameDirectory and RenameFile take the new name only, not a full path.
@@ -391,7 +391,7 @@ Partial Public Class Form3
 		if MsgBox("Are you sure you want to move " & fromNode.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Milavio") <> MsgBoxResult.Yes then Exit Sub
 		If fromNode.ImageIndex = 1 Or fromNode.ImageIndex = -1 Then
 			' The open brief's saved path is moved along with the folder that holds it.
-			If Replace(fromNode.FullPath, "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(fromNode.FullPath)), "/", "\") Then
+			If Replace(fromNode.FullPath & "\", "/", "\") = Replace(Microsoft.VisualBasic.Left(SaveFileDialog1.FileName, Len(fromNode.FullPath) + 1), "/", "\") Then
 				SaveFileDialog1.FileName = targetNode.FullPath & "\" & fromNode.Text & Mid(SaveFileDialog1.FileName, Microsoft.VisualBasic.Len(fromNode.FullPath)+1)
 			end If
 			System.IO.Directory.Move(fromNode.FullPath, targetNode.FullPath & "\" & fromNode.Text)
