@@ -280,7 +280,8 @@ Partial Public Class BulkExport
 						End Select
 					Catch
 						' Any failure reading a date gives 1900-01-01, so that file is added only
-						' if the picker is on or before that day.
+						' if the picker is on or before that day. The file read is closed here too.
+						FileClose(Referencenumber)
 						d_modif_dat = New Date(1900, 1, 1)
 					End Try
 					If d_modif_dat >= dateTimePicker1.Value Then
