@@ -77,7 +77,7 @@ Partial Class BulkExport
 		'saveFileDialog1
 		'
 		Me.saveFileDialog1.FileName = "Export"
-		Me.saveFileDialog1.Filter = "Milavio Export File (*.fsx)|*.fsx|All files|""*.*"
+		Me.saveFileDialog1.Filter = "Milavio Export File (*.fsx)|*.fsx|All files|*.*"
 		Me.saveFileDialog1.Title = "Export Briefs"
 		'
 		'linkLabel1
