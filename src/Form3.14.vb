@@ -25,8 +25,8 @@ Partial Public Class Form3
                 FileGet(1, x)
 
                 ' The fields already shown keep their values from the previous selection when the
-                ' signature does not match.
-                If x <> "FSB" Then Exit Sub 'Oops!
+                ' signature does not match; the file is closed.
+                If x <> "FSB" Then FileClose(1) : Exit Sub 'Oops!
                 FileGet(1, t)
                 FileGet(1, u)
                 Info_Modified.Text = Format(Date.FromOADate(u), FOptions.DefaultDateFmt.Text)
