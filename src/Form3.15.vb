@@ -314,9 +314,10 @@ Back:
     Public Sub ListView1AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.LabelEditEventArgs)
         listView1.LabelEdit = False
         deleteToolStripMenuItem.ShortcutKeys = Keys.Delete
-        ' An empty heading is rejected and the old text stays.
+        ' An empty heading is rejected and the old text stays; its indent, trimmed for the edit, is put back.
         If e.Label = "" Then
             e.CancelEdit = True
+            UpdateEvidenceView(e.Item, e.Item)
             Exit Sub
         End If
 
