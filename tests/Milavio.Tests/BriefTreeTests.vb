@@ -88,6 +88,18 @@ Public Class BriefTreeTests
                 OptionsTests.Modal(Nothing, Sub() FForm3.TreeView1DragDrop(T, New DragEventArgs(New DataObject(From), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)), Sub(d) OptionsTests.Press(d, "Yes"))
                 Assert.Equal({"b.brf|0", "sub|1"}, Listed(Node(T, "tree2", "made")))
                 Assert.True(Directory.Exists(Folder & "/made/sub"))
+                ' Dragging a folder over its own subfolder, selected before the drag began, is refused.
+                Dim Over As TreeNode = Node(T, "tree2", "made", "sub")
+                T.SelectedNode = Over : Over.EnsureVisible()
+                Dim At As Point = T.PointToScreen(Over.Bounds.Location + New Size(4, 4))
+                Dim Drag As New DragEventArgs(New DataObject(Node(T, "tree2", "made")), 0, At.X, At.Y, DragDropEffects.Move, DragDropEffects.Move)
+                FForm3.TreeView1DragOver(T, Drag)
+                Assert.Equal(DragDropEffects.None, Drag.Effect)
+                ' A folder takes the name typed, with a dot or without.
+                For Each Name As String In {"sub.v2", "sub"}
+                    OptionsTests.Modal(Nothing, Sub() FForm3.RenameToolStripMenuItemClick(Nothing, EventArgs.Empty), Sub(d) OptionsTests.Press(d, "OK", Name))
+                Next
+                Assert.Equal({"sub"}, Directory.GetDirectories(Folder & "/made").Select(AddressOf Path.GetFileName))
                 T.SelectedNode = Node(T, "tree2", "made", "sub")
                 FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
                 T.SelectedNode = Node(T, "tree2", "made", "b.brf")
@@ -100,6 +112,15 @@ Public Class BriefTreeTests
                 Assert.Equal({False, False, False, False}, {"deleteToolStripMenuItem1", "renameToolStripMenuItem", "moveToolStripMenuItem", "openLocationToolStripMenuItem"}.Select(Function(m) CType(Field(FForm3, m), ToolStripMenuItem).Enabled))
                 FForm3.DeleteToolStripMenuItem1Click(Nothing, EventArgs.Empty)
                 Assert.True(Directory.Exists(Folder))
+                ' With no base folder the tree is empty, and its menu does not open.
+                FOptions.HomeFolder.Text = "" : FForm3.PopulateBriefTree()
+                Dim Menu As New ComponentModel.CancelEventArgs()
+                Try
+                    FForm3.ContextMenuStrip1Opening(T, Menu)
+                Finally
+                    FOptions.HomeFolder.Text = HomeFolder
+                End Try
+                Assert.True(Menu.Cancel)
             End Sub)
     End Sub
 
@@ -263,6 +284,14 @@ Public Class BriefTreeTests
                 Assert.Equal({"open - Milavio", "Cards win"}, {FForm3.Text, Evidence.Rows(1)(1)})
                 OptionsTests.Modal(FBulkExport, Sub() FForm3.BulkExportToolStripMenuItemClick(Nothing, EventArgs.Empty),
                                    Sub(b)
+                                       ' With no base folder the tree is empty: Enter and the date scan add nothing.
+                                       FOptions.HomeFolder.Text = "" : FBulkExport.PopulateBriefTree()
+                                       Try
+                                           FBulkExport.TreeView1KeyUp(FBulkExport.TreeView1, New KeyEventArgs(Keys.Enter))
+                                           OptionsTests.Click(FBulkExport.button4)
+                                       Finally
+                                           FOptions.HomeFolder.Text = HomeFolder : FBulkExport.PopulateBriefTree()
+                                       End Try
                                        ' A brief added through Browse... as well as from the tree.
                                        OptionsTests.Modal(Nothing, Sub() FBulkExport.Button2Click(Nothing, EventArgs.Empty), Sub(d) Choose(d, Folder & "/one.brf", "Open"))
                                        Assert.Equal({"one.brf"}, Queued())
