@@ -9,7 +9,8 @@ Public Class Barrel
 	End Sub
 	Public Sub BarrelFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) 
 		' Closing only hides the window, so the compiled card list survives until the next
-		' Compile.
+		' Compile. At the program's exit it closes.
+		If FForm3.Exiting Then Exit Sub
 		e.Cancel = True
 		Me.Hide
 	End Sub

@@ -8,7 +8,8 @@ Partial Public Class BulkExport
 
 #Region "Form control"
 	Public Sub BulkExportFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
-		' Here, we stop the form from closing and just hide it, instead.
+		' Here, we stop the form from closing and just hide it, instead, unless the program exits.
+		If FForm3.Exiting Then Exit Sub
 		e.Cancel = True
 		Me.Hide()
 	End Sub

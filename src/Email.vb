@@ -8,7 +8,8 @@ Public Class Email
     Public OldEmailSMTP As String = ""
     Sub EmailFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
         ' Closing is cancelled and the form only hidden, so the instance can be shown again;
-        ' unsaved account edits are reverted to the Old values first.
+        ' unsaved account edits are reverted to the Old values first. At the program's exit it closes.
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         Me.EmailAddress.Text = Me.OldEmailAddress
         Me.EmailPassword.Text = Me.OldEmailPassword
@@ -144,6 +145,7 @@ Public Class Email
                         MsgBox(ex.ToString)
                     End If
                     emailAttachment.Dispose()
+                    Kill(strFileWord)
                     Exit Sub
                 End Try
                 Kill(strFileWord)

@@ -9,9 +9,10 @@ Public Class Find
     End Sub
     ''' <summary>
     ''' Closing is cancelled and the form only hidden, so the query history and the last results
-    ''' survive until the dialog is shown again.
+    ''' survive until the dialog is shown again. At the program's exit it closes.
     ''' </summary>
     Public Sub Find_Hide(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

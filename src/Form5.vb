@@ -126,7 +126,9 @@ Public Class Form5
     End Sub
 
     Private Sub Form5_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        ' Cancelling the close and hiding instead keeps this form instance alive for reuse.
+        ' Cancelling the close and hiding instead keeps this form instance alive for reuse, until
+        ' the program exits.
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         Me.Hide()
 

@@ -58,6 +58,7 @@ Partial Public Class Form6
     ''' everything typed into its boxes intact.
     ''' </summary>
     Public Sub Form6_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

@@ -5,7 +5,9 @@ Public Partial Class Message
 	End Sub
 	
 	Public Sub MessageFormClosing ( ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs )
-		' Cancelling keeps this instance alive: any close only hides it, so it can be shown again.
+		' Cancelling keeps this instance alive: a close before the program's exit only hides it, so
+		' it can be shown again.
+		If FForm3.Exiting Then Exit Sub
 		e.Cancel = True
 		Me.Hide()
 	End Sub

@@ -136,8 +136,8 @@ Public Partial Class NetSync
     Public Sub NetSyncFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
         ' Closing is cancelled and the form hidden, so the same instance can be shown again. A modal
         ' dialog's closing only hides it, and Mono raises Shown (which syncs) again only after a
-        ' closing that is not cancelled.
-        If Me.Modal Then Exit Sub
+        ' closing that is not cancelled. At the program's exit it closes.
+        If Me.Modal Or FForm3.Exiting Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -468,8 +468,8 @@ Public Partial Class NetSync
                         progressBar1.Increment(50 \ (UploadsNum + DownloadsNum))
                     End If
                 Case "put"
-                    ' Paths without "/" are taken as relative to the current lcd folder.
-                    If InStr(File, "/") = 0 Then
+                    ' Paths without "/" or "\" are taken as relative to the current lcd folder.
+                    If InStr(File, "/") = 0 And InStr(File, "\") = 0 Then
                         File = Dir & "\" & File
                     End If
                     FileClose(3)

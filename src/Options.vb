@@ -7,6 +7,7 @@ Public Class Options
     End Sub
 
     Private Sub Options_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True 'this stops the form from closing and disposing itself
         LoadPrefs() ' this reverts the user interface to the saved preferences
         Me.Hide()

@@ -10,6 +10,7 @@ Public Class Print
         InitializeComponent()
     End Sub
     Public Sub PrintFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -47,7 +48,7 @@ Public Class Print
             psi.Arguments = """" & PrinterList.SelectedItem.ToString & """"
 
             psi.FileName = LOutputFile
-            System.Diagnostics.Process.Start(psi)
+            System.Diagnostics.Process.Start(psi)?.Dispose()
         Catch
             MsgBox("Unable to print - no application can read this file. Try a different file type.", MsgBoxStyle.Exclamation, "Milavio")
         End Try

@@ -12,7 +12,8 @@ Public Class SWizard
     End Sub
     Public Sub SWizardFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
         ' Closing is cancelled and the form only hidden, so the same instance and its entered
-        ' values survive for the next showing.
+        ' values survive for the next showing. At the program's exit it closes.
+        If FForm3.Exiting Then Exit Sub
         e.Cancel = True
         me.Hide
     End Sub

@@ -41,6 +41,7 @@ Public Class ShotSelector
         MGC.CopyFromScreen(0, 0, 0, 0, Img.Size)
         MGC.Dispose()
         ' The picture box gets its own copy, so Img stays available for repainting the selection.
+        If Me.pictureBox1.Image IsNot Nothing Then Me.pictureBox1.Image.Dispose()
         Me.pictureBox1.Image = CType(Img.Clone, Image)
         Me.Show()
         ' Covers the screen from its origin, as MouseUp needs, also where no window manager
@@ -58,6 +59,7 @@ Public Class ShotSelector
         RHeight = 1
         MouseActive = True
 
+        If GraphicsLayer IsNot Nothing Then GraphicsLayer.Dispose()
         GraphicsLayer = pictureBox1.CreateGraphics
     End Sub
     Public Sub PictureBox1MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -75,8 +77,9 @@ Public Class ShotSelector
             If Y1 > e.Y() Then
                 Y1 = e.Y()
             End If
-            RWidth = Math.Abs(e.X() - StartX)
-            RHeight = Math.Abs(e.Y() - StartY)
+            ' A straight drag still takes a picture one pixel wide or high.
+            RWidth = Math.Max(1, Math.Abs(e.X() - StartX))
+            RHeight = Math.Max(1, Math.Abs(e.Y() - StartY))
             Dim MyRectangle As Rectangle = New Rectangle(X1 - 1, Y1 - 1, RWidth + 1, RHeight + 1)
             ' This restores the previous border from Img before the new one is drawn. The border
             ' spans X1-1 to X1+RWidth, so the restore is 2 pixels wider. For example, an old box
@@ -115,6 +118,7 @@ Public Class ShotSelector
         ' A 100x40 selection with Scaling 2 becomes 200x80 for OCR.
         grDest.DrawImage(NormalImage, 0, 0, RWidth * ScaleFactor, RHeight * ScaleFactor)
         grDest.Dispose()
+        NormalImage.Dispose()
 
         'easy - take a screenshot, easy!
         If Not GJustScreenshot Then
@@ -165,7 +169,7 @@ Public Class ShotSelector
                 TheTempString = Replace(TheTempString, Chr(226) & Chr(128) & Chr(153), "'")
                 TheTempString = Replace(TheTempString, "â€œ", """")
                 TheTempString = Replace(TheTempString, "â€", """")
-                TheTempString = Replace(TheTempString, "Ã©", "ê")
+                TheTempString = Replace(TheTempString, "Ã©", "é")
                 TextOutput = TheTempString
                 Select Case Origin
                     Case "Form1"
@@ -188,6 +192,7 @@ Public Class ShotSelector
                     FForm2.HandleScreenshot()
             End Select
         End If
+        ScaledImage.Dispose()
 
         StatusPanel.Visible = False
         pictureBox1.Visible = False

@@ -4,6 +4,7 @@ Partial Public Class Updater
 	Dim OVersion as single
 	Dim CRLF as string = vbcrlf
 	Dim DownloadInProgress As Boolean = False
+	Dim DownloadFailed As Boolean = False
 	
 	Dim CurrentFileSize As Long = 0
 	Dim TotalDownloaded As Long = 0
@@ -16,6 +17,7 @@ Partial Public Class Updater
 	End Sub
 	
 	Sub UpdaterFormClosing(sender As Object, e As FormClosingEventArgs) 
+		If FForm3.Exiting Then Exit Sub
 		e.cancel = True
 	End Sub
 	
@@ -52,6 +54,7 @@ Partial Public Class Updater
 		textbox1.text = "Downloading Milavio v" & Format(OVersion,"0.0#") & CRLF & CRLF
 		
 		TotalDownloaded = 0
+		DownloadFailed = False
 		
 		For i = 1 to len(CurFiles)
 			If Mid(CurFiles,i,1) = chr(10) Then
@@ -71,6 +74,14 @@ Partial Public Class Updater
 							application.DoEvents()
 							Sleep(25)
 						Loop
+						' A file that did not come whole ends the update before anything is installed.
+						If DownloadFailed Then
+							textbox1.appendtext(" unsuccessful." & CRLF & CRLF & "Milavio could not download the update - click Close to exit.")
+							ScrollToEnd
+							button1.enabled = True
+							button1.focus()
+							Exit Sub
+						End If
 						textbox1.appendtext(" finished." & crlf)
 						TotalDownloaded += CurrentFileSize
 						totaldownloads += 1
@@ -141,6 +152,8 @@ Partial Public Class Updater
 	End Sub
 	
 	Private Sub _Downloader_FileDownloadFailed(ex As Exception) Handles _Downloader.FileDownloadFailed
+		DownloadFailed = True
+		DownloadInProgress = False
 	End Sub
 		
 	Private Sub _Downloader_AmountDownloadedChanged(iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged

@@ -367,6 +367,15 @@ Public Class EvidenceEditorTests
                     Next
                     FForm3.Export_Main(Path.Combine(NewFolder("imgexport"), "out.brf"))
                     Assert.Contains(Chr(27) & "IG", File.ReadAllText(Path.Combine(HomeFolder, "imgexport", "out.fsx"), Text.Encoding.Default))
+                    ' A drag straight down takes a picture one pixel wide.
+                    EditFirst()
+                    FForm1.ShotButton.PerformClick()
+                    FShotSelector.PictureBox1MouseDown(Nothing, New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+                    FShotSelector.PictureBox1MouseMove(Nothing, New MouseEventArgs(MouseButtons.Left, 1, 10, 40, 0))
+                    FShotSelector.PictureBox1MouseUp(Nothing, New MouseEventArgs(MouseButtons.Left, 1, 10, 40, 0))
+                    Assert.True(FForm1.Visible)
+                    Assert.StartsWith(Chr(137) & "PNG", Images(2))
+                    FForm1.Button5.PerformClick()
                     NewBrief()
                 End Sub)
         Finally

@@ -423,4 +423,25 @@ Public Class MainWindowTests
                 Assert.True(Brf.IndexOf("Harms") < Brf.IndexOf("-> Solvency") And Brf.IndexOf("-> Solvency") < Brf.IndexOf("A note") And Brf.IndexOf("A note") < Brf.IndexOf("Zebra tag"))
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub ExitClosesEveryDialogShownBefore()
+        ' ShutDownApp sets Exiting, then Application.Exit raises the closing events of each open
+        ' form (an update's Close can end the program while another dialog is open); one form
+        ' that cancels them keeps the program running.
+        Run(Sub()
+                FForm3.Exiting = True
+                Try
+                    For Each Dialog As Form In New Form() {FOptions, FForm5, FForm6, FFind, FSWizard, FNetSync, FBarrel, FUpdater, FMessage, FEmail, FPrint, FBulkExport}
+                        Dim Closing As New FormClosingEventArgs(CloseReason.ApplicationExitCall, False)
+                        For Each Raise As String In {"OnClosing", "OnFormClosing"}
+                            GetType(Form).GetMethod(Raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Dialog, {Closing})
+                        Next
+                        Assert.False(Closing.Cancel, Dialog.Name)
+                    Next
+                Finally
+                    FForm3.Exiting = False
+                End Try
+            End Sub)
+    End Sub
 End Class

@@ -117,6 +117,8 @@ Public Class BriefFileTests
                     File.Open(Path.Combine(Folder, Name), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
                 End Sub, 20)
         Next
+        ' The evidence barrel reads every brief under the home folder, and names each it cannot read.
+        Directory.Delete(Folder, True)
     End Sub
 
     ''' <summary>File > Save As into the folder, as the user names the file; returns what it wrote.</summary>

@@ -90,10 +90,11 @@ Public Class SyncTests
         Assert.Contains("2 downloaded", Sync(B))
         Assert.Equal(File.ReadAllBytes(Path.Combine(A, "Topics", "a.brf")), File.ReadAllBytes(Path.Combine(B, "Topics", "a.brf")))
         Assert.Equal({B & "\Topics\a.brf", B & "\b.brf"}, File.ReadAllLines(Path.Combine(B, "Updated.txt")))
-        ' A newer, shorter a.brf and a deleted b.brf in B reach A, over A's longer a.brf.
+        ' A newer, shorter a.brf and a deleted b.brf in B reach A, over A's longer a.brf; B is
+        ' named with "\", as Windows names folders.
         SaveBrief(Path.Combine(B, "Topics", "a.brf"), "")
         File.Delete(Path.Combine(B, "b.brf"))
-        Assert.Contains("1 brief(s) uploaded, 0 downloaded", Sync(B))
+        Assert.Contains("1 brief(s) uploaded, 0 downloaded", Sync(B.Replace("/", "\")))
         Assert.Contains("0 brief(s) uploaded, 1 downloaded", Sync(A))
         Assert.Equal(File.ReadAllBytes(Path.Combine(B, "Topics", "a.brf")), File.ReadAllBytes(Path.Combine(A, "Topics", "a.brf")))
         Assert.False(File.Exists(Path.Combine(A, "b.brf")))

@@ -62,4 +62,22 @@ Public Class UpdaterTests
         WaitFor(Function() Not CheckingForUpdate, 30)
         Assert.False(RunGet(Function() FUpdater.Visible))
     End Sub
+
+    <Fact>
+    Public Sub ADownloadThatFailsInstallsNothingAndSaysSo()
+        Run(Sub()
+                FSVersion = 1.4
+                FUpdater.CheckForUpdate()
+            End Sub)
+        WaitFor(Function() FUpdater.Visible, 30)
+        File.Delete(Path.Combine(HomeFolder, "UpdateOffer", "Styles", "Test.style"))
+        Run(Sub() FUpdater.Button2Click(Nothing, EventArgs.Empty))
+        Assert.False(File.Exists(Installed))
+        Run(Sub()
+                Assert.EndsWith(" unsuccessful." & vbCrLf & vbCrLf & "Milavio could not download the update - click Close to exit.", Field(FUpdater, "textBox1").Text)
+                FUpdater.Button1Click(Nothing, EventArgs.Empty)
+                UpdateKillApp = False
+            End Sub)
+        WaitFor(Function() Not FUpdater.Visible And FForm3.Enabled, 10)
+    End Sub
 End Class
