@@ -425,7 +425,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ExitClosesEveryDialogShownBefore()
+    Public Sub ExitIsNotCancelledByADialogStillOpen()
         ' ShutDownApp sets Exiting, then Application.Exit raises the closing events of each open
         ' form (an update's Close can end the program while another dialog is open); one form
         ' that cancels them keeps the program running.
