@@ -153,7 +153,6 @@ Partial Public Class Updater
 	
 	Private Sub _Downloader_FileDownloadFailed(ex As Exception) Handles _Downloader.FileDownloadFailed
 		DownloadFailed = True
-		DownloadInProgress = False
 	End Sub
 		
 	Private Sub _Downloader_AmountDownloadedChanged(iNewProgress As Long) Handles _Downloader.AmountDownloadedChanged

@@ -33,13 +33,18 @@ Public Class UpdaterTests
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub YesInstallsTheNewerVersionsFilesAndCloseAsksForTheShutdown()
+    ''' <summary>Plays an older client: the update check shows the offer.</summary>
+    Private Shared Sub OfferTheUpdate()
         Run(Sub()
                 FSVersion = 1.4
                 FUpdater.CheckForUpdate()
             End Sub)
         WaitFor(Function() FUpdater.Visible, 30)
+    End Sub
+
+    <Fact>
+    Public Sub YesInstallsTheNewerVersionsFilesAndCloseAsksForTheShutdown()
+        OfferTheUpdate()
         Run(Sub() FUpdater.Button2Click(Nothing, EventArgs.Empty))
         Assert.Equal(File.ReadAllBytes(Path.Combine(HomeFolder, "UpdateOffer", "Styles", "Test.style")), File.ReadAllBytes(Installed))
         Run(Sub()
@@ -65,11 +70,7 @@ Public Class UpdaterTests
 
     <Fact>
     Public Sub ADownloadThatFailsInstallsNothingAndSaysSo()
-        Run(Sub()
-                FSVersion = 1.4
-                FUpdater.CheckForUpdate()
-            End Sub)
-        WaitFor(Function() FUpdater.Visible, 30)
+        OfferTheUpdate()
         File.Delete(Path.Combine(HomeFolder, "UpdateOffer", "Styles", "Test.style"))
         Run(Sub() FUpdater.Button2Click(Nothing, EventArgs.Empty))
         Assert.False(File.Exists(Installed))
