@@ -1,13 +1,13 @@
 ' STAND-IN for an export plugin: the program ships none. TextExport.plugin names this program;
-' Export_Main (Form3.2.vb) and Bulk Export (BulkExport.vb) start it with the path of the .fsx they
-' wrote, and it writes the document as plain text to <base>.txt beside it.
+' Export_Main (Form3.LoadAndExport.vb) and Bulk Export (BulkExport.vb) start it with the path of
+' the .fsx they wrote, and it writes the document as plain text to <base>.txt beside it.
 '
 ' The .fsx is written in Binary mode, one byte per character: seven lines (brief name, page size,
 ' margins, paragraph styles, character styles, header, footer), then the document. Its codes are
-' Chr(27) and two letters to open, Chr(28) and two letters to close (Form6.3.vb ReparseStyleData,
-' Form3.4.vb, Form3.5.vb); some carry a value after the letters. A bulk export joins briefs with
-' CRLF, Chr(27) "NB", CRLF, and each brief brings its own seven lines. Plain text has no pages, so
-' the header and footer are left out.
+' Chr(27) and two letters to open, Chr(28) and two letters to close (Form6.StyleParsing.vb
+' ReparseStyleData, Form3.ExportHeaders.vb, Form3.ExportTextAndSaveBrf.vb); some carry a value
+' after the letters. A bulk export joins briefs with CRLF, Chr(27) "NB", CRLF, and each brief
+' brings its own seven lines. Plain text has no pages, so the header and footer are left out.
 Module TextExport
 
     Function Main(ByVal Args() As String) As Integer
