@@ -25,6 +25,4 @@ Partial Public Class Form3
         System.Diagnostics.Process.Start("http://help.example/milavio/help.php?p=default.htm")
     End Sub
 
-#Region " Setup Controls "
-#End Region
 End Class

@@ -1,10 +1,6 @@
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     Private Sub DeleteEvidence(ByVal AskBefore As Boolean)
         Dim Cntr As Integer
         Dim i As Integer

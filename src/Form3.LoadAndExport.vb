@@ -1,10 +1,6 @@
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     ''' <summary>
     ''' The column-style indexes below assume the grid already has the eight Evidence columns from
     ''' LoadStuff. If there are fewer columns, indexing GridColumnStyles throws.

@@ -1,10 +1,6 @@
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
 #Region " Evidence Editor: Save EV1.5 File Routine "
 
     Public Sub Save_xBrief()

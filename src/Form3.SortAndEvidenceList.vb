@@ -1,10 +1,5 @@
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
-#Region " Windows Form Designer generated code "
-
-
-#End Region
-
 
 #Region "Argument Tool related code"
 
