@@ -52,14 +52,14 @@ Partial Public Class Form3
                 ' removed, and column 1 for other rows.
                 If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "TEXT" Then
                     If Len(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2)) > 64 Then
-                        DelStr = Microsoft.VisualBasic.Left(Replace(CType(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2), String), vbLf, ""), 64) & "..."
+                        DelStr = Microsoft.VisualBasic.Left(Replace(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2), vbLf, ""), 64) & "..."
                     Else
-                        DelStr = Replace(CType(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2), String), vbLf, "")
+                        DelStr = Replace(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2), vbLf, "")
                     End If
                 ElseIf Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "HEAD" Then
-                    DelStr = CType(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2), String)
+                    DelStr = Evidence.Rows(DataGrid1.CurrentRowIndex).Item(2)
                 Else
-                    DelStr = CType(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(1), String)
+                    DelStr = Evidence.Rows(DataGrid1.CurrentRowIndex).Item(1)
                 End If
                 If MsgBox("Are you sure you want to delete """ & DelStr & """?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Confirm delete") <> MsgBoxResult.Yes Then
                     Exit Sub

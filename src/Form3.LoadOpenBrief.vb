@@ -7,15 +7,15 @@ Partial Public Class Form3
 #Region "Open Brief Functions"
     Sub Load_OpenBrief(Optional ByVal ShowFile As Boolean = True)
         Dim AFile As String
-        Dim ExpCloseTagTemp As String
-        Dim AuLen As Integer
-        Dim SoLen As Integer
+        Dim DateText As String
+        Dim AuIndex As Integer
+        Dim SoIndex As Integer
 
         ' File number 1 is fixed, so this closes any file still open on it before the new open.
         FileClose(1)
 
         Try
-            FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
+            FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
         Catch ex As Exception
             MsgBox("Unable to load file " & OpenFileDialog1.FileName & ": " & ex.Message, MsgBoxStyle.Critical, "Milavio")
             Exit Sub
@@ -66,7 +66,7 @@ Partial Public Class Form3
                 ' Expects yyyy-mm-dd, with the year at characters 1-4, the month at 6-7 and the
                 ' day at 9-10. Val turns a non-numeric part into 0. The date is kept as an OLE
                 ' Automation double.
-                Case "MODIFYDATE" : ExpCloseTagTemp = BetweenTags(AFile) : FileModDate = DateSerial(CInt(Val(Mid$(ExpCloseTagTemp, 1, 4))), CInt(Val(Mid$(ExpCloseTagTemp, 6, 2))), CInt(Val(Mid$(ExpCloseTagTemp, 9, 2)))).ToOADate
+                Case "MODIFYDATE" : DateText = BetweenTags(AFile) : FileModDate = DateSerial(CInt(Val(Mid$(DateText, 1, 4))), CInt(Val(Mid$(DateText, 6, 2))), CInt(Val(Mid$(DateText, 9, 2)))).ToOADate
                 Case "EXPORTER"
                     Do
                         AFile = XMLLineInput(1)
@@ -128,15 +128,15 @@ Partial Public Class Form3
                                                                 Case "CREDENTIALS" : AuthorBackCode(2) = ParseOBEnc_In(BetweenTags(AFile))
                                                                 Case "CREDURL" : AuthorBackCode(3) = ParseOBEnc_In(BetweenTags(AFile))
                                                                 Case "/AUTHOR"
-                                                                    AuLen = DoesAuthorExist()
-                                                                    If AuLen = 0 Then
+                                                                    AuIndex = DoesAuthorExist()
+                                                                    If AuIndex = 0 Then
                                                                         ' Author indexes are stored as Str$ text, each
                                                                         ' followed by Chr$(1). Authors 3 then 5 give " 3" &
                                                                         ' Chr$(1) & " 5" & Chr$(1); Str$ adds the leading
                                                                         ' space.
                                                                         SourceBackCode(9) = SourceBackCode(9) & Str$(AddAuthorFromBackcode) & Chr(1)
                                                                     Else
-                                                                        SourceBackCode(9) = SourceBackCode(9) & Str$(AuLen) & Chr(1)
+                                                                        SourceBackCode(9) = SourceBackCode(9) & Str$(AuIndex) & Chr(1)
                                                                     End If
                                                                     Exit Do
                                                             End Select
@@ -147,18 +147,18 @@ Partial Public Class Form3
                                                         ' date, organization, publication or tracking fields
                                                         ' is set, and "2" otherwise. The citation and
                                                         ' authors don't count. AddNoSource also uses "1".
-                                                        If CStr(SourceBackCode(1)) = "" And CStr(SourceBackCode(2)) = "" And CStr(SourceBackCode(4)) = "" And CStr(SourceBackCode(5)) = "" And CStr(SourceBackCode(6)) = "" And CStr(SourceBackCode(7)) = "" Then
+                                                        If SourceBackCode(1) = "" And SourceBackCode(2) = "" And SourceBackCode(4) = "" And SourceBackCode(5) = "" And SourceBackCode(6) = "" And SourceBackCode(7) = "" Then
                                                             SourceBackCode(3) = "1"
                                                         Else
                                                             SourceBackCode(3) = "2"
                                                         End If
-                                                        SoLen = DoesSourceExist()
-                                                        If SoLen = 0 Then
+                                                        SoIndex = DoesSourceExist()
+                                                        If SoIndex = 0 Then
                                                             ' Column 0 of a card row holds the source index as
                                                             ' Str$ text, with a leading space.
                                                             EvidenceBackCode(0) = Str$(AddSourceFromBackcode)
                                                         Else
-                                                            EvidenceBackCode(0) = Str$(SoLen)
+                                                            EvidenceBackCode(0) = Str$(SoIndex)
                                                         End If
                                                         Exit Do
                                                 End Select

@@ -27,31 +27,31 @@ Partial Public Class Form3
         ' becomes "Topic".
         BriefName = Strings.Left(BriefName, InStrRev(BriefName, ".") - 1)
 
-        PrintLine(1, CStr("<xBrief>"))
-            PrintLine(1, CStr("  <Metadata ID=""0"">"))
-                PrintLine(1, CStr("    <Version>1.5</Version>"))
-                PrintLine(1, CStr("    <FormalName>" & System.Security.SecurityElement.Escape(BriefName) & "</FormalName>"))
-                PrintLine(1, CStr("    <Author>" & System.Security.SecurityElement.Escape(Trim(FileAuthor)) & "</Author>"))
-                PrintLine(1, CStr("    <Club>" & System.Security.SecurityElement.Escape(Trim(FileClub)) & "</Club>"))
-                PrintLine(1, CStr("    <Region>" & System.Security.SecurityElement.Escape(Trim(FileRegion)) & "</Region>"))
-                PrintLine(1, CStr("    <IsAff>"))
-                PrintLine(1, CStr("    </IsAff>"))
-                PrintLine(1, CStr("    <Comments>"))
-                PrintLine(1, CStr("    </Comments>"))
-                PrintLine(1, CStr("    <IsCopyrighted>False</IsCopyrighted>"))
-                PrintLine(1, CStr("    <ExportDOC>"))
-                PrintLine(1, CStr("    </ExportDOC>"))
-                PrintLine(1, CStr("    <ExportPDF>"))
-                PrintLine(1, CStr("    </ExportPDF>"))
-                PrintLine(1, CStr("    <CreatorID>3817693751</CreatorID>"))
-                PrintLine(1, CStr("    <IsReadOnly>"))
-                PrintLine(1, CStr("    </IsReadOnly>"))
-                PrintLine(1, CStr("    <a>"))
-                PrintLine(1, CStr("    </a>"))
-            PrintLine(1, CStr("  </Metadata>"))
+        PrintLine(1, "<xBrief>")
+            PrintLine(1, "  <Metadata ID=""0"">")
+                PrintLine(1, "    <Version>1.5</Version>")
+                PrintLine(1, "    <FormalName>" & System.Security.SecurityElement.Escape(BriefName) & "</FormalName>")
+                PrintLine(1, "    <Author>" & System.Security.SecurityElement.Escape(Trim(FileAuthor)) & "</Author>")
+                PrintLine(1, "    <Club>" & System.Security.SecurityElement.Escape(Trim(FileClub)) & "</Club>")
+                PrintLine(1, "    <Region>" & System.Security.SecurityElement.Escape(Trim(FileRegion)) & "</Region>")
+                PrintLine(1, "    <IsAff>")
+                PrintLine(1, "    </IsAff>")
+                PrintLine(1, "    <Comments>")
+                PrintLine(1, "    </Comments>")
+                PrintLine(1, "    <IsCopyrighted>False</IsCopyrighted>")
+                PrintLine(1, "    <ExportDOC>")
+                PrintLine(1, "    </ExportDOC>")
+                PrintLine(1, "    <ExportPDF>")
+                PrintLine(1, "    </ExportPDF>")
+                PrintLine(1, "    <CreatorID>3817693751</CreatorID>")
+                PrintLine(1, "    <IsReadOnly>")
+                PrintLine(1, "    </IsReadOnly>")
+                PrintLine(1, "    <a>")
+                PrintLine(1, "    </a>")
+            PrintLine(1, "  </Metadata>")
         
-            PrintLine(1, CStr("  <Data>"))
-                PrintLine(1, CStr("    <NewDataSet>"))
+            PrintLine(1, "  <Data>")
+                PrintLine(1, "    <NewDataSet>")
 
         ' Sources is read from index 1 upward, so slot 0 of the second dimension is never written
         ' out. When UBound is 0, no Sources elements appear.
@@ -60,65 +60,65 @@ Partial Public Class Form3
             '
             'Sources first?
             '
-            PrintLine(1, CStr("      <Sources>"))
+            PrintLine(1, "      <Sources>")
                 ' IDs are zero-based, so the source at index 1 is saved as ID 0. Evidence rows
                 ' rely on this numbering.
-                PrintLine(1, CStr("        <ID>" & Trim(Str(i - 1)) & "</ID>"))
+                PrintLine(1, "        <ID>" & Trim(Str(i - 1)) & "</ID>")
 
             ' A "1" in row 3 marks a plain-text source whose whole text sits in row 8. The
             ' field-by-field tags are then left out.
             If Sources(3, i) = "1" Then
-                PrintLine(1, CStr("        <SOURCE_TYPE>PLAINTEXT</SOURCE_TYPE>"))
-                PrintLine(1, CStr("        <SOURCE_PLAINTEXT>" & ParseESEv_Out(Sources(8, i)) & "</SOURCE_PLAINTEXT>"))
+                PrintLine(1, "        <SOURCE_TYPE>PLAINTEXT</SOURCE_TYPE>")
+                PrintLine(1, "        <SOURCE_PLAINTEXT>" & ParseESEv_Out(Sources(8, i)) & "</SOURCE_PLAINTEXT>")
             Else
-                PrintLine(1, CStr("        <SOURCE_TYPE>FIELDS</SOURCE_TYPE>"))
+                PrintLine(1, "        <SOURCE_TYPE>FIELDS</SOURCE_TYPE>")
                 ' Row 2 supplies both SOURCE_NAME and SOURCE_TITLE.
                 If Trim(Sources(2, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_NAME>" & System.Security.SecurityElement.Escape(Sources(2, i)) & "</SOURCE_NAME>"))
+                    PrintLine(1, "        <SOURCE_NAME>" & System.Security.SecurityElement.Escape(Sources(2, i)) & "</SOURCE_NAME>")
                 Else
-                    PrintLine(1, CStr("        <SOURCE_NAME>(unknown)</SOURCE_NAME>"))
+                    PrintLine(1, "        <SOURCE_NAME>(unknown)</SOURCE_NAME>")
                 End If
                 If Trim(Sources(1, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_URL>" & ParseESEv_Out(Sources(1, i)) & "</SOURCE_URL>"))
+                    PrintLine(1, "        <SOURCE_URL>" & ParseESEv_Out(Sources(1, i)) & "</SOURCE_URL>")
                 Else
-                    PrintLine(1, CStr("        <SOURCE_URL />"))
+                    PrintLine(1, "        <SOURCE_URL />")
                 End If
                 If Trim(Sources(2, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_TITLE>" & System.Security.SecurityElement.Escape(Sources(2, i)) & "</SOURCE_TITLE>"))
+                    PrintLine(1, "        <SOURCE_TITLE>" & System.Security.SecurityElement.Escape(Sources(2, i)) & "</SOURCE_TITLE>")
                 Else
-                    PrintLine(1, CStr("        <SOURCE_TITLE />"))
+                    PrintLine(1, "        <SOURCE_TITLE />")
                 End If
-                PrintLine(1, CStr("        <SOURCE_SUBTITLE />"))
-                PrintLine(1, CStr("        <SOURCE_DATE>" & ParseESDate_Out(GetRegularDate(Sources(4, i))) & "</SOURCE_DATE>"))
+                PrintLine(1, "        <SOURCE_SUBTITLE />")
+                PrintLine(1, "        <SOURCE_DATE>" & ParseESDate_Out(GetRegularDate(Sources(4, i))) & "</SOURCE_DATE>")
                 ' Export_FormatAuthors leaves its result in the shared OutString. It is cleared
                 ' first so that a previous source's authors cannot appear here.
                 OutString = ""
                 Export_FormatAuthors(Sources(9, i))
                 OutString = ParseESEv_Out(OutString)
                 If Trim(OutString) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_CREDENTIALS>" & Trim(OutString) & "</SOURCE_CREDENTIALS>"))
+                    PrintLine(1, "        <SOURCE_CREDENTIALS>" & Trim(OutString) & "</SOURCE_CREDENTIALS>")
                 Else
-                    PrintLine(1, CStr("        <SOURCE_CREDENTIALS />"))
+                    PrintLine(1, "        <SOURCE_CREDENTIALS />")
                 End If
                 If Trim(Sources(6, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_PUBLICATION>" & System.Security.SecurityElement.Escape(Sources(6, i)) & "</SOURCE_PUBLICATION>"))
+                    PrintLine(1, "        <SOURCE_PUBLICATION>" & System.Security.SecurityElement.Escape(Sources(6, i)) & "</SOURCE_PUBLICATION>")
                 Else
-                    PrintLine(1, CStr("        <SOURCE_PUBLICATION />"))
+                    PrintLine(1, "        <SOURCE_PUBLICATION />")
                 End If
-                PrintLine(1, CStr("        <SOURCE_PAGE />"))
+                PrintLine(1, "        <SOURCE_PAGE />")
                 If Trim(Sources(7, i)) <> "" Then
-                    PrintLine(1, CStr("        <SOURCE_ID>" & System.Security.SecurityElement.Escape(Sources(7, i)) & "</SOURCE_ID>"))
+                    PrintLine(1, "        <SOURCE_ID>" & System.Security.SecurityElement.Escape(Sources(7, i)) & "</SOURCE_ID>")
                 Else
-                    PrintLine(1, CStr("        <SOURCE_ID />"))
+                    PrintLine(1, "        <SOURCE_ID />")
                 End If
-                PrintLine(1, CStr("        <SOURCE_ACCESSED />"))
-                PrintLine(1, CStr("        <SOURCE_PLAINTEXT />"))
-                PrintLine(1, CStr("        <SOURCE_RTF />"))
+                PrintLine(1, "        <SOURCE_ACCESSED />")
+                PrintLine(1, "        <SOURCE_PLAINTEXT />")
+                PrintLine(1, "        <SOURCE_RTF />")
             End If
 
-            PrintLine(1, CStr("        <COPYRIGHT>Generated by Milavio</COPYRIGHT>"))
+            PrintLine(1, "        <COPYRIGHT>Generated by Milavio</COPYRIGHT>")
 
-            PrintLine(1, CStr("      </Sources>"))
+            PrintLine(1, "      </Sources>")
         Next
 
         ' Rows marked HEAD or TEXT are skipped. Any other row holds a one-based source number in
@@ -127,41 +127,41 @@ Partial Public Class Form3
         For i = 0 To Evidence.Rows.Count - 1  'Let's walk through the grid
             If Evidence.Rows(i)(0) = "HEAD" Or Evidence.Rows(i)(0) = "TEXT" Then
             Else
-                PrintLine(1, CStr("      <Evidences>"))
+                PrintLine(1, "      <Evidences>")
                     If Trim(Str(Val(Evidence.Rows(i)(0) - 1))) <> "" Then
-                        PrintLine(1, CStr("        <SOURCE_ID>" & Trim(Str(Val(Evidence.Rows(i)(0) - 1))) & "</SOURCE_ID>"))
+                        PrintLine(1, "        <SOURCE_ID>" & Trim(Str(Val(Evidence.Rows(i)(0) - 1))) & "</SOURCE_ID>")
                     Else
-                        PrintLine(1, CStr("        <SOURCE_ID />"))
+                        PrintLine(1, "        <SOURCE_ID />")
                     End If
                     If Evidence.Rows(i)(1) <> "" Then
                         PrintLine(1, "        <TAG>" + System.Security.SecurityElement.Escape(Evidence.Rows(i)(1)) + "</TAG>")
                     Else
-                        PrintLine(1, CStr("        <TAG />"))
+                        PrintLine(1, "        <TAG />")
                     End If
                     CBuffer = ParseESEv_Out(Evidence.Rows(i)(2))
                     If CBuffer <> "" Then
-                        PrintLine(1, CStr("        <EVIDENCE>" & CBuffer & "</EVIDENCE>"))
+                        PrintLine(1, "        <EVIDENCE>" & CBuffer & "</EVIDENCE>")
                     Else
-                        PrintLine(1, CStr("        <EVIDENCE />"))
+                        PrintLine(1, "        <EVIDENCE />")
                     End If
                     If Evidence.Rows(i)(6) <> "" Then
                         PrintLine(1, "        <IMPACT>" + System.Security.SecurityElement.Escape(Evidence.Rows(i)(6)) + "</IMPACT>")
                     Else
-                        PrintLine(1, CStr("        <IMPACT />"))
+                        PrintLine(1, "        <IMPACT />")
                     End If
                     If Evidence.Rows(i)(3) <> "" Then
                         PrintLine(1, "        <CATEGORY>" + System.Security.SecurityElement.Escape(Evidence.Rows(i)(3)) + "</CATEGORY>")
                     Else
-                        PrintLine(1, CStr("        <CATEGORY />"))
+                        PrintLine(1, "        <CATEGORY />")
                     End If
-                    PrintLine(1, CStr("        <COPYRIGHT>Generated by Milavio</COPYRIGHT>"))
+                    PrintLine(1, "        <COPYRIGHT>Generated by Milavio</COPYRIGHT>")
 
-                PrintLine(1, CStr("      </Evidences>"))
+                PrintLine(1, "      </Evidences>")
             End If
         Next
-                PrintLine(1, CStr("    </NewDataSet>"))
-            PrintLine(1, CStr("  </Data>"))
-        PrintLine(1, CStr("</xBrief>"))
+                PrintLine(1, "    </NewDataSet>")
+            PrintLine(1, "  </Data>")
+        PrintLine(1, "</xBrief>")
         ' The saved flags and title change only after the file is fully written and closed. If any
         ' earlier step throws, they stay as they were.
         FileClose(1)

@@ -223,7 +223,7 @@ Back:
                                     listView1.Items(I).Font = SectionFont
                                     Level = 3
                                 Else
-                                    listView1.Items(I).Text = CType(Evidence.Rows(I).Item(2), String)
+                                    listView1.Items(I).Text = Evidence.Rows(I).Item(2)
                                     listView1.Items(I).Font = SectionFont
                                     Level = 1
                                 End If
@@ -238,8 +238,8 @@ Back:
                             listView1.Items(I).Text = Space(4 * Level) + Evidence.Rows(I).Item(1)
                             listView1.Items(I).Font = EvidenceFont
                     End Select
-                    listView1.Items(I).SubItems(1).Text = CType(Evidence.Rows(I).Item(3), String)
-                    listView1.Items(I).SubItems(2).Text = CType(Evidence.Rows(I).Item(4), String)
+                    listView1.Items(I).SubItems(1).Text = Evidence.Rows(I).Item(3)
+                    listView1.Items(I).SubItems(2).Text = Evidence.Rows(I).Item(4)
                 Else
 
                     Select Case Evidence.Rows(I).Item(0).ToString
@@ -389,7 +389,7 @@ Back:
         ' Snaps the marker to the nearest item boundary. For example, with a height of 18 and Y =
         ' 40, 40 / 18 = 2.22 rounds to 2, giving 36 + Top + 1. CInt rounds to the nearest value,
         ' so the marker can land on the boundary below the pointer.
-        DropIndicator.Top = (CInt(listView1.PointToClient(New Point(e.X, e.Y)).Y / (EcoViewItemHeight))) * EcoViewItemHeight + listView1.Top + 1
+        DropIndicator.Top = (CInt(listView1.PointToClient(New Point(e.X, e.Y)).Y / EcoViewItemHeight)) * EcoViewItemHeight + listView1.Top + 1
     End Sub
     Public Sub ListView1DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
         Dim Tel As Integer
