@@ -66,7 +66,7 @@ Partial Public Class Form3
         Dim tmpStringCopy As String
         Dim tmpParsePos As Integer
         Dim tmpReplaceString As String
-        Dim tmpImageString As String
+        Dim tmpEntityString As String
         Dim tmpCharCode As Integer
         tmpStringCopy = StringIn
         If InStr(tmpStringCopy, "<image data=") Then
@@ -112,9 +112,9 @@ Partial Public Class Form3
             For tmpParsePos = 1 To Len(tmpStringCopy)
                 tmpParsePos = InStr(tmpParsePos, tmpStringCopy, "&#")
                 If tmpParsePos = 0 Then Exit For
-                tmpImageString = Mid(tmpStringCopy, tmpParsePos, InStr(tmpParsePos, tmpStringCopy, ";") - tmpParsePos + 1)
-                tmpCharCode = CInt(Val(Mid(tmpImageString, 3)))
-                If tmpCharCode <> 38 Then tmpStringCopy = Mid(tmpStringCopy, 1, tmpParsePos - 1) & Chr(tmpCharCode) & Mid(tmpStringCopy, tmpParsePos + Len(tmpImageString))
+                tmpEntityString = Mid(tmpStringCopy, tmpParsePos, InStr(tmpParsePos, tmpStringCopy, ";") - tmpParsePos + 1)
+                tmpCharCode = CInt(Val(Mid(tmpEntityString, 3)))
+                If tmpCharCode <> 38 Then tmpStringCopy = Mid(tmpStringCopy, 1, tmpParsePos - 1) & Chr(tmpCharCode) & Mid(tmpStringCopy, tmpParsePos + Len(tmpEntityString))
             Next
         End If
         ' "&#38;" is decoded last of all, so a typed "&lt;" or "&#60;" (saved as "&#38;lt;" or
@@ -226,10 +226,8 @@ Partial Public Class Form3
 
     Public Sub ShutDownApp()
         Dim tmpMsgBoxResult As Integer
-        ' OkCancel (1) Or AbortRetryIgnore (2) gives 3, the YesNoCancel button set, so the answer
-        ' is Yes, No or Cancel. Cancel matches neither branch below, and the application keeps
-        ' running.
-        If FileModified Then tmpMsgBoxResult = MsgBox("File modified. Do you want to save your changes?", MsgBoxStyle.OkCancel Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Question, "Unsaved data") Else tmpMsgBoxResult = MsgBoxResult.No
+        ' Cancel matches neither branch below, and the application keeps running.
+        If FileModified Then tmpMsgBoxResult = MsgBox("File modified. Do you want to save your changes?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Unsaved data") Else tmpMsgBoxResult = MsgBoxResult.No
         If tmpMsgBoxResult = MsgBoxResult.No Then
             DisposeLeftovers()
             Application.Exit()
@@ -289,7 +287,7 @@ Partial Public Class Form3
 
         ' -1 means there is no current row; Mono's grid gives 0 when the brief is empty.
         If DataGrid1.CurrentRowIndex = -1 Or Evidence.Rows.Count = 0 Then Exit Sub
-        Dim ContinueLoop As Integer
+        Dim i As Integer
 
         If (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "TEXT") Or (Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "HEAD") Then
             If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "TEXT" Then
@@ -299,11 +297,11 @@ Partial Public Class Form3
             If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0) = "HEAD" Then FForm1.ComboBox1.SelectedIndex = 1
         Else
             FForm1.SetMode(0, False)
-            For ContinueLoop = 0 To FForm1.ComboBox1.Items.Count - 1
+            For i = 0 To FForm1.ComboBox1.Items.Count - 1
                 ' The last six characters of each item are read as a number and compared with
                 ' column 0, which holds a type number unless it is "TEXT" or "HEAD".
-                If Val(Strings.Right(CStr(FForm1.ComboBox1.Items(ContinueLoop)), 6)) = Val(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0)) Then
-                    FForm1.ComboBox1.SelectedIndex = ContinueLoop
+                If Val(Strings.Right(CStr(FForm1.ComboBox1.Items(i)), 6)) = Val(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(0)) Then
+                    FForm1.ComboBox1.SelectedIndex = i
                     Exit For
                 End If
             Next
@@ -312,8 +310,8 @@ Partial Public Class Form3
         FForm1.LastSelectedIndex = -1
         ' The loop runs one past the last item. Reaching that pass means no item matched column 6,
         ' so the value is added and selected, or the text is cleared when the value is empty.
-        For ContinueLoop = 0 To FForm1.ComboBox2.Items.Count
-            If ContinueLoop = FForm1.ComboBox2.Items.Count Then
+        For i = 0 To FForm1.ComboBox2.Items.Count
+            If i = FForm1.ComboBox2.Items.Count Then
                 If Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) <> "" Then
                     FForm1.ComboBox2.SelectedIndex = FForm1.ComboBox2.Items.Add(Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6))
                 Else
@@ -321,9 +319,9 @@ Partial Public Class Form3
                 End If
                 Exit For
             Else
-                If FForm1.ComboBox2.Items(ContinueLoop) = Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) Then
-                    FForm1.ComboBox2.SelectedIndex = ContinueLoop
-                    FForm1.LastSelectedIndex = ContinueLoop
+                If FForm1.ComboBox2.Items(i) = Evidence.Rows(DataGrid1.CurrentRowIndex).Item(6) Then
+                    FForm1.ComboBox2.SelectedIndex = i
+                    FForm1.LastSelectedIndex = i
                     Exit For
                 End If
             End If

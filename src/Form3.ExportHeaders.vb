@@ -122,7 +122,7 @@ Partial Public Class Form3
                             Dim tmpSectionLevel3 As Integer = 0
                             Dim tmpCardLevel1 As Integer = 1
                             Dim tmpCardLevel2 As Integer = 1
-                            Dim tmpCardLevel3 As String = ""
+                            Dim tmpEntryText As String = ""
                             ' Every HEAD or card row adds one entry, and TEXT rows stay out of the
                             ' contents. tmpCitNum numbers these entries from 1 and ties each link
                             ' to its page-number reference.
@@ -159,7 +159,7 @@ Partial Public Class Form3
                                         tmpCardLevel2 = tmpCardLevel2 + 1
                                         ' Cards show column 1 of their row. Headings show column 2
                                         ' with any "-> " or "--> " prefix stripped.
-                                        tmpCardLevel3 = Evidence.Rows(CurrentBracketsLoop)(1)
+                                        tmpEntryText = Evidence.Rows(CurrentBracketsLoop)(1)
                                     Else
                                         'Dealing with a Section of the ToC.
                                         OutString = OutString & Chr(27) & "MA"
@@ -177,7 +177,7 @@ Partial Public Class Form3
                                             If StyleString_TOCSections2 <> "(none)" Then
                                                 OutString = OutString & Chr(27) & "ST" & Chr(Len(StyleString_TOCSections2) + 29) & StyleString_TOCSections2
                                             End If
-                                            tmpCardLevel3 = Mid(Evidence.Rows(CurrentBracketsLoop)(2), 4)
+                                            tmpEntryText = Mid(Evidence.Rows(CurrentBracketsLoop)(2), 4)
                                             If StyleString_TOCNumbering = "Full numbering" Or StyleString_TOCNumbering = "Sections only (numbers)" Then OutString = OutString & Trim(Str(tmpSectionLevel1)) & "." & Trim(Str(tmpSectionLevel2)) & ". "
                                             If StyleString_TOCNumbering = "Sections only (letters)" Then OutString = OutString & Letter(tmpSectionLevel1) & "." & Letter(tmpSectionLevel2) & ". "
                                         Else
@@ -188,7 +188,7 @@ Partial Public Class Form3
                                                 If StyleString_TOCSections3 <> "(none)" Then
                                                     OutString = OutString & Chr(27) & "ST" & Chr(Len(StyleString_TOCSections3) + 29) & StyleString_TOCSections3
                                                 End If
-                                                tmpCardLevel3 = Mid(Evidence.Rows(CurrentBracketsLoop)(2), 5)
+                                                tmpEntryText = Mid(Evidence.Rows(CurrentBracketsLoop)(2), 5)
                                                 If StyleString_TOCNumbering = "Full numbering" Or StyleString_TOCNumbering = "Sections only (numbers)" Then OutString = OutString & Trim(Str(tmpSectionLevel1)) & "." & Trim(Str(tmpSectionLevel2)) & "." & Trim(Str(tmpSectionLevel3)) & ". "
                                                 If StyleString_TOCNumbering = "Sections only (letters)" Then OutString = OutString & Letter(tmpSectionLevel1) & "." & Letter(tmpSectionLevel2) & "." & Letter(tmpSectionLevel3) & ". "
                                             Else
@@ -200,7 +200,7 @@ Partial Public Class Form3
                                                 If StyleString_TOCSections <> "(none)" Then
                                                     OutString = OutString & Chr(27) & "ST" & Chr(Len(StyleString_TOCSections) + 29) & StyleString_TOCSections
                                                 End If
-                                                tmpCardLevel3 = Evidence.Rows(CurrentBracketsLoop)(2)
+                                                tmpEntryText = Evidence.Rows(CurrentBracketsLoop)(2)
                                                 If StyleString_TOCNumbering = "Full numbering" Or StyleString_TOCNumbering = "Sections only (numbers)" Then OutString = OutString & Trim(Str(tmpSectionLevel1)) & ". "
                                                 If StyleString_TOCNumbering = "Sections only (letters)" Then OutString = OutString & Letter(tmpSectionLevel1) & ". "
                                             End If
@@ -208,7 +208,7 @@ Partial Public Class Form3
                                     End If
 
                                     'if output length > 200, truncate it.
-                                    If Len(tmpCardLevel3) > 200 Then tmpCardLevel3 = Mid(tmpCardLevel3, 1, 200)
+                                    If Len(tmpEntryText) > 200 Then tmpEntryText = Mid(tmpEntryText, 1, 200)
 
                                     ' Text was capped at 200 just above, so the link's length
                                     ' character stays under 256 even with a ten-digit entry number
@@ -218,9 +218,9 @@ Partial Public Class Form3
                                         ' text plus 30 equals the payload length plus 29, e.g.
                                         ' entry 3 titled "Intro" gives "3=Intro" (7 characters)
                                         ' and Chr(36).
-                                        OutString = OutString & Chr(27) & "IR" & Chr(Len(Trim(Str(tmpCitNum))) + Len(tmpCardLevel3) + 30) & Trim(Str(tmpCitNum)) & "=" & tmpCardLevel3
+                                        OutString = OutString & Chr(27) & "IR" & Chr(Len(Trim(Str(tmpCitNum))) + Len(tmpEntryText) + 30) & Trim(Str(tmpCitNum)) & "=" & tmpEntryText
                                     Else
-                                        OutString = OutString & tmpCardLevel3
+                                        OutString = OutString & tmpEntryText
                                     End If
 
                                     If FOptions.ToC_PageNums.Checked = True Then

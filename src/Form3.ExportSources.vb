@@ -44,7 +44,7 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
                         StringNullMeter = 0        'Reset StringNullMeter for the next bracket group
                         CheckVariableNull_Flag = True          'We are now in the first set of brackets, so we care if the first variable is null or not
 
-                        CheckVariableNull_Status = False        'NewEvidence to see whether we are NOT including URL just because the counter got incremented for the End Curly Bracket
+                        CheckVariableNull_Status = False        'Test to see whether we are NOT including URL just because the counter got incremented for the End Curly Bracket
                     Else
                         ' When a group closes, StringNullMeter holds the number of characters
                         ' appended since its "{". That count is passed on so the whole group's
@@ -189,7 +189,7 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
                         StringNullMeter = 0        'Reset StringNullMeter for the next bracket group
                         CheckVariableNull_Flag = True          'We are now in the first set of brackets, so we care if the first variable is null or not
 
-                        CheckVariableNull_Status = False        'NewEvidence to see whether we are NOT including URL just because the counter got incremented for the End Curly Bracket
+                        CheckVariableNull_Status = False        'Test to see whether we are NOT including URL just because the counter got incremented for the End Curly Bracket
                     Else
                         CheckVariableNull_Flag = False
 
@@ -260,20 +260,20 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
         Dim CheckVariableNull_Status As Boolean = False     'CheckVariableNull_Status description: whether the first variable in a {} is blank, and hence whether we won't print anything in this set of brackets
 
         Dim StyleString_Selected As String = ""
-        Dim SectionName_Phrwipped As String = ""
+        Dim SectionName_Stripped As String = ""
 
         ' A leading "-> " selects the second-level start template and a leading "--> " the third.
         ' The prefix is cut off before the name is printed. For example, "-> Harms" prints
         ' "Harms".
         If Mid(SectionName, 1, 3) = "-> " Then
             StyleString_Selected = StyleString_Section2Start
-            SectionName_Phrwipped = Mid(SectionName, 4)
+            SectionName_Stripped = Mid(SectionName, 4)
         ElseIf Mid(SectionName, 1, 4) = "--> " Then
             StyleString_Selected = StyleString_Section3Start
-            SectionName_Phrwipped = Mid(SectionName, 5)
+            SectionName_Stripped = Mid(SectionName, 5)
         Else
             StyleString_Selected = StyleString_SectionStart
-            SectionName_Phrwipped = SectionName
+            SectionName_Stripped = SectionName
         End If
 
         ' This runs after the level choice and overrides it, so end markers do not depend on the
@@ -290,7 +290,7 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
                         StringNullMeter = 0        'Reset StringNullMeter for the next bracket group
                         CheckVariableNull_Flag = True          'We are now in the first set of brackets, so we care if the first variable is null or not
 
-                        CheckVariableNull_Status = False        'NewEvidence to see whether we are NOT including URL just because the counter got incremented for the End Curly Bracket
+                        CheckVariableNull_Status = False        'Test to see whether we are NOT including URL just because the counter got incremented for the End Curly Bracket
                     Else
                         CheckVariableNull_Flag = False
 
@@ -324,12 +324,12 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
                             ' three characters.
                             If StyleHasToC = True Then OutString = OutString & Chr(27) & "MT"      'Denotes ToC entries
 
-                            OutString = OutString & SectionName_Phrwipped        'This, actually, prints the name of the section
+                            OutString = OutString & SectionName_Stripped        'This, actually, prints the name of the section
 
                             If StyleHasToC = True Then OutString = OutString & Chr(28) & "MT"
 
                             If CheckVariableNull_Flag = True Then
-                                StringNullMeter = StringNullMeter + Len(SectionName_Phrwipped)
+                                StringNullMeter = StringNullMeter + Len(SectionName_Stripped)
                                 ' Both markers are counted (3 + 3 = 6), so removing an empty group
                                 ' also takes them out.
                                 If StyleHasToC = True Then StringNullMeter = StringNullMeter + 6
@@ -344,12 +344,12 @@ Partial Public Class Form3 : Inherits System.Windows.Forms.Form
 
                             ' UNAME prints the same name as NAME but in upper case. The marker and
                             ' counting rules are the same.
-                            OutString = OutString & UCase(SectionName_Phrwipped)        'This, actually, prints the name of the section
+                            OutString = OutString & UCase(SectionName_Stripped)        'This, actually, prints the name of the section
 
                             If StyleHasToC = True Then OutString = OutString & Chr(28) & "MT"
 
                             If CheckVariableNull_Flag = True Then
-                                StringNullMeter = StringNullMeter + Len(UCase(SectionName_Phrwipped))
+                                StringNullMeter = StringNullMeter + Len(UCase(SectionName_Stripped))
                                 If StyleHasToC = True Then StringNullMeter = StringNullMeter + 6
                             End If
 

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports MCLHotkey.MCLHotkey
 Partial Public Class Form3
 	Inherits System.Windows.Forms.Form
 
@@ -122,7 +121,6 @@ Write_0:
 
     Public Sub SaveFile()
         Dim D As Integer
-        Dim OutString As String
         Dim ST As String
         FileVersion = FSVersion
         ' Binary mode does not truncate an existing file, so the old file is deleted first.
@@ -135,10 +133,9 @@ Write_0:
         Mid(XDF, 1) = MKI(CVI(Mid(XDF, 1, 4)) + 1)
         FileClose(1)
         FileOpen(1, SaveFileDialog1.FileName, OpenMode.Binary)
-        OutString = "FSB"
         ' True marks the string as fixed-length, so no length descriptor is written. That is why
         ' every string below is preceded by its own Len.
-        FilePut(1, OutString, , True)
+        FilePut(1, "FSB", , True)
         FilePut(1, FileVersion)
         FilePut(1, Now)
         FileModDate = Now.ToOADate()

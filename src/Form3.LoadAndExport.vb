@@ -184,7 +184,7 @@ Partial Public Class Form3
         ' Marks source 1 as a brief citation, so cards whose Source is "1" take the brief-citation
         ' path in Export_Main. The combo item pads with Space(128) before the id.
         Sources(3, 1) = "1"
-        FForm1.ComboBox1.Items.Add("(no source)" & Space(152 - 24) & "1")
+        FForm1.ComboBox1.Items.Add("(no source)" & Space(128) & "1")
     End Sub
 
     ''' <summary>
@@ -402,7 +402,7 @@ Partial Public Class Form3
                                             End If
                                         End If
                                     Case "SOURCE]"
-                                        Dim BeforeLen, AfterSourceTagOutString, NewSourceString As Integer
+                                        Dim BeforeLen, AfterLen, NewSourceLen As Integer
                                         BeforeLen = Len(OutString)
 
                                         ' The Source column holds a number that indexes the second
@@ -420,13 +420,13 @@ Partial Public Class Form3
                                         Else
                                             Export_MunchSource(onEv)
                                         End If
-                                        AfterSourceTagOutString = Len(OutString)
-                                        NewSourceString = AfterSourceTagOutString - BeforeLen
-                                        If (AfterSourceTagOutString = BeforeLen And InDecorWrapper = True) Then
+                                        AfterLen = Len(OutString)
+                                        NewSourceLen = AfterLen - BeforeLen
+                                        If (AfterLen = BeforeLen And InDecorWrapper = True) Then
                                             LenOK = True
                                         End If
                                         If (InDecorWrapper = True) Then
-                                            DecorLen += NewSourceString
+                                            DecorLen += NewSourceLen
                                         End If
 
                                     Case "BODY]"

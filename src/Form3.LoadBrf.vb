@@ -1,12 +1,10 @@
-Imports MCLHotkey
-Imports System.Runtime.InteropServices.Marshal
 Imports System.IO
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 
     Public Sub LoadFile(Optional ByVal ShowFile As Boolean = True)
         ' Load file
-        Dim Dimension As Integer
+        Dim D As Integer
         Dim DumNum, TextBlocks As Integer
         Dim dumstr As String
         If FOptions.EcoView.Checked Then
@@ -14,23 +12,22 @@ Partial Public Class Form3
         End If
         If FileModified Then
             If FOptions.Autosave.Checked Then
-                ' 6 matches the Yes result, so autosave takes the save branch without asking.
-                Dimension = 6
+                ' Autosave takes the save branch without asking.
+                D = MsgBoxResult.Yes
             Else
-                ' OkCancel (1) plus AbortRetryIgnore (2) gives style 3, the Yes/No/Cancel set. 6
-                ' is Yes and 2 is Cancel. No falls through and the changes are discarded.
-                Dimension = MsgBox("File modified. Do you want to save your changes?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Unsaved data")
+                ' No falls through and the changes are discarded.
+                D = MsgBox("File modified. Do you want to save your changes?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Unsaved data")
             End If
-            If Dimension = 6 Then 'save
+            If D = MsgBoxResult.Yes Then 'save
                 If FileBeenSaved Then
                     SaveFile()
                 Else
-                    Dimension = SaveFileDialog1.ShowDialog
+                    D = SaveFileDialog1.ShowDialog
                     SaveFileDialog1.InitialDirectory = ""
-                    If Dimension = Windows.Forms.DialogResult.OK Then SaveFile() Else Exit Sub
+                    If D = Windows.Forms.DialogResult.OK Then SaveFile() Else Exit Sub
                 End If
 
-            ElseIf Dimension = 2 Then
+            ElseIf D = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
         End If
@@ -133,79 +130,79 @@ Partial Public Class Form3
             ' The loop starts at 1, so column 0 of the second dimension is never filled. Each
             ' source has ten fields read in fixed order.
             ReDim Sources(9, TextBlocks)
-            For Dimension = 1 To TextBlocks
+            For D = 1 To TextBlocks
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(0, Dimension) = dumstr
+                Sources(0, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(1, Dimension) = dumstr
+                Sources(1, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(2, Dimension) = dumstr
+                Sources(2, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(3, Dimension) = dumstr
+                Sources(3, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(4, Dimension) = dumstr
+                Sources(4, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(5, Dimension) = dumstr
+                Sources(5, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(6, Dimension) = dumstr
+                Sources(6, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(7, Dimension) = dumstr
+                Sources(7, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(8, Dimension) = dumstr
+                Sources(8, D) = dumstr
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
-                Sources(9, Dimension) = dumstr
+                Sources(9, D) = dumstr
                 ' Every source is kept in the array so its index matches file order. Only sources
                 ' with field 2 or 3 filled get a list entry.
-                If Not (Sources(2, Dimension) = "" And Sources(3, Dimension) = "") Then
-                    FForm1.ComboBox1.Items.Add(FForm2.CreateSourceName(Dimension))
+                If Not (Sources(2, D) = "" And Sources(3, D) = "") Then
+                    FForm1.ComboBox1.Items.Add(FForm2.CreateSourceName(D))
                 End If
-            Next Dimension
+            Next D
             AddNoSource()
             FileGet(1, TextBlocks)
             TextBlocks = CheckedLength(TextBlocks)
             With FForm2.CheckedListBox1
                 .Items.Clear()
                 ReDim Authors(3, TextBlocks)
-                For Dimension = 1 To TextBlocks
+                For D = 1 To TextBlocks
                     FileGet(1, DumNum)
                     dumstr = Space(CheckedLength(DumNum))
                     FileGet(1, dumstr)
-                    Authors(1, Dimension) = dumstr
+                    Authors(1, D) = dumstr
                     FileGet(1, DumNum)
                     dumstr = Space(CheckedLength(DumNum))
                     FileGet(1, dumstr)
-                    Authors(2, Dimension) = dumstr
+                    Authors(2, D) = dumstr
                     FileGet(1, DumNum)
                     dumstr = Space(CheckedLength(DumNum))
                     FileGet(1, dumstr)
-                    Authors(3, Dimension) = dumstr
-                    If Authors(1, Dimension) <> "" Then
+                    Authors(3, D) = dumstr
+                    If Authors(1, D) <> "" Then
                         ' The list text is the name without "^", then 64 spaces, then Str(index),
                         ' which adds a leading space. Index 3 gives name + 64 spaces + " 3", so
                         ' the row number can be read back from the end.
-                        .Items.Add(Replace(Authors(1, Dimension), "^", "") + Space(64) + Str(Dimension))
+                        .Items.Add(Replace(Authors(1, D), "^", "") + Space(64) + Str(D))
                     End If
-                Next Dimension
+                Next D
             End With
             FileGet(1, TextBlocks)
             TextBlocks = CheckedLength(TextBlocks)
@@ -213,18 +210,18 @@ Partial Public Class Form3
             ' With "(new impact)" at index 0, the nth impact read sits at combo index n.
             FForm1.ComboBox2.Items.Add("(new impact)")
 
-            For Dimension = 1 To TextBlocks
+            For D = 1 To TextBlocks
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
                 FForm1.ComboBox2.Items.Add(dumstr)
-            Next Dimension
+            Next D
             FileGet(1, TextBlocks)
             TextBlocks = CheckedLength(TextBlocks)
 
             Evidence.Rows.Clear()
 
-            For Dimension = 1 To TextBlocks
+            For D = 1 To TextBlocks
                 FileGet(1, DumNum)
                 dumstr = Space(CheckedLength(DumNum))
                 FileGet(1, dumstr)
@@ -269,7 +266,7 @@ Partial Public Class Form3
                     Evidence.Rows.Add(EvidenceBackCode)
                     EliminateNulls(Evidence.Rows.Count - 1)
                 End If
-            Next Dimension
+            Next D
 
             ' Only files from 1.29 on carry an image block, and only if bytes remain. Otherwise
             ' both image arrays are reset to a single empty slot.
@@ -278,17 +275,17 @@ Partial Public Class Form3
                 TextBlocks = CheckedLength(TextBlocks)
                 ReDim Images(TextBlocks)
                 ReDim ImagesWMF(TextBlocks)
-                For Dimension = 1 To TextBlocks
+                For D = 1 To TextBlocks
                     FileGet(1, DumNum)
                     dumstr = Space(CheckedLength(DumNum))
                     FileGet(1, dumstr)
-                    Images(Dimension) = dumstr
-                    If Images(Dimension) <> "" Then
+                    Images(D) = dumstr
+                    If Images(D) <> "" Then
                         ' Mono's RichTextBox gives no picture RTF for a pasted bitmap, so the
                         ' fragment is built from the image's bytes.
-                        ImagesWMF(Dimension) = FForm1.PictureFragment(dumstr)
+                        ImagesWMF(D) = FForm1.PictureFragment(dumstr)
                     Else
-                        ImagesWMF(Dimension) = ""
+                        ImagesWMF(D) = ""
                     End If
                 Next
             Else

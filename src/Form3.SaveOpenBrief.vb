@@ -1,5 +1,3 @@
-Imports System.Web.HttpUtility
-
 Partial Public Class Form3
     Inherits System.Windows.Forms.Form
 

@@ -264,8 +264,7 @@ Partial Public Class Form3
         ' InitialDirectory is cleared after the first showing, so it only affects that one
         ' opening.
         OpenFileDialog1.InitialDirectory = ""
-        ' DialogResult.OK and MsgBoxResult.Ok share the value 1, which makes this comparison hold.
-        If x = MsgBoxResult.Ok Then
+        If x = DialogResult.OK Then
             LoadFile(True)
         End If
     End Sub
@@ -293,7 +292,7 @@ Partial Public Class Form3
                 ' keeps the brief open, and OK saves and goes on as Yes to the reset below.
                 x = SaveFileDialog1.ShowDialog
                 SaveFileDialog1.InitialDirectory = ""
-                If x = MsgBoxResult.Ok Then
+                If x = DialogResult.OK Then
                     SaveFile()
                     x = MsgBoxResult.Yes
                 End If

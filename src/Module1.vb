@@ -167,7 +167,6 @@ Module Module1
         'Wierd incompatibility workaround crap for 1.2999 because I'm so dumb...
         If Dir(LaunchDir + "/Milavio.exe.previous") <> "" Then Kill(LaunchDir + "\Milavio.exe.previous") 'deletes the previous EXE so we don't explode in the upgrade process
 
-        Dim PluginCount As String = 0
         FForm3.SaveFileDialog2.Filter = "Milavio export file (*.fsx)|*.fsx"
         FBulkExport.saveFileDialog1.Filter = "Milavio export file (*.fsx)|*.fsx"
         Dim PluginName As String
@@ -464,16 +463,14 @@ Module Module1
         If Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
             FPrint.PrinterList.Items.Clear()
             Dim pdoc As New Printing.PrintDocument
-            Dim pname As String
             Dim pid As Integer
 
             Dim p As String
             For Each p In Printing.PrinterSettings.InstalledPrinters
-                pname = p
-                pid = FPrint.PrinterList.Items.Add(pname)
+                pid = FPrint.PrinterList.Items.Add(p)
                 ' A new PrintDocument starts on the default printer, so this preselects that
                 ' printer in the list.
-                If pname = pdoc.PrinterSettings.PrinterName Then FPrint.PrinterList.SelectedIndex = pid
+                If p = pdoc.PrinterSettings.PrinterName Then FPrint.PrinterList.SelectedIndex = pid
             Next p
             FPrint.PrinterList.Enabled = True
             FPrint.Button1.Enabled = True
@@ -759,10 +756,10 @@ Module Module1
     ''' &amp; Chr(0) &amp; Chr(0) gives 258. The input needs at least four characters.
     ''' </summary>
     Public Function CVI(ByVal Value As String) As Int32
-        Return CInt(Asc(Mid$(Value, 1, 1))) * 1 Or _
-                                              CInt(Asc(Mid$(Value, 2, 1))) * 256 Or _
-                                              CInt(Asc(Mid$(Value, 3, 1))) * 65536 Or _
-                                              CInt(Asc(Mid$(Value, 4, 1))) * 16777216
+        Return Asc(Mid$(Value, 1, 1)) * 1 Or _
+                                              Asc(Mid$(Value, 2, 1)) * 256 Or _
+                                              Asc(Mid$(Value, 3, 1)) * 65536 Or _
+                                              Asc(Mid$(Value, 4, 1)) * 16777216
     End Function
 
     ''' <summary>
