@@ -63,8 +63,8 @@ Public Class Barrel
 					Dim DataLength As Integer = 0
 					Dim tempstr As String = ""
 					Dim tempstr2 As String
-					Dim CharFsize As Single = 0
-					Dim FilePos As Double = 0
+					Dim BriefVersion As Single = 0
+					Dim BriefDate As Double = 0
 					Dim i As Integer = 0
 					Dim CharPos As Integer
 					Dim AuthIdx As Integer
@@ -81,14 +81,14 @@ Public Class Barrel
 						FileClose(FFile)
 						Continue For
 					End If
-					FileGet(FFile,CharFsize)
-					FileGet(FFile,FilePos)
+					FileGet(FFile,BriefVersion)
+					FileGet(FFile,BriefDate)
 					FileGet(FFile,DataLength)
 					tempstr = Space(DataLength)
 					FileGet(FFile,tempstr)
 					' Files whose header value is 0.6 or higher carry four more strings, which are
 					' read and dropped.
-					If CharFsize >= 0.6 Then
+					If BriefVersion >= 0.6 Then
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
@@ -103,68 +103,68 @@ Public Class Barrel
 						FileGet(FFile,tempstr)
 					End If
 					' Sources are numbered from 1, so column 0 stays empty.
-					Dim RawData1(,) As String = New String((10-1),0) {}
+					Dim BriefSources(9,0) As String
 					FileGet(FFile,DataLength)
-					ReDim RawData1(9,DataLength)
-					For i=1 To UBound(RawData1,2)
+					ReDim BriefSources(9,DataLength)
+					For i=1 To UBound(BriefSources,2)
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(0,i) = tempstr
+						BriefSources(0,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(1,i) = tempstr
+						BriefSources(1,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(2,i) = tempstr
+						BriefSources(2,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(3,i) = tempstr
+						BriefSources(3,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(4,i) = tempstr
+						BriefSources(4,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(5,i) = tempstr
+						BriefSources(5,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(6,i) = tempstr
+						BriefSources(6,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(7,i) = tempstr
+						BriefSources(7,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(8,i) = tempstr
+						BriefSources(8,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData1(9,i) = tempstr
+						BriefSources(9,i) = tempstr
 					Next
 					' Authors are numbered from 1; row 0 and column 0 stay unused.
-					Dim RawData2(,) As String = New String((4-1),0) {}
+					Dim BriefAuthors(3,0) As String
 					FileGet(FFile,DataLength)
-					ReDim RawData2(3,DataLength)
-					For i=1 To UBound(RawData2,2)
+					ReDim BriefAuthors(3,DataLength)
+					For i=1 To UBound(BriefAuthors,2)
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData2(1,i) = tempstr
+						BriefAuthors(1,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData2(2,i) = tempstr
+						BriefAuthors(2,i) = tempstr
 						FileGet(FFile,DataLength)
 						tempstr = Space(DataLength)
 						FileGet(FFile,tempstr)
-						RawData2(3,i) = tempstr
+						BriefAuthors(3,i) = tempstr
 					Next
 					' This block of strings is read only to move past it.
 					FileGet(FFile,NumberOfRecords)
@@ -216,16 +216,16 @@ Public Class Barrel
 						EvidenceBFBackCode (7) = tempstr
 						'Locate Source
 						If EvidenceBFBackCode (0) <> "TEXT" And EvidenceBFBackCode (0) <> "HEAD" Then
-							EvidenceBFBackCode (8) = RawData1 (0,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (9) = RawData1 (1,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (10) = RawData1 (2,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (11) = RawData1 (3,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (12) = RawData1 (4,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (13) = RawData1 (5,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (14) = RawData1 (6,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (15) = RawData1 (7,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (16) = RawData1 (8,CInt(Val(EvidenceBFBackCode (0))))
-							EvidenceBFBackCode (17) = RawData1 (9,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (8) = BriefSources (0,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (9) = BriefSources (1,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (10) = BriefSources (2,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (11) = BriefSources (3,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (12) = BriefSources (4,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (13) = BriefSources (5,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (14) = BriefSources (6,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (15) = BriefSources (7,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (16) = BriefSources (8,CInt(Val(EvidenceBFBackCode (0))))
+							EvidenceBFBackCode (17) = BriefSources (9,CInt(Val(EvidenceBFBackCode (0))))
 							' Field 17 lists author numbers, each ended by Chr(1). For example
 							' "2"+Chr(1)+"5"+Chr(1) gives authors 2 and 5. Digits after the last
 							' Chr(1) are ignored.
@@ -237,9 +237,9 @@ Public Class Barrel
 											' A bad author number is skipped. Its author, title
 											' and detail are not added.
 											AuthIdx = CInt(Str(Val(tempstr2)))
-											EvidenceBFBackCode (18) =EvidenceBFBackCode (18) & RawData2 (1,AuthIdx) & Chr(1)
-											EvidenceBFBackCode (19) =EvidenceBFBackCode (19) & RawData2 (2,AuthIdx) & Chr(1)
-											EvidenceBFBackCode (20) =EvidenceBFBackCode (20) & RawData2 (3,AuthIdx) & Chr(1)
+											EvidenceBFBackCode (18) =EvidenceBFBackCode (18) & BriefAuthors (1,AuthIdx) & Chr(1)
+											EvidenceBFBackCode (19) =EvidenceBFBackCode (19) & BriefAuthors (2,AuthIdx) & Chr(1)
+											EvidenceBFBackCode (20) =EvidenceBFBackCode (20) & BriefAuthors (3,AuthIdx) & Chr(1)
 										Catch
 										End Try
 										tempstr2 = ""

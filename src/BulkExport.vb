@@ -125,9 +125,9 @@ Partial Public Class BulkExport
 		TreeViewLoad()
 	End Sub
 	Public Sub TreeView1KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
-		' 116 is F5, which rebuilds the tree. 13 is Enter, which toggles the brief in the queue.
-		If e.KeyValue = 116 Then PopulateBriefTree()
-		If e.KeyValue = 13 Then TreeViewLoad()
+		' F5 rebuilds the tree. Enter toggles the brief in the queue.
+		If e.KeyValue = Keys.F5 Then PopulateBriefTree()
+		If e.KeyValue = Keys.Enter Then TreeViewLoad()
 	End Sub
 	Public Sub TreeViewLoad()
 		If TreeView1.SelectedNode Is Nothing Then Exit Sub
@@ -158,7 +158,7 @@ Partial Public Class BulkExport
 		Queue.Items.RemoveAt(Queue.SelectedIndex)
 	End Sub
 	Public Sub QueueKeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
-		If e.KeyValue = 13 Or e.KeyValue = Keys.Delete Then
+		If e.KeyValue = Keys.Enter Or e.KeyValue = Keys.Delete Then
 			If Queue.SelectedIndex = -1 Then Exit Sub
 			Queue.Items.RemoveAt(Queue.SelectedIndex)
 		End If
@@ -171,11 +171,11 @@ Partial Public Class BulkExport
 			MultiFiles = ""
 			For Each MultiFiles In openFileDialog1.FileNames
 				Dim Tempstring As String = Mid(MultiFiles, InStrRev(Replace(MultiFiles, "/", Chr(92)), Chr(92)) + 1) & Space(64) & Chr(1) & MultiFiles
-				Dim Foo As Boolean = False
+				Dim Queued As Boolean = False
 				For i = 0 To Queue.Items.Count - 1
-					If Queue.Items(i) = Tempstring Then Foo = True
+					If Queue.Items(i) = Tempstring Then Queued = True
 				Next i
-				If Foo = False Then Queue.Items.Add(Tempstring)
+				If Queued = False Then Queue.Items.Add(Tempstring)
 			Next
 		End If
 	End Sub
@@ -232,52 +232,50 @@ Partial Public Class BulkExport
 	End Sub
 
 	Public Sub DateScanNode(ByVal ParentNode As TreeNode)
-		Dim Labels As Integer
-		For Labels = 0 To ParentNode.Nodes.Count - 1 Step 1
-			If ParentNode.Nodes(Labels).Nodes.Count > 0 Then
-				DateScanNode(ParentNode.Nodes(Labels))
+		Dim NodeIndex As Integer
+		For NodeIndex = 0 To ParentNode.Nodes.Count - 1 Step 1
+			If ParentNode.Nodes(NodeIndex).Nodes.Count > 0 Then
+				DateScanNode(ParentNode.Nodes(NodeIndex))
 			Else
 				' ImageIndex 1 marks folder nodes. An empty folder has no children and lands here,
 				' so it is skipped by its icon.
-				If Not ParentNode.Nodes(Labels).ImageIndex = 1 Then
+				If Not ParentNode.Nodes(NodeIndex).ImageIndex = 1 Then
 					' Not a folder node.  Check modification date.
 					Dim d_modif_dat As DateTime = Date.Now
 					Dim Referencenumber As Integer = FreeFile()
 					Dim Tempstring As String
 					Try
-						Select Case UCase(Mid(ParentNode.Nodes(Labels).Text, InStrRev(ParentNode.Nodes(Labels).Text, ".")))
+						Select Case UCase(Mid(ParentNode.Nodes(NodeIndex).Text, InStrRev(ParentNode.Nodes(NodeIndex).Text, ".")))
 							Case ".BRF"
-								Dim Bribob As String = Space(3)
+								Dim Signature As String = Space(3)
 								Dim microver As Single = 0
-								Dim newdate As Date
-								Dim filenumber As Double = 0
-								FileOpen(Referencenumber, ParentNode.Nodes(Labels).FullPath, OpenMode.Binary)
+								Dim BriefDate As Double = 0
+								FileOpen(Referencenumber, ParentNode.Nodes(NodeIndex).FullPath, OpenMode.Binary)
 								' The .BRF header is read in fixed order: three characters, a
 								' Single, then a Double holding an OLE Automation date. Changing
 								' any type or length shifts the date's offset.
-								FileGet(Referencenumber, Bribob, , True)
+								FileGet(Referencenumber, Signature, , True)
 								FileGet(Referencenumber, microver)
-								FileGet(Referencenumber, filenumber)
+								FileGet(Referencenumber, BriefDate)
 								FileClose(Referencenumber)
-								newdate = Date.FromOADate(filenumber)
-								d_modif_dat = newdate
+								d_modif_dat = Date.FromOADate(BriefDate)
 							Case ".OBF"
-								Dim BribobX As String = ""
-								FileOpen(Referencenumber, ParentNode.Nodes(Labels).FullPath, OpenMode.Binary)
-								FileGet(Referencenumber, BribobX, , True)
+								Dim LineText As String = ""
+								FileOpen(Referencenumber, ParentNode.Nodes(NodeIndex).FullPath, OpenMode.Binary)
+								FileGet(Referencenumber, LineText, , True)
 								Do Until EOF(Referencenumber)
-									BribobX = UCase(Trim(LineInput(Referencenumber)))
+									LineText = UCase(Trim(LineInput(Referencenumber)))
 									' Expects the year in characters 13-16, month in 18-19 and day
 									' in 21-22 after the tag, so any one-character separators
 									' work. Only the first such line counts.
-									If Mid(BribobX, 1, 12) = "<MODIFYDATE>" Then
-										d_modif_dat = New Date(CInt(Val(Mid(BribobX, 13, 4))), CInt(Val(Mid(BribobX, 18, 2))), CInt(Val(Mid(BribobX, 21, 2))))
+									If Mid(LineText, 1, 12) = "<MODIFYDATE>" Then
+										d_modif_dat = New Date(CInt(Val(Mid(LineText, 13, 4))), CInt(Val(Mid(LineText, 18, 2))), CInt(Val(Mid(LineText, 21, 2))))
 										Exit Do
 									End If
 								Loop
 								FileClose(Referencenumber)
 							Case ".XBRIEF", ".XBR"
-								d_modif_dat = FileDateTime(ParentNode.Nodes(Labels).FullPath)
+								d_modif_dat = FileDateTime(ParentNode.Nodes(NodeIndex).FullPath)
 						End Select
 					Catch
 						' Any failure reading a date gives 1900-01-01, so that file is added only
@@ -287,12 +285,12 @@ Partial Public Class BulkExport
 					End Try
 					If d_modif_dat >= dateTimePicker1.Value Then
 						'Add to listbox queue to import for bulk export.
-						Tempstring = ParentNode.Nodes(Labels).Text & Space(64) & Chr(1) & ParentNode.Nodes(Labels).FullPath
-						Dim Foo As Boolean = False
+						Tempstring = ParentNode.Nodes(NodeIndex).Text & Space(64) & Chr(1) & ParentNode.Nodes(NodeIndex).FullPath
+						Dim Queued As Boolean = False
 						For i = 0 To Queue.Items.Count - 1
-							If Queue.Items(i) = Tempstring Then Foo = True
+							If Queue.Items(i) = Tempstring Then Queued = True
 						Next i
-						If Foo = False Then Queue.Items.Add(Tempstring)
+						If Queued = False Then Queue.Items.Add(Tempstring)
 					End If
 				End If
 			End If

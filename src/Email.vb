@@ -121,7 +121,6 @@ Public Class Email
                     Dim MainMsg As New System.Net.Mail.MailMessage
                     SmtpMail.Credentials = New System.Net.NetworkCredential(Me.EmailAddress.Text, Me.EmailPassword.Text)
                     SmtpMail.Host = Me.EmailSMTP.Text
-                    MainMsg = New System.Net.Mail.MailMessage
                     MainMsg.From = New System.Net.Mail.MailAddress(Me.EmailAddress.Text)
                     MainMsg.To.Add(Replace(Replace(Me.SendTo.Text, ";", ","), " ", ""))
                     MainMsg.Subject = Me.Subject.Text

@@ -37,9 +37,8 @@ Public Class Find
         StatusLabel.Text = "Searching " & t & "..."
 
         Dim SourceForCreditLine As String
-        Dim X, X1 As Integer
+        Dim X As Integer
         Dim tempstring As String
-        Dim tempint As Integer
 
         If MatchCase.Checked = True Then
             For X = 0 To Evidence.Rows.Count - 1
@@ -164,16 +163,16 @@ Public Class Find
         If SearchResults.SelectedIndex = -1 Then Exit Sub
 
         Dim x, z As Integer
-        Dim GoTo_UferX As String
+        Dim HitCode As String
         ' Each result ends in 128 spaces and a code such as "E2 17", so the last 10 characters
         ' hold only padding and the code, never label text. Trimmed, "E2 17" gives the section
         ' from character 1 and the row from character 3 onward, and Val(" 17") is 17. The field
         ' digit in character 2 is not used when opening.
-        GoTo_UferX = Trim(Strings.Right(SearchResults.SelectedItem, 10))
+        HitCode = Trim(Strings.Right(SearchResults.SelectedItem, 10))
 
-        Select Case Mid(GoTo_UferX, 1, 1)
+        Select Case Mid(HitCode, 1, 1)
             Case "E"
-                z = Val(Mid(GoTo_UferX, 3))
+                z = Val(Mid(HitCode, 3))
                 ' The row number from the code is used directly as a grid row and as a list view
                 ' item index, so both must be in the same order as Evidence.Rows.
                 FForm3.DataGrid1.CurrentRowIndex = z
@@ -195,7 +194,7 @@ Public Class Find
                     ' Combo items carry the source index in their last 6 characters. If no item
                     ' matches, the selection stays as it was and that source is opened for
                     ' editing.
-                    If Val(Strings.Right(FForm1.ComboBox1.Items.Item(x), 6)) = Val(Mid(GoTo_UferX, 3)) Then
+                    If Val(Strings.Right(FForm1.ComboBox1.Items.Item(x), 6)) = Val(Mid(HitCode, 3)) Then
                         FForm1.ComboBox1.SelectedIndex = x
                         Exit For
                     End If
@@ -222,7 +221,7 @@ Public Class Find
                 FForm1.Form2_CheckedListBox1_UncheckAll()
 
                 For x = 0 To FForm2.CheckedListBox1.Items.Count - 1
-                    If Val(Strings.Right(FForm2.CheckedListBox1.Items.Item(x), 6)) = Val(Mid(GoTo_UferX, 3)) Then
+                    If Val(Strings.Right(FForm2.CheckedListBox1.Items.Item(x), 6)) = Val(Mid(HitCode, 3)) Then
                         FForm2.CheckedListBox1.SelectedIndex = x
                         FForm2.CheckedListBox1.SetItemChecked(x, True)
                         Exit For

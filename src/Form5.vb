@@ -35,7 +35,7 @@ Public Class Form5
             ' Each space or line feed adds one word, e.g. "a b" + LF + "c" gives 3. An empty card
             ' still counts as one.
             For trackint = 1 To Len(Evidence.Rows(trackalpha)(2))
-                If InStr(" " + Chr(10), Mid(CStr(Evidence.Rows(trackalpha)(2)), trackint, 1)) <> 0 Then This_words += 1
+                If InStr(" " + Chr(10), Mid(Evidence.Rows(trackalpha)(2), trackint, 1)) <> 0 Then this_words += 1
             Next
             total_words += this_words
             If this_words > longest Then longest = this_words
@@ -92,22 +92,21 @@ Public Class Form5
         Dim authorlimit As Integer
         Dim authorsused As Integer
         Dim evidenceusinglist As String
-        Dim trackdeepint As Integer
-        Dim stringareaus As Boolean
+        Dim AuthorUsed As Boolean
 
         authorlimit = FForm2.CheckedListBox1.Items.Count
         authorsused = 0
 
         For trackint = 0 To UBound(Authors, 2)
             evidenceusinglist = ""
-            stringareaus = False
-            trackdeepint = FForm2.SourcesUsingAuthor(trackint, evidenceusinglist)
+            AuthorUsed = False
+            FForm2.SourcesUsingAuthor(trackint, evidenceusinglist)
             For trackalpha = 0 To Evidence.Rows.Count - 1
                 ' An author counts once if any card's trimmed source ID appears in the list filled
                 ' by SourcesUsingAuthor.
-                If InStr(evidenceusinglist, Chr(1) & Trim(CType(Evidence.Rows(trackalpha)(0), String)) & Chr(1)) <> 0 Then stringareaus = True
+                If InStr(evidenceusinglist, Chr(1) & Trim(Evidence.Rows(trackalpha)(0)) & Chr(1)) <> 0 Then AuthorUsed = True
             Next
-            If stringareaus Then authorsused = authorsused + 1
+            If AuthorUsed Then authorsused = authorsused + 1
         Next
 
         TextBox1.Text &= "This brief has " & Trim(Str(authorlimit)) & " available authors "

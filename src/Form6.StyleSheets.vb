@@ -247,14 +247,6 @@ Partial Public Class Form6
         For i = 1 To UBound(Stylesheet, 2)
             If Stylesheet(0, i) = Paragraph.Text Then
                 Stylesheet(0, i) = newstyle
-                Dim newSectionStyle As String
-                Dim newSection2Style As String
-                Dim newSection3Style As String
-                Dim newCardStyle As String
-                If ToCSectionStyle.SelectedIndex = Paragraph.SelectedIndex + 1 Then newSectionStyle = newstyle Else newSectionStyle = ToCSectionStyle.Text
-                If ToCSection2Style.SelectedIndex = Paragraph.SelectedIndex + 1 Then newSection2Style = newstyle Else newSection2Style = ToCSection2Style.Text
-                If ToCSection3Style.SelectedIndex = Paragraph.SelectedIndex + 1 Then newSection3Style = newstyle Else newSection3Style = ToCSection3Style.Text
-                If ToCCardStyle.SelectedIndex = Paragraph.SelectedIndex + 1 Then newCardStyle = newstyle Else newCardStyle = ToCCardStyle.Text
                 ' The ToC lists hold "(none)" at index 0, so Paragraph item k is ToC item k+1. The
                 ' Paragraph entry is replaced last, so all four offsets are read from an unchanged
                 ' Paragraph selection.

@@ -117,7 +117,6 @@ Public Partial Class NetSync
     ''' </summary>
     Public Function MkDirFull(ByVal DirString As String) As String
         DirString = DirString & "\"
-        Dim TempFunc As String = ""
         Dim TempString As String
         Dim I As Integer = 1
         TempString = ""
@@ -255,12 +254,12 @@ Public Partial Class NetSync
         End If
         Dim I As Integer = FreeFile()
         Dim Line As String
-        Dim FileSize As Single
+        Dim BriefVersion As Single
         Dim FileDate As Double = 0
         Dim StringData As String = ""
         Dim BriefLength As Integer
         Dim Revisions As Integer = 0
-        FileSize = 0
+        BriefVersion = 0
         BriefLength = 0
         FileDate = 0
         
@@ -268,7 +267,7 @@ Public Partial Class NetSync
         Line = "   "
         FileGet(I, Line)
         If Line = "FSB" Then
-            FileGet(I, FileSize)
+            FileGet(I, BriefVersion)
             FileGet(I, FileDate)
             FileGet(I, BriefLength)
             StringData = Space(BriefLength)
@@ -354,7 +353,7 @@ Public Partial Class NetSync
                 If Dir$(FOptions.NetSync_Folder.Text & BriefListing2(0, I), FileAttribute.Normal) = "" Then
                     ' This writes into BriefListing at a BriefListing2 index, so BriefListing
                     ' needs at least as many columns.
-                    BriefListing(1, I) = CStr(-1)
+                    BriefListing(1, I) = "-1"
                 End If
             End If
         Next

@@ -58,10 +58,10 @@ Public Class Options
         FilePut(1, Standards_Evidence.Checked)
         FilePut(1, Standards_Source.Checked)
         FilePut(1, Standards_PageNumber.Checked)
-        Dim STFF1 As String
-        STFF1 = StyleList.SelectedItem
-        FilePut(1, Len(STFF1))
-        FilePut(1, STFF1, , True)
+        Dim SelectedStyle As String
+        SelectedStyle = StyleList.SelectedItem
+        FilePut(1, Len(SelectedStyle))
+        FilePut(1, SelectedStyle, , True)
         FilePut(1, BG_Color1.BackColor.R)
         FilePut(1, BG_Color1.BackColor.G)
         FilePut(1, BG_Color1.BackColor.B)

@@ -10,8 +10,7 @@ Public Class ShotSelector
     Private GJustScreenshot As Boolean
     Private GraphicsLayer As Graphics
     Public Scaling As Integer = 2
-    Private _
-    Img As New Bitmap(Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height)
+    Private Img As New Bitmap(Screen.PrimaryScreen.Bounds.Width, Screen.PrimaryScreen.Bounds.Height)
     Public TextOutput As String = ""
 
     Public Sub New()
@@ -103,12 +102,9 @@ Public Class ShotSelector
         ' image.
         GraphicsLayer.DrawImageUnscaled(Img, 0, 0)
 
-        Dim _
-        ScaledImage As New Bitmap(RWidth * ScaleFactor, RHeight * ScaleFactor)
-        Dim _
-        NormalImage As New Bitmap(RWidth, RHeight)
-        Dim _
-        g0 As Graphics = Graphics.FromImage(NormalImage)
+        Dim ScaledImage As New Bitmap(RWidth * ScaleFactor, RHeight * ScaleFactor)
+        Dim NormalImage As New Bitmap(RWidth, RHeight)
+        Dim g0 As Graphics = Graphics.FromImage(NormalImage)
         ' Picture box coordinates are used as screen coordinates. This holds while the borderless
         ' maximized overlay starts at the screen origin.
         g0.CopyFromScreen(X1, Y1, 0, 0, NormalImage.Size)

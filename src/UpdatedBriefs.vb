@@ -32,7 +32,7 @@ Partial Public Class UpdatedBriefs
 	Sub Button3Click(sender As Object, e As EventArgs)
 		'clear
 		Dim r As Integer = MsgBox("Are you sure you want to clear the list?",MsgBoxStyle.YesNo or MsgBoxStyle.Question)
-		If r = 6 and dir(FNetSync.SyncFolder() & "\Updated.txt") <> "" Then
+		If r = MsgBoxResult.Yes and dir(FNetSync.SyncFolder() & "\Updated.txt") <> "" Then
 			Kill(FNetSync.SyncFolder() & "\Updated.txt")
 			listbox1.Items.clear
 		End If
@@ -41,7 +41,7 @@ Partial Public Class UpdatedBriefs
 	Sub Button2Click(sender As Object, e As EventArgs)
 		'export
 		Dim r as integer = saveFileDialog1.ShowDialog
-		If r = 1 Then
+		If r = DialogResult.OK Then
 			Dim file As Integer = FreeFile()
 			FileOpen(file, saveFileDialog1.FileName, OpenMode.Output)
 
